@@ -1,0 +1,367 @@
+Imports AltaLin.Datacontainer
+
+Namespace Datacontainer.ACT7
+
+
+''' <summary>
+''' Data source for opportunities linked to a contact, group or company. The domain passed to the
+''' constructor selects the linking keys, category and icons.
+''' </summary>
+<Serializable()> Public Class ContainerOpportunity
+	Inherits ContainerBase
+	Implements IDataContainer
+
+#Region " Konstruktoren "
+
+	''' <summary>
+	''' Sets no server, database or domain. GetAllAttributes and PUN read those values.
+	''' </summary>
+	Public Sub New()
+
+	End Sub
+
+	Public Sub New(ByVal Server As String, _
+				   ByVal Database As String, _
+				   ByVal ACTDomain As ACTDomainTypes _
+				   )
+
+		' GetAllAttributes runs next, while m_SelectedAttributes is still unset, so the initial
+		' selection holds only the fields locked below.
+		MyBase.New(Server, Database, ACTDomain)
+
+		'Selektierte Attribute.
+		m_SelectedAttributes = GetAllAttributes.GetSelectedAttributes
+
+		'Defaultwerte der Eigenschaften.
+		m_DefaultInfoZoomTable = InfoZoomTables.Bottom
+		m_DefaultInfoZoomColorScheme = ColorSchemeTypes.Chameleon
+
+	End Sub
+
+	Public Sub New(ByVal Server As String, _
+				   ByVal Database As String, _
+				   ByVal ACTDomain As ACTDomainTypes, _
+				   ByVal ACTDB As ACTDatabase _
+				  )
+
+		' Same as the constructor above, but passes an existing ACTDatabase to the base.
+		MyBase.New(Server, Database, ACTDomain, ACTDB)
+
+		'Selektierte Attribute.
+		'm_SelectedAttributes = GetAllAttributes() : ermittelt den aktuellen Datenfeldpool 
+		'des Containers. Dies wird für die Erkennung des Metamodell benötigt.
+		m_SelectedAttributes = GetAllAttributes.GetSelectedAttributes
+
+		'Defaultwerte der Eigenschaften.
+		m_DefaultInfoZoomTable = InfoZoomTables.Bottom
+		m_DefaultInfoZoomColorScheme = ColorSchemeTypes.Chameleon
+
+	End Sub
+
+#End Region
+
+#Region " Implementation of IDataContainer "
+
+#Region " Eigenschaften "
+
+#Region " Readonly "
+
+	Public Sub AddCommandButtons(ByRef CurrentToolbar As System.Windows.Forms.ToolStrip) Implements IDataContainer.AddCommandButtons
+		Dim btn As ToolStripButton
+
+		'ToolStripButton - CreateUniqueAttributeGroup.
+		btn = New ToolStripButton
+		With btn
+			.Image = ResACTCmdImage.CreateUniqueAttributeGroup
+			.Name = ResACTCmdName.CreateUniqueAttributeGroup
+			.Text = ResACTCmdText.CreateUniqueAttributeGroup
+			.Enabled = True
+			.Visible = True
+			' Tag holds this container's PUN, tying the button to the container that created it.
+			.Tag = PUN
+			.ToolTipText = .Text
+			.DisplayStyle = ToolStripItemDisplayStyle.Image
+		End With
+
+		CurrentToolbar.Items.Add(btn)
+
+	End Sub
+
+	Public Property CreationDate() As Date Implements IDataContainer.CreationDate
+		Get
+			Return m_CreationDate
+		End Get
+		Set(ByVal value As Date)
+			m_CreationDate = value
+		End Set
+	End Property
+
+	Public Property DataName() As String Implements IDataContainer.DataName
+		Get
+			Return ResACTContainer.DataNameACTOpportunity
+		End Get
+		Set(ByVal value As String)
+			'Nicht geben.
+		End Set
+	End Property
+
+	Public Property DataString() As String Implements Datacontainer.IDataContainer.DataString
+		Get
+			Return m_ACTDomain.ToString
+		End Get
+		Set(ByVal value As String)
+			'Nicht geben.
+		End Set
+	End Property
+
+	Public Property DefaultInfoZoomTable() As InfoZoomTables Implements IDataContainer.DefaultInfoZoomTable
+		Get
+			Return m_DefaultInfoZoomTable
+		End Get
+		Set(ByVal value As InfoZoomTables)
+			m_DefaultInfoZoomTable = value
+		End Set
+	End Property
+
+	Public Property DefaultInfoZoomColorScheme() As ColorSchemeTypes Implements IDataContainer.DefaultInfoZoomColorScheme
+		Get
+			Return m_DefaultInfoZoomColorScheme
+		End Get
+		Set(ByVal value As ColorSchemeTypes)
+			m_DefaultInfoZoomColorScheme = value
+		End Set
+	End Property
+
+	Public Property ExcelExporter() As ExcelExport.Manager Implements IDataContainer.ExcelExporter
+		Get
+			Return m_ExcelExporter
+		End Get
+		Set(ByVal value As ExcelExport.Manager)
+			m_ExcelExporter = value
+		End Set
+	End Property
+
+	''' <summary>
+	''' Builds the fields offered for this domain. Each call returns a new list with fresh Attribute
+	''' objects.
+	''' </summary>
+	Public Function GetAllAttributes() As AttributeList Implements IDataContainer.GetAllAttributes
+
+		Dim adb As ACTDatabase = GetACTDatabaseObject()
+		Dim aField As ACTField
+		Dim attLocal As Attribute
+		Dim attlistResult As New AttributeList
+
+		' A domain without fields gives an empty list, not Nothing.
+		If adb.Domains(m_ACTDomain).Fields.Count = 0 Then
+			Return attlistResult
+		End If
+
+		With adb.Domains(m_ACTDomain)
+			For Each aField In .Fields
+
+				' Calculated and picture fields are left out. A main-key-named field from a table
+				' other than the main table is dropped, so the key is offered once.
+				If aField.Type <> ACTFieldDataType.Calculated And _
+					aField.Type <> ACTFieldDataType.Picture And _
+					Not (aField.Name = adb.Domains(m_ACTDomain).MainTableKey And _
+						  Not (aField.Table = adb.Domains(m_ACTDomain).MainTableName)) Then
+
+					attLocal = New Attribute
+					With attLocal
+						.ID = aField.ID.ToString
+						.Name = aField.DisplayName
+						.Format = aField.InfoZoomAttributeFormat
+						.Selected = False
+						.Locked = False
+						.IsUnique = False
+					End With
+
+					' CONTACTID is locked in all three domains. Group and company opportunities
+					' also lock their owner key, so each row can be traced to both the contact and
+					' the owner.
+					Select Case m_ACTDomain
+						Case ACTDomainTypes.ContactOpportunity
+							If aField.Name = "CONTACTID" Then
+								attLocal.Locked = True
+								attLocal.Selected = True
+							End If
+						Case ACTDomainTypes.GroupOpportunity
+							If aField.Name = "CONTACTID" Then
+								attLocal.Locked = True
+								attLocal.Selected = True
+							End If
+							If aField.Name = "GROUPID" Then
+								attLocal.Locked = True
+								attLocal.Selected = True
+							End If
+						Case ACTDomainTypes.CompanyOpportunity
+							If aField.Name = "CONTACTID" Then
+								attLocal.Locked = True
+								attLocal.Selected = True
+							End If
+							If aField.Name = "COMPANYID" Then
+								attLocal.Locked = True
+								attLocal.Selected = True
+							End If
+					End Select
+
+					' The main table key is the only IsUnique field. Name, status and the actual
+					' and weighted amounts are always selected.
+					Select Case aField.Name
+						Case adb.Domains(m_ACTDomain).MainTableKey
+							attLocal.Locked = True
+							attLocal.Selected = True
+							attLocal.IsUnique = True
+						Case "NAME"
+							' A custom field that happens to be named NAME is not forced.
+							If Not aField.IsCustom Then
+								attLocal.Locked = True
+								attLocal.Selected = True
+							End If
+						Case "STATUS"
+							attLocal.Locked = True
+							attLocal.Selected = True
+						Case "ACTUALAMT"
+							attLocal.Locked = True
+							attLocal.Selected = True
+						Case "WEIGHTEDAMT"
+							attLocal.Locked = True
+							attLocal.Selected = True
+						Case "STATUSNUM"
+							' Maps the stored status number to text: 0 open, 1 won, 2 lost, 3
+							' inactive. The field is neither locked nor selected. Other numbers
+							' get no text from this table.
+							attLocal.ValueLookupTable.Add(0, ResACTContainer.ACTOpportunityStatusOpen)
+							attLocal.ValueLookupTable.Add(1, ResACTContainer.ACTOpportunityStatusWon)
+							attLocal.ValueLookupTable.Add(2, ResACTContainer.ACTOpportunityStatusLost)
+							attLocal.ValueLookupTable.Add(3, ResACTContainer.ACTOpportunityStatusInactive)
+					End Select
+
+					'Validation.
+					If Not m_SelectedAttributes Is Nothing AndAlso _
+						m_SelectedAttributes.Contains(attLocal) Then
+						' This step only adds to the selection. A locked field stays selected even
+						' when the stored list lacks it.
+						attLocal.Selected = True
+					End If
+
+					'Durchreichen.
+					attlistResult.Add(attLocal)
+
+				End If
+
+			Next aField
+		End With
+
+		Return attlistResult
+
+	End Function
+
+	<CLSCompliant(False)> Public Sub LoadInIZ(ByRef IZ As AxAxTable.AxCtrl) Implements Datacontainer.IDataContainer.LoadInIZ
+
+		ReadACTDataInIZControl(IZ)
+
+	End Sub
+
+	''' <summary>
+	''' Built as the mask result of database and server, then category, then DataName, joined by
+	''' g_Separator. Any domain outside the three opportunity links, OpportunityAll included, falls
+	''' back to the unknown category.
+	''' </summary>
+	Public Property PUN() As String Implements IDataContainer.PUN
+		Get
+			'Kategorie.
+			Dim sKey As String
+			Select Case m_ACTDomain
+				Case ACTDomainTypes.ContactOpportunity
+					sKey = ResACTContainer.CategoryACTContact
+				Case ACTDomainTypes.GroupOpportunity
+					sKey = ResACTContainer.CategoryACTGroup
+				Case ACTDomainTypes.CompanyOpportunity
+					sKey = ResACTContainer.CategoryACTCompany
+				Case Else
+					sKey = ResACTContainer.CategoryACTUnknown
+			End Select
+			'Ergebnis.
+			Return (String.Format(ResACTContainer.NodeTextMaskACT,
+								   GetFilteredNameForPUN(m_sDatabase),
+								   GetFilteredNameForPUN(m_sServer)) & _
+								   g_Separator & _
+								   sKey & _
+								   g_Separator & _
+								   DataName
+								   )
+		End Get
+		Set(ByVal Value As String)
+			'Nicht geben.
+		End Set
+	End Property
+
+	Public Property SelectedAttributes() As AttributeList Implements Datacontainer.IDataContainer.SelectedAttributes
+		Get
+			Return m_SelectedAttributes
+		End Get
+		Set(ByVal Value As AttributeList)
+			m_SelectedAttributes = Value
+		End Set
+	End Property
+
+	Public Sub ShowInTreeView(ByRef Tree As System.Windows.Forms.TreeView) Implements Datacontainer.IDataContainer.ShowInTreeView
+		' A domain not listed keeps the icon values already held.
+		Select Case m_ACTDomain
+			Case ACTDomainTypes.ContactOpportunity
+				m_TreeViewIconLevel1 = 4
+				m_TreeViewIconLevel2 = 9
+			Case ACTDomainTypes.GroupOpportunity
+				m_TreeViewIconLevel1 = 18
+				m_TreeViewIconLevel2 = 23
+			Case ACTDomainTypes.CompanyOpportunity
+				m_TreeViewIconLevel1 = 11
+				m_TreeViewIconLevel2 = 16
+		End Select
+		AddACTContainerInTreeView(Tree, PUN)
+	End Sub
+
+	''' <summary>
+	''' SourceName holds the server and SourceString the database.
+	''' </summary>
+	Public Property SourceName() As String Implements Datacontainer.IDataContainer.SourceName
+		Get
+			Return m_sServer
+		End Get
+		Set(ByVal Value As String)
+			m_sServer = Value
+		End Set
+	End Property
+
+	Public Property SourceString() As String Implements Datacontainer.IDataContainer.SourceString
+		Get
+			Return m_sDatabase
+		End Get
+		Set(ByVal Value As String)
+			m_sDatabase = Value
+		End Set
+	End Property
+
+	Public Overrides Function ToString() As String
+		Return PUN
+	End Function
+
+	<CLSCompliant(False)> Public Function GetInfoText(ByRef IZ As AxAxTable.AxCtrl) As String Implements Datacontainer.IDataContainer.GetInfoText
+		Return GetInfoTextBase(IZ)
+	End Function
+
+	Public ReadOnly Property DataMainType() As MainType Implements Datacontainer.IDataContainer.DataMainType
+		Get
+			Return Datacontainer.MainType.ACT7
+		End Get
+	End Property
+#End Region
+
+#End Region
+
+#End Region
+
+End Class
+End Namespace
