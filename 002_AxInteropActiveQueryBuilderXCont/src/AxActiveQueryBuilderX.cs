@@ -5,7 +5,7 @@ namespace AxInterop.ActiveQueryBuilderXControls
 	using System.ComponentModel;
 	using System.Drawing;
 	using System.Windows.Forms;
-	using AxHost = System.Windows.Forms.AxHost;
+	using AxHost = AxHosting.AxHost;
 	/// <summary>
 	/// The CLSID here and the string passed to the base constructor must stay identical. AxHost
 	/// creates the control from the constructor's value, so changing only one of them makes the
