@@ -128,7 +128,7 @@ Public Class HTTPBrowser
         End Get
     End Property
 
-    Public ReadOnly Property Match(ByVal lIndex As Integer, ByVal GroupName As String) As String
+    Default Public ReadOnly Property Match(ByVal lIndex As Integer, ByVal GroupName As String) As String
         Get
             ' An index outside 0 to MatchCount - 1 returns an empty string without setting an
             ' error.

@@ -92,3 +92,12 @@ Public Class MinMaxManager
         End Set
     End Property
 End Class
+
+''' <summary>
+''' State of a pane that a MinMaxManager sizes.
+''' </summary>
+Public Enum Status
+    Standard
+    Minimized
+    Maximized
+End Enum

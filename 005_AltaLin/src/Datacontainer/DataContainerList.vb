@@ -11,20 +11,20 @@ Namespace Datacontainer
 
 #Region " Eigenschaften "
         <CLSCompliant(False)> _
-        Default Public ReadOnly Property Items(ByVal Index As Integer) As IDataContainer
+        Default Public ReadOnly Property Item(ByVal Index As Integer) As IDataContainer
             Get
                 Return CType(List(Index), IDataContainer)
             End Get
         End Property
 
         <CLSCompliant(False)> _
-        Default Public ReadOnly Property Items(ByVal PUN As String) As IDataContainer
+        Default Public ReadOnly Property Item(ByVal PUN As String) As IDataContainer
             Get
                 Dim myIndex As Integer = IndexOf(PUN)
                 ' An unknown key yields Nothing rather than an error, so callers must test the
                 ' result.
                 If myIndex = -1 Then Return Nothing
-                Return Items(myIndex)
+                Return Item(myIndex)
             End Get
         End Property
 #End Region
@@ -72,7 +72,7 @@ Namespace Datacontainer
         Private Function IndexOf(ByVal PUN As String) As Integer
             Dim myIndex As Integer
             For myIndex = 0 To Count - 1
-                If Items(myIndex).PUN = PUN Then Return myIndex
+                If Item(myIndex).PUN = PUN Then Return myIndex
             Next
             Return -1
         End Function
@@ -95,7 +95,7 @@ Namespace Datacontainer
             For myIndex = 0 To Count - 1
                 ' This matches by substring through String.IndexOf, which is case- and
                 ' culture-sensitive. An empty fragment matches the first record.
-                If Items(myIndex).PUN.IndexOf(PUNPart) >= 0 Then Return myIndex
+                If Item(myIndex).PUN.IndexOf(PUNPart) >= 0 Then Return myIndex
             Next
             Return -1
         End Function
@@ -104,7 +104,7 @@ Namespace Datacontainer
             For myIndex As Integer = Count - 1 To 0 Step -1
                 ' Scanning from the end returns the highest matching position, or -1 when none
                 ' match.
-                If Items(myIndex).PUN.IndexOf(PUNPart) >= 0 Then Return myIndex
+                If Item(myIndex).PUN.IndexOf(PUNPart) >= 0 Then Return myIndex
             Next
             Return -1
         End Function

@@ -46,7 +46,7 @@ End Enum
     Property DataString() As String
     Property DataName() As String
     Property CreationDate() As Date
-    Property SelectedAttributes() As AltaLin.AttributeList
+    Property SelectedAttributes() As AltaLin.Datacontainer.AttributeList
     Property DefaultInfoZoomTable() As InfoZoomTables
     Property DefaultInfoZoomColorScheme() As ColorSchemeTypes
     Property ExcelExporter() As AltaLin.ExcelExport.Manager
@@ -54,27 +54,23 @@ End Enum
     ''' Read-only, so a container's kind cannot be changed once it is created.
     ''' </summary>
     ReadOnly Property DataMainType() As MainType
-    Function GetAllAttributes() As AltaLin.AttributeList
+    Function GetAllAttributes() As AltaLin.Datacontainer.AttributeList
     Sub ShowInTreeView(ByRef Tree As System.Windows.Forms.TreeView)
     Sub LoadInIZ(ByRef IZ As AxCtrl)
     Sub AddCommandButtons(ByRef CurrentToolbar As System.Windows.Forms.ToolStrip)
     Function GetInfoText(ByRef IZ As AxCtrl) As String
-    ''' <summary>
-    ''' Declared here so that callers holding only the interface reach the container's own ToString.
-    ''' </summary>
-    Overloads Function ToString() As String
 End Interface
 <CLSCompliant(False)> Public Interface IDataContainerManager
     ''' <summary>
     ''' The container list and link list are passed ByRef, so the manager may replace either list,
     ''' not only add to it.
     ''' </summary>
-    Overloads Sub AddToDataContainerList(ByRef DataContainers As AltaLin.DataContainerList, ByRef LinkList As AltaLin.ContainerLinkList)
+    Overloads Sub AddToDataContainerList(ByRef DataContainers As AltaLin.Datacontainer.DataContainerList, ByRef LinkList As AltaLin.Datacontainer.ContainerLinkList)
     ''' <summary>
     ''' Edited values come back through the ByRef arguments; PUNChanged reports whether the PUN was
     ''' altered.
     ''' </summary>
-    Sub EditDataSource(ByVal Containers As AltaLin.DataContainerList, ByVal Container As AltaLin.Datacontainer.IDataContainer, ByRef NewSourceName As String, ByRef NewSourceString As String, ByRef NewDataName As String, ByRef NewDataString As String, ByRef PUNChanged As Boolean)
+    Sub EditDataSource(ByVal Containers As AltaLin.Datacontainer.DataContainerList, ByVal Container As AltaLin.Datacontainer.IDataContainer, ByRef NewSourceName As String, ByRef NewSourceString As String, ByRef NewDataName As String, ByRef NewDataString As String, ByRef PUNChanged As Boolean)
     ReadOnly Property HasAnError() As Boolean
     ReadOnly Property ErrorMessage() As String
 End Interface

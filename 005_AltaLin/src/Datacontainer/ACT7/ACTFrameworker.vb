@@ -6,6 +6,7 @@ Imports Act.Shared.Collections
 Imports System.Runtime.InteropServices
 Imports AltaLin.Datacontainer
 Imports System.Threading
+Imports AltaLin.My.Resources
 Imports Act.Framework.Lookups
 Imports DalraRel.ACTRemote.Remote
 Imports System.Reflection

@@ -462,7 +462,7 @@ Namespace Datacontainer.ACT7
         ''' <summary>
         ''' Gibt den freundlichen für die Oberfläche gedachten String zurück
         ''' </summary>
-        Public Overrides Function ToString() As String Implements IDataContainer.ToString
+        Public Overrides Function ToString() As String
             ' Returns the PUN, so the display text and the unique identifier are always the same
             ' string.
             Return Me.PUN

@@ -4,6 +4,7 @@ Imports AxTable
 Imports DalraRel.ACTRemote.Remote
 
 Imports AltaLin.Datacontainer.ACT7.ACTFramework
+Imports AltaLin.My.Resources
 
 
 Namespace Datacontainer.ACT7

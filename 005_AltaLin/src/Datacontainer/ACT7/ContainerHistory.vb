@@ -6,6 +6,8 @@ Imports AltaLin.Datacontainer.Interfaces
 Imports System.Windows.Forms
 Imports AltaLin.Actor
 Imports AltaLin.Datacontainer
+Imports Interfaces = AltaLin.Datacontainer
+Imports ResourceStrings = AltaLin.Datacontainer.ACT7
 
 Namespace Datacontainer.ACT7
     ''' <summary>
@@ -126,6 +128,113 @@ Namespace Datacontainer.ACT7
 
             End Select
         End Sub
+
+        ''' <summary>
+        ''' Deletes the histories of the records in the table from the ACT! database, after asking.
+        ''' As for activities: not with a Viewer or Basic licence, only by an ACT! administrator, and
+        ''' in test mode (nothing written) with the demo licence.
+        ''' </summary>
+        ''' <returns><c>true</c> if the histories have been handed to ACT! for deleting.</returns>
+        <CLSCompliant(False)> _
+        Public Function DeleteHistories(ByVal CurrentIZ As AxAxTable.AxCtrl) As Boolean
+            Dim Framework As ACTFrameworker
+            Dim Status As FormACTFrameworkerStatus
+            Dim Domain As ACTFrameworker.DataDomain
+            Dim sOwnerKey As String
+            Dim Fields As ACTFieldList
+            Dim KeyAttribute As AxTable.IAttribute = Nothing
+            Dim OwnerAttribute As AxTable.IAttribute = Nothing
+            Dim Records As AxTable.IRecordIterator
+            Dim Record As AxTable.IRecord
+            Dim HistoryGuid As System.Guid
+            Dim listHistories As New List(Of System.Guid)
+            Dim listOwners As New List(Of System.Guid)
+
+            Select Case g_Registrierung.License.Type
+                Case License.ApplicationType.AltaLin_Viewer, License.ApplicationType.AltaLin_Basic
+                    MsgBox(String.Format(ResAltaLin.VersionRestriction, License.ApplicationType.AltaLin_Professional.ToString), _
+                    MsgBoxStyle.Information Or MsgBoxStyle.OkOnly)
+                    Return False
+            End Select
+
+            ' ACT! finds a history only through the record it belongs to.
+            Select Case m_ACTDomain
+                Case ACTDomainTypes.ContactHistory
+                    Domain = ACTFrameworker.DataDomain.Contact
+                    sOwnerKey = "CONTACTID"
+                Case ACTDomainTypes.GroupHistory
+                    Domain = ACTFrameworker.DataDomain.Group
+                    sOwnerKey = "GROUPID"
+                Case ACTDomainTypes.CompanyHistory
+                    Domain = ACTFrameworker.DataDomain.Company
+                    sOwnerKey = "COMPANYID"
+                Case ACTDomainTypes.OpportunityAllHistory
+                    Domain = ACTFrameworker.DataDomain.Opportunity
+                    sOwnerKey = "OPPORTUNITYID"
+                Case Else
+                    Return False
+            End Select
+
+            ' The history key is the unique attribute, the owner key a locked one (GetAllAttributes).
+            Fields = GetACTDatabaseObject.Domains(m_ACTDomain).Fields
+            For Each Attribute As Attribute In m_SelectedAttributes
+                If Attribute.IsUnique Then
+                    KeyAttribute = GetIAttributeFromAttribute(Attribute, CurrentIZ)
+                ElseIf Attribute.Locked AndAlso Fields(New System.Guid(Attribute.ID)).Name = sOwnerKey Then
+                    OwnerAttribute = GetIAttributeFromAttribute(Attribute, CurrentIZ)
+                End If
+            Next
+            If CObj(KeyAttribute) Is Nothing OrElse CObj(OwnerAttribute) Is Nothing Then Return False
+
+            Records = CurrentIZ.Table.GetQualifiedRecords
+            Records.Start()
+            For iActual As Integer = 1 To Records.Count
+                Record = Records.MoveNext
+                Try
+                    HistoryGuid = New System.Guid(CStr(Record.Value(KeyAttribute)))
+                    If Not listHistories.Contains(HistoryGuid) Then
+                        listOwners.Add(New System.Guid(CStr(Record.Value(OwnerAttribute))))
+                        listHistories.Add(HistoryGuid)
+                    End If
+                Catch ex As Exception
+                    MsgBox(ResACTContainer.MessageErrorCollectingGUIDs & vbCrLf & ex.Message)
+                    Return False
+                End Try
+            Next
+            If listHistories.Count = 0 Then Return False
+
+            If MsgBox(String.Format(ResACTContainer.MessageShouldDeleteHistories, listHistories.Count) & vbCrLf & _
+            ResACTContainer.MessageCantUndoProcedure & vbCrLf & _
+            ResACTContainer.MessageMakeABackupFirst, MsgBoxStyle.YesNo Or MsgBoxStyle.Question) = MsgBoxResult.No Then
+                Return False
+            End If
+
+            Status = New FormACTFrameworkerStatus
+            Status.Show()
+            Status.Running = True
+
+            Framework = New ACTFrameworker(Status.txbProtocol, Status.plStatus)
+            Status.ACTFrameworker = Framework
+
+            Framework.Connect(Me.m_sServer, Me.m_sDatabase, g_Configuration.ACT.DefaultUserName, String.Empty, True)
+            If Framework.IsConnected Then
+                If Not Framework.IsAdministrator Then
+                    Framework.PrintProtocol(ResACTContainer.ProtocolOnlyACTAdminsCanDeleteHistories)
+                Else
+                    Framework.TestMode = (g_Registrierung.License.Type = License.ApplicationType.Demo)
+                    Framework.RemoveHistories(listHistories.ToArray, Domain, listOwners.ToArray)
+                    DeleteHistories = True
+                End If
+            End If
+
+            ' The protocol stays readable until the user closes the status window.
+            Status.Running = False
+            Status.Hide()
+            Framework.PrintStatus(String.Empty)
+            Status.ShowDialog()
+            Framework.Disconnect()
+        End Function
+
         Public Function GetAllAttributes() As AttributeList Implements IDataContainer.GetAllAttributes
             Dim MyACTDatabase As ACTDatabase
             Dim ActField As ACTField
@@ -143,7 +252,7 @@ Namespace Datacontainer.ACT7
                 ' Calculated and picture fields are never offered. A field named like the main
                 ' table key is kept only when it belongs to the main table, so key columns from
                 ' joined tables do not show up as duplicate attributes.
-                If ActField.Type <> Integration.ACTBase.dotnet.ACTFieldDataType.Calculated And ActField.Type <> Integration.ACTBase.dotnet.ACTFieldDataType.Picture And Not (ActField.Name = MyACTDatabase.Domains.Item(Me.m_ACTDomain).MainTableKey And ActField.Table <> MyACTDatabase.Domains.Item(Me.m_ACTDomain).MainTableName) Then
+                If ActField.Type <> ACTFieldDataType.Calculated And ActField.Type <> ACTFieldDataType.Picture And Not (ActField.Name = MyACTDatabase.Domains.Item(Me.m_ACTDomain).MainTableKey And ActField.Table <> MyACTDatabase.Domains.Item(Me.m_ACTDomain).MainTableName) Then
                     OneAttribute = New Attribute
                     With OneAttribute
                         .ID = ActField.ID.ToString
@@ -323,17 +432,17 @@ Namespace Datacontainer.ACT7
         Public Sub ShowInTreeView(ByRef Tree As System.Windows.Forms.TreeView) Implements Interfaces.IDataContainer.ShowInTreeView
             Select Case Me.m_ACTDomain
                 Case ACTDomainTypes.ContactHistory
-                    m_TreeViewIconLevel1 = ImageListIndex.ACT_Contact
-                    m_TreeViewIconLevel2 = ImageListIndex.ACT_ContactHistory
+                    m_TreeViewIconLevel1 = IconTreeView.ACT7_Contact
+                    m_TreeViewIconLevel2 = IconTreeView.ACT7_Contact_History
                 Case ACTDomainTypes.GroupHistory
-                    m_TreeViewIconLevel1 = ImageListIndex.ACT_ContactGroup
-                    m_TreeViewIconLevel2 = ImageListIndex.ACT_ContactGroupHistory
+                    m_TreeViewIconLevel1 = IconTreeView.ACT7_Group
+                    m_TreeViewIconLevel2 = IconTreeView.ACT7_Group_History
                 Case ACTDomainTypes.CompanyHistory
-                    m_TreeViewIconLevel1 = ImageListIndex.ACT_Company
-                    m_TreeViewIconLevel2 = ImageListIndex.ACT_CompanyHistory
+                    m_TreeViewIconLevel1 = IconTreeView.ACT7_Company
+                    m_TreeViewIconLevel2 = IconTreeView.ACT7_Company_History
                 Case ACTDomainTypes.OpportunityAllHistory
-                    m_TreeViewIconLevel1 = ImageListIndex.ACT_Opportunity
-                    m_TreeViewIconLevel2 = ImageListIndex.ACT_OpportunityHistory
+                    m_TreeViewIconLevel1 = IconTreeView.ACT7_OpportunityAll
+                    m_TreeViewIconLevel2 = IconTreeView.ACT7_OpportunityAll_History
             End Select
             Me.AddACTContainerInTreeView(Tree, Me.PUN)
         End Sub
@@ -363,7 +472,7 @@ Namespace Datacontainer.ACT7
         ''' <summary>
         ''' ToString returns the PUN, so the text matches the tree node key.
         ''' </summary>
-        Public Overrides Function ToString() As String Implements Interfaces.IDataContainer.ToString
+        Public Overrides Function ToString() As String
             Return Me.PUN
         End Function
 

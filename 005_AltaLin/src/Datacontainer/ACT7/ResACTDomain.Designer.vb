@@ -1,4 +1,4 @@
-Namespace Datacontainer.ACT7
+Namespace My.Resources
 
     '''<summary>
     '''  A strongly-typed resource class, for looking up localized strings, etc.

@@ -185,7 +185,7 @@ Public Class ContainerAdditional
     ''' <summary>
     ''' ToString returns PUN, so it shows the same label as the tree node.
     ''' </summary>
-    Public Overrides Function ToString() As String Implements IDataContainer.ToString
+    Public Overrides Function ToString() As String
         Return PUN
     End Function
 

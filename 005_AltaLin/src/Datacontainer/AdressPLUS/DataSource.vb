@@ -188,22 +188,22 @@ Namespace Datacontainer.AdressPLUS
     ''' </summary>
     Public Function GetInfoZoomFormatFromFieldType2(ByVal CurrentFieldType As System.Data.OleDb.OleDbType) As String
       Select Case CurrentFieldType
-        Case OleDb.OleDbType.BSTR, OleDb.OleDbType.Char, OleDb.OleDbType.Guid, OleDb.OleDbType.LongVarChar, OleDb.OleDbType.LongVarWChar, OleDb.OleDbType.VarChar, OleDb.OleDbType.VarWChar, OleDb.OleDbType.WChar
+        Case System.Data.OleDb.OleDbType.BSTR, System.Data.OleDb.OleDbType.Char, System.Data.OleDb.OleDbType.Guid, System.Data.OleDb.OleDbType.LongVarChar, System.Data.OleDb.OleDbType.LongVarWChar, System.Data.OleDb.OleDbType.VarChar, System.Data.OleDb.OleDbType.VarWChar, System.Data.OleDb.OleDbType.WChar
           Return String.Empty
 
-        Case OleDb.OleDbType.Date, OleDb.OleDbType.DBDate
+        Case System.Data.OleDb.OleDbType.Date, System.Data.OleDb.OleDbType.DBDate
           Return "tt.mm.jjjj"
 
-        Case OleDb.OleDbType.DBTimeStamp
+        Case System.Data.OleDb.OleDbType.DBTimeStamp
           Return "tt.mm.jjjj ss:mm:ss"
 
-        Case OleDb.OleDbType.Currency
+        Case System.Data.OleDb.OleDbType.Currency
           Return "#.###,00"
 
-        Case OleDb.OleDbType.BigInt, OleDb.OleDbType.Binary, OleDb.OleDbType.Integer, OleDb.OleDbType.LongVarBinary, OleDb.OleDbType.SmallInt, OleDb.OleDbType.TinyInt, OleDb.OleDbType.UnsignedBigInt, OleDb.OleDbType.UnsignedInt, OleDb.OleDbType.UnsignedSmallInt, OleDb.OleDbType.UnsignedTinyInt, OleDb.OleDbType.VarBinary
+        Case System.Data.OleDb.OleDbType.BigInt, System.Data.OleDb.OleDbType.Binary, System.Data.OleDb.OleDbType.Integer, System.Data.OleDb.OleDbType.LongVarBinary, System.Data.OleDb.OleDbType.SmallInt, System.Data.OleDb.OleDbType.TinyInt, System.Data.OleDb.OleDbType.UnsignedBigInt, System.Data.OleDb.OleDbType.UnsignedInt, System.Data.OleDb.OleDbType.UnsignedSmallInt, System.Data.OleDb.OleDbType.UnsignedTinyInt, System.Data.OleDb.OleDbType.VarBinary
           Return "####"
 
-        Case OleDb.OleDbType.Decimal, OleDb.OleDbType.Double, OleDb.OleDbType.Numeric, OleDb.OleDbType.Single, OleDb.OleDbType.VarNumeric
+        Case System.Data.OleDb.OleDbType.Decimal, System.Data.OleDb.OleDbType.Double, System.Data.OleDb.OleDbType.Numeric, System.Data.OleDb.OleDbType.Single, System.Data.OleDb.OleDbType.VarNumeric
           Return "#.###,00"
 
         Case Else

@@ -162,7 +162,7 @@ Public Class Field
         m_oReference = Nothing
     End Sub
 
-    Public Sub New(ByVal drFieldDef As OleDb.OleDbDataReader)
+    Public Sub New(ByVal drFieldDef As System.Data.OleDb.OleDbDataReader)
         ' Every cast below throws if its column holds DBNull, so the query must return non-null
         ' ID, TableName, TableDisplayName, Name, DisplayName and DataType columns.
         m_sID = CType(drFieldDef.GetValue(drFieldDef.GetOrdinal("ID")), String)
@@ -212,7 +212,7 @@ End Class
 Public Class FieldList
     Inherits CollectionBase
 
-    Public Sub New(ByVal drFieldDef As OleDb.OleDbDataReader)
+    Public Sub New(ByVal drFieldDef As System.Data.OleDb.OleDbDataReader)
         ' Passing Nothing yields an empty list and closes nothing.
         If drFieldDef Is Nothing Then Exit Sub
 

@@ -115,19 +115,19 @@ Namespace Datacontainer.OLEDB
                 m_SQLQuery = value
             End Set
         End Property
-        Public Property DefaultInfoZoomColorScheme() As AltaLin.Main.ColorSchemeTypes Implements AltaLin.Datacontainer.IDataContainer.DefaultInfoZoomColorScheme
+        Public Property DefaultInfoZoomColorScheme() As AltaLin.Datacontainer.ColorSchemeTypes Implements AltaLin.Datacontainer.IDataContainer.DefaultInfoZoomColorScheme
             Get
                 Return m_DefaultInfoZoomColorScheme
             End Get
-            Set(ByVal value As AltaLin.Main.ColorSchemeTypes)
+            Set(ByVal value As AltaLin.Datacontainer.ColorSchemeTypes)
                 m_DefaultInfoZoomColorScheme = value
             End Set
         End Property
-        Public Property DefaultInfoZoomTable() As AltaLin.Main.InfoZoomTables Implements AltaLin.Datacontainer.IDataContainer.DefaultInfoZoomTable
+        Public Property DefaultInfoZoomTable() As AltaLin.Datacontainer.InfoZoomTables Implements AltaLin.Datacontainer.IDataContainer.DefaultInfoZoomTable
             Get
                 Return m_DefaultInfoZoomTable
             End Get
-            Set(ByVal value As AltaLin.Main.InfoZoomTables)
+            Set(ByVal value As AltaLin.Datacontainer.InfoZoomTables)
                 m_DefaultInfoZoomTable = value
             End Set
         End Property
@@ -179,7 +179,7 @@ Namespace Datacontainer.OLEDB
             End Set
         End Property
 
-        Public Overrides Function ToString() As String Implements AltaLin.Datacontainer.IDataContainer.ToString
+        Public Overrides Function ToString() As String
             Return PUN
         End Function
 

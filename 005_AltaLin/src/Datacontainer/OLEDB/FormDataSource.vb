@@ -1,3 +1,5 @@
+Imports Interop.ActiveQueryBuilderXControls
+
 Namespace Datacontainer.OLEDB
 Public Class FormDataSource
     Inherits System.Windows.Forms.Form
@@ -138,27 +140,27 @@ Public Class FormDataSource
 
         'Wir stellen anhand des ConnectionStrings den richtigen SQL-Syntax ein
         If txbConnectionString.Text.ToLower.IndexOf("sqloledb") >= 0 Then
-            FormQueryBuilder.SetSQLSyntax(APSqlQueryBullder.SyntaxProvider.MSSQL)
+            FormQueryBuilder.SetSQLSyntax(TaqbxSyntax.xsMicrosoftSQLServer)
         End If
 
         If txbConnectionString.Text.ToLower.IndexOf("mysql") >= 0 Then
-            FormQueryBuilder.SetSQLSyntax(APSqlQueryBullder.SyntaxProvider.MySQL)
+            FormQueryBuilder.SetSQLSyntax(TaqbxSyntax.xsMySQL)
         End If
 
         If txbConnectionString.Text.ToLower.IndexOf("microsoft.jet.oledb.4.0") >= 0 Then
-            FormQueryBuilder.SetSQLSyntax(APSqlQueryBullder.SyntaxProvider.MSAccess2003)
+            FormQueryBuilder.SetSQLSyntax(TaqbxSyntax.xsMicrosoftAccessNew)
         End If
 
         If txbConnectionString.Text.ToLower.IndexOf("microsoft.jet.oledb.3.51") >= 0 Then
-            FormQueryBuilder.SetSQLSyntax(APSqlQueryBullder.SyntaxProvider.MSAccess2000)
+            FormQueryBuilder.SetSQLSyntax(TaqbxSyntax.xsMicrosoftAccess)
         End If
 
         If txbConnectionString.Text.ToLower.IndexOf("microsoft.ace.oledb.12.0") >= 0 Then
-            FormQueryBuilder.SetSQLSyntax(APSqlQueryBullder.SyntaxProvider.MSAccess2003)
+            FormQueryBuilder.SetSQLSyntax(TaqbxSyntax.xsMicrosoftAccessNew)
         End If
 
         If txbConnectionString.Text.ToLower.IndexOf("firebird") >= 0 Then
-            FormQueryBuilder.SetSQLSyntax(APSqlQueryBullder.SyntaxProvider.Firebird)
+            FormQueryBuilder.SetSQLSyntax(TaqbxSyntax.xsFirebird)
         End If
 
         ' The trailing space is part of the match.

@@ -281,12 +281,12 @@ Public Class FormQueryBuilder
                 oDataAdapter = New Odbc.OdbcDataAdapter
             ' SQLClient connections are also run through OLE DB, using the complete string.
             Case DotNETProvider.SQLClient, DotNETProvider.OLEDB
-                oConn = New OleDb.OleDbConnection(m_oConnectionString.CompleteString)
-                oCmd = New OleDb.OleDbCommand(SQLString, oConn)
+                oConn = New System.Data.OleDb.OleDbConnection(m_oConnectionString.CompleteString)
+                oCmd = New System.Data.OleDb.OleDbCommand(SQLString, oConn)
                 ' Die Funktion wird in dieser Form, Abfrage des µControl Configs nur verwendet
                 ' wenn der Connectionstring im Designer ausgefüllt wurde. In dieser Zeile können dann keine
                 ' Unterschiede im Connectungstimeout gemacht werden (abhängig von der Zeile)
-                oDataAdapter = New OleDb.OleDbDataAdapter
+                oDataAdapter = New System.Data.OleDb.OleDbDataAdapter
             Case DotNETProvider.Unkown
                 ' The message shows the crypted form of the connection string, not the complete
                 ' one.

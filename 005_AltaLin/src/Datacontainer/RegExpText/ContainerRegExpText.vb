@@ -204,7 +204,7 @@ Namespace Datacontainer.RegExpText
         ''' <summary>
         ''' Lists and the tree show the PUN.
         ''' </summary>
-        Public Overloads Overrides Function ToString() As String Implements IDataContainer.ToString
+        Public Overloads Overrides Function ToString() As String
             Return PUN
         End Function
 

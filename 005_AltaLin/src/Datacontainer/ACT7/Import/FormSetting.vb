@@ -219,7 +219,7 @@ Public Class FormSetting
             If Not IsDestinationPrimeAttributeInMapList() And CheckBoxCreateNewRecords.Checked Then
                 ' Warns only when the box is turned on while no destination prime attribute is
                 ' mapped. ValidateButtons also keeps OK disabled in that state.
-                MsgBox(String.Format(ResImport.BeSureTargetAttributeIsMappedWithSourceAttribute, m_Import.DestinationList.PrimeAttribute.a.Name))
+                MsgBox(String.Format(ResImport.BeSureTargetAttributeIsMappedWithSourceAttribute, m_Import.DestinationList.PrimeAttribute.Attribute.Name))
             End If
             ValidateButtons()
         End If
@@ -346,7 +346,7 @@ Public Class FormSetting
             End With
             ValidateButtons()
         Else
-            MsgBox(String.Format(ResImport.DestinationAttributeAlreadyInAttributeLink, Me.CurrentDestinationAttribute.a.Name), MsgBoxStyle.Information)
+            MsgBox(String.Format(ResImport.DestinationAttributeAlreadyInAttributeLink, Me.CurrentDestinationAttribute.Attribute.Name), MsgBoxStyle.Information)
         End If
 
     End Sub
@@ -405,14 +405,14 @@ Public Class FormSetting
                     Dest = CType(ListBoxDestination.Items(Int2), Attribute)
                     ' A destination without an attribute is matched by its ID instead of a name.
                     ' Every source item is assumed to have an attribute.
-                    If Dest.a Is Nothing Then
+                    If Dest.Attribute Is Nothing Then
                         ' Vergleich System-ID mit Source
-                        If String.Compare(Source.a.Name, Dest.ID, True) = 0 Then
+                        If String.Compare(Source.Attribute.Name, Dest.ID, True) = 0 Then
                             Cancel = CreateMapFromAttributes(Source, Dest)
                             If Cancel = True Then Exit For
                         End If
                     Else
-                        If String.Compare(Source.a.Name, Dest.a.Name, True) = 0 Then
+                        If String.Compare(Source.Attribute.Name, Dest.Attribute.Name, True) = 0 Then
                             Cancel = CreateMapFromAttributes(Source, Dest)
                             If Cancel = True Then Exit For
                         End If
@@ -562,7 +562,7 @@ Public Class FormSetting
     Private Function IsLinkDestinationAttributeAlsoInMapList() As Boolean
         Dim Int As Integer
         For Int = 0 To Me.ListBoxMap.Items.Count - 1
-            If String.Compare(CType(Me.ListBoxMap.Items(Int), Map).Destination.a.Name, Me.CurrentContainerLink.Destination.a.Name, True) = 0 Then Return True
+            If String.Compare(CType(Me.ListBoxMap.Items(Int), Map).Destination.Attribute.Name, Me.CurrentContainerLink.Destination.Attribute.Name, True) = 0 Then Return True
         Next Int
         Return False
     End Function
@@ -590,10 +590,10 @@ Public Class FormSetting
         ' destination lets the search go on to later sources with the same name.
         For Int1 = 0 To Me.ListBoxSource.Items.Count - 1
             Source = CType(Me.ListBoxSource.Items(Int1), Attribute)
-            If String.Compare(Source.a.Name, SourceName, True) = 0 Then
+            If String.Compare(Source.Attribute.Name, SourceName, True) = 0 Then
                 For Int2 = 0 To Me.ListBoxDestination.Items.Count - 1
                     Dest = CType(Me.ListBoxDestination.Items(Int2), Attribute)
-                    If Dest.a Is Nothing Then
+                    If Dest.Attribute Is Nothing Then
                         'no mainentity attribute -> check against dss
                         If String.Compare(Dest.ID, DestinationName, True) = 0 Then
                             If CreateMapFromAttributes(Source, Dest) Then
@@ -605,12 +605,12 @@ Public Class FormSetting
                             End If
                         End If
                     Else
-                        If String.Compare(Dest.a.Name, DestinationName, True) = 0 Then
+                        If String.Compare(Dest.Attribute.Name, DestinationName, True) = 0 Then
                             If CreateMapFromAttributes(Source, Dest) Then
                                 Cancel = True
                                 Exit For
                             Else
-                                MsgBox(String.Format(ResImport.DestinationAttributeAlreadyInAttributeLink, Dest.a.Name), MsgBoxStyle.Information)
+                                MsgBox(String.Format(ResImport.DestinationAttributeAlreadyInAttributeLink, Dest.Attribute.Name), MsgBoxStyle.Information)
                                 Exit For
                             End If
                         End If

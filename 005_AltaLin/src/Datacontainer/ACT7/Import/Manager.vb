@@ -4,6 +4,7 @@ Imports Act.Framework
 Imports Act.Framework.ACTLabelTranslation
 Imports System.Runtime.InteropServices
 Imports System.Drawing
+Imports AltaLin.My.Resources
 Namespace Datacontainer.ACT7.Import
 
     Public Class Manager

@@ -52,9 +52,9 @@ Public Class Map
         If m_Source.ID.Length = 0 Then Return (String.Empty)
         If m_Destination.ID.Length = 0 Then Return (String.Empty)
 
-        ' Only when both names are Nothing is the "A (B)" form used; otherwise the text matches
-        ' the ID form "A->B".
-        If m_Source.Name Is Nothing And m_Destination.Name Is Nothing Then
+        ' Only when neither side wraps a table attribute is the "A (B)" form used; otherwise the
+        ' text matches the ID form "A->B".
+        If m_Source.Attribute Is Nothing And m_Destination.Attribute Is Nothing Then
             Return (String.Format("{0} ({1})", m_Source.ID, m_Destination.ID))
         Else
             Return (String.Format("{0}->{1}", m_Source.ID, m_Destination.ID))

@@ -1,0 +1,164 @@
+// Stands in for the ACT! SDK (Act.Framework / Act.Shared / Act.UI): a plain stand-in with only the members the project calls.
+// The smaller namespaces: Act.Framework.Database, .Phones, .SupplementalFiles, .Users, and Act.Shared.Collections(.Collections),
+// Act.Shared.Diagnostics. Last, the namespaces that 005 and 004 import without naming a type from them: each holds one
+// empty type so that the import resolves.
+using System;
+using System.Collections.Generic;
+using System.Collections.ObjectModel;
+using System.ComponentModel;
+using System.IO;
+using System.Linq;
+using Act.Framework.Contacts;
+using Act.Framework.Database;
+using Act.Framework.MutableEntities;
+
+namespace Act.Framework.Database
+{
+    public enum FieldDataType
+    {
+        Undefined, Integer, Money, Numeric, Bit, DateTime, Time, ShortDate, ShortTime,
+        Character, WideCharacter, MemoShort, Memo, PhoneNumber, Note, Binary
+    }
+
+    public class DatabaseLockInformation : EventArgs { }
+
+    public class DatabaseManager
+    {
+#pragma warning disable CS0067 // 004 handles it; nothing here locks a database.
+        public event EventHandler<DatabaseLockInformation> BeforeDatabaseLock;
+#pragma warning restore CS0067
+    }
+}
+
+namespace Act.Framework.Phones
+{
+    public class Country
+    {
+        public string Name { get; internal set; }
+        internal int Code { get; set; }
+    }
+
+    public class Mask { public Country Country { get; internal set; } }
+
+    public class PhoneNumber
+    {
+        public string FormattedNumber { get; set; }
+        public string RawNumber { get; set; }
+        public int CountryCode { get; set; }
+        public Mask Mask { get; set; }
+        public override string ToString() => FormattedNumber;
+    }
+
+    /// <summary>A phone field read as a PhoneNumber; a number written as plain text is read back as that text.</summary>
+    public class PhoneNumberFieldDescriptor : MutableEntityFieldDescriptor
+    {
+        public override object GetValue(MutableEntity entity)
+        {
+            var value = base.GetValue(entity);
+            return value is string text ? new PhoneNumber { FormattedNumber = text, RawNumber = text } : value;
+        }
+    }
+
+    public class PhoneManager : FrameworkManager
+    {
+        internal PhoneManager(ActFramework framework) : base(framework) { }
+
+        public PhoneNumberFieldDescriptor GetPhoneNumberFieldDescriptor(string name)
+        {
+            var field = Data.Fields.Find(f => f.Name == name && f.ACTFieldType == FieldDataType.PhoneNumber);
+            return field == null ? null : new PhoneNumberFieldDescriptor
+            { TableName = field.TableName, Name = field.Name, DisplayName = field.DisplayName, ACTFieldType = field.ACTFieldType, IsReadOnly = field.IsReadOnly };
+        }
+
+        public Mask GetDefaultMask(string countryName, bool useAnyMaskOfCountry)
+            => Data.Masks.Find(m => string.Equals(m.Country.Name, countryName, StringComparison.OrdinalIgnoreCase));
+
+        /// <summary>The database's default mask is its first one.</summary>
+        public Mask GetDefaultMask(MutableEntity entity) => Data.Masks.FirstOrDefault();
+
+        public int GetCountryCodeFromCountry(string countryName) => GetDefaultMask(countryName, true)?.Country.Code ?? 0;
+    }
+}
+
+namespace Act.Framework.SupplementalFiles
+{
+    public enum AttachmentMate { History, Activity }
+
+    public class Attachment
+    {
+        internal AttachmentMate Mate;
+        internal string FilePath;
+        internal string DisplayName;
+    }
+
+    public class SupplementalFileManager : FrameworkManager
+    {
+        internal SupplementalFileManager(ActFramework framework) : base(framework) { }
+
+        public Attachment CreateAttachment(AttachmentMate mate, string filePath, string displayName, bool asShortcut)
+        {
+            if (!File.Exists(filePath)) throw new FileNotFoundException("Attachment file not found.", filePath);
+            return new Attachment { Mate = mate, FilePath = filePath, DisplayName = displayName };
+        }
+    }
+}
+
+namespace Act.Framework.Users
+{
+    public class Role { public Guid RoleID { get; } = Guid.NewGuid(); }
+
+    public class User
+    {
+        public Guid ID { get; internal set; } = Guid.NewGuid();
+        public string DisplayName { get; internal set; }
+        public Role Role { get; internal set; }
+        public Contact Contact { get; internal set; }
+    }
+
+    public class UserManager : FrameworkManager
+    {
+        internal UserManager(ActFramework framework) : base(framework) { }
+        public User GetUser(string name) => Data.Users.Find(u => string.Equals(u.DisplayName, name, StringComparison.OrdinalIgnoreCase));
+    }
+
+    public class RoleManager : FrameworkManager
+    {
+        internal RoleManager(ActFramework framework) : base(framework) { }
+        public Role Role_Administrator => Data.AdministratorRole;
+    }
+}
+
+namespace Act.Shared.Collections
+{
+    public class SortCriteria
+    {
+        public SortCriteria(object fieldDescriptor, ListSortDirection direction) { FieldDescriptor = fieldDescriptor; Direction = direction; }
+        internal object FieldDescriptor { get; }
+        internal ListSortDirection Direction { get; }
+    }
+}
+
+namespace Act.Shared.Collections.Collections
+{
+    /// <summary>The keys of the records tagged (selected) in a list.</summary>
+    public class TaggedItemCollection : Collection<Guid>
+    {
+        public void AddRangeUnique(IEnumerable<Guid> keys) { foreach (var key in keys) if (!Contains(key)) Add(key); }
+    }
+}
+
+namespace Act.Shared.Diagnostics
+{
+    public enum TraceCategory { FrameworkTransaction }
+
+    public static class Trace
+    {
+        public static void WriteLine(string message, TraceCategory category, System.Diagnostics.TraceLevel level)
+            => System.Diagnostics.Trace.WriteLine(message, category + " " + level);
+    }
+}
+
+namespace Act.Framework.ContactManagement { public static class NamespaceMarker { } }
+namespace Act.Framework.Documents { public static class NamespaceMarker { } }
+namespace Act.Shared.enumeration { public static class NamespaceMarker { } }
+namespace Act.Shared.Collections.Basics { public static class NamespaceMarker { } }

@@ -1,0 +1,52 @@
+''' <summary>
+''' FormMain as Sub Main makes it once the licence check has passed: the tests begin behind the
+''' check with a License.Manager that is demo until validated.
+''' </summary>
+Friend Class MainWindow
+    Implements IDisposable
+
+    Public ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), "altalin-" & Guid.NewGuid.ToString("N"))
+    Public ReadOnly Form As FormMain
+
+    Public Sub New(ParamArray Args As String())
+        Directory.CreateDirectory(Folder)
+        g_CommandLineOption = New CommandArgsManager(Args)
+        g_Configuration = AltaLinConfiguration.Load(Path.Combine(Folder, "config.xml"))
+        g_Registrierung = New License.Manager
+        Form = New FormMain
+        g_Status = Form.plStatus
+        g_SQLStatus = Form.plSQLStatus
+        g_SQLStatus.Text = "0"
+        g_Job = New JobManager(Form.cmdCancel)
+        Form.Show()
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>
+    ''' Runs Answer on the next form of type T that opens (a modal dialog), then closes it with
+    ''' the result Answer sets, or Cancel.
+    ''' </summary>
+    Public Shared Sub WhenOpens(Of T As Form)(ByVal Answer As Action(Of T))
+        Dim OnIdle As EventHandler = Nothing
+        OnIdle = Sub(sender, e)
+                     For Each Open As Form In Application.OpenForms
+                         If TypeOf Open Is T AndAlso Open.Visible Then
+                             RemoveHandler Application.Idle, OnIdle
+                             Answer(DirectCast(Open, T))
+                             If Open.Visible Then
+                                 If Open.DialogResult = DialogResult.None Then Open.DialogResult = DialogResult.Cancel
+                                 Open.Close()
+                             End If
+                             Return
+                         End If
+                     Next
+                 End Sub
+        AddHandler Application.Idle, OnIdle
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Form.Dispose()
+        Application.DoEvents()
+        Directory.Delete(Folder, True)
+    End Sub
+End Class
