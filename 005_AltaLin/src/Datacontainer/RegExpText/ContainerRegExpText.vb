@@ -142,8 +142,7 @@ Namespace Datacontainer.RegExpText
 
             'Wird für die Baumanzeige der Masterdata benötigt.
 
-            m_TreeViewIconLevel1 = 34
-            ' Level 0 keeps icon 38 and level 1 uses 34.
+            m_TreeViewIconLevel1 = 39
             MyBase.AddContainerInTreeView(Tree, PUN)
 
         End Sub
@@ -162,12 +161,11 @@ Namespace Datacontainer.RegExpText
         End Property
 
         ''' <summary>
-        ''' Only the part after the last directory separator in the data name is returned.
-        ''' Assignments are ignored.
+        ''' The name of the text file, without its folder. Assignments are ignored.
         ''' </summary>
         Public Property SourceName() As String Implements IDataContainer.SourceName
             Get
-                Return Path.GetFileName(m_sDataName)
+                Return Path.GetFileName(m_sFileName)
             End Get
             Set(ByVal Value As String)
 

@@ -1,0 +1,162 @@
+Imports System.Reflection
+Imports AltaLin.Datacontainer
+
+''' <summary>
+''' Projects and RegExpText containers through FormMain's menus, toolbars, tree and dialogs, on a
+''' small text file that each test writes (the example of the RegExpText notes).
+''' </summary>
+Public Class ProjectTests
+
+    Private Const Pattern As String = "^(?<Name>[^;]*);(?<Vorname>[^;]*);(?<Alter>\d+)$"
+    Private Shared ReadOnly Lines As String() = {"Meier;Hans;42", "Mueller;Eva;37", "", "bad line", "Schulz;;5"}
+
+    ''' <summary>Answers each message box that opens with the next answer (OK when none is left) and keeps its text.</summary>
+    Private Class Messages
+        Implements IDisposable
+        Public ReadOnly Shown As New List(Of String)
+        Private ReadOnly Answers As Queue(Of DialogResult)
+        Private ReadOnly OnIdle As EventHandler = AddressOf Answer
+
+        Public Sub New(ParamArray Answers As DialogResult())
+            Me.Answers = New Queue(Of DialogResult)(Answers)
+            AddHandler Application.Idle, OnIdle
+        End Sub
+
+        Private Sub Answer(sender As Object, e As EventArgs)
+            For Each Open As Form In Application.OpenForms
+                If Open.GetType.Name = "MessageBoxForm" AndAlso Open.Visible AndAlso Open.DialogResult = DialogResult.None Then
+                    Shown.Add(CStr(Open.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Open)))
+                    Open.DialogResult = If(Answers.Count > 0, Answers.Dequeue, DialogResult.OK)
+                    Return
+                End If
+            Next
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            RemoveHandler Application.Idle, OnIdle
+        End Sub
+    End Class
+
+    ''' <summary>Types FileName into the next file dialog that opens and clicks its Open/Save button.</summary>
+    Private Shared Sub ChooseFile(FileName As String)
+        Dim OnIdle As EventHandler = Nothing
+        OnIdle = Sub(sender, e)
+                     For Each Open As Form In Application.OpenForms
+                         If Open.GetType.Name = "DialogForm" AndAlso Open.Visible Then
+                             RemoveHandler Application.Idle, OnIdle
+                             Dim All = Controls(Open)
+                             All.OfType(Of ComboBox).First(Function(c) c.GetType Is GetType(ComboBox)).Text = FileName
+                             All.OfType(Of Button).First(Function(b) b.Text = "Open" OrElse b.Text = "Save").PerformClick()
+                             Return
+                         End If
+                     Next
+                 End Sub
+        AddHandler Application.Idle, OnIdle
+    End Sub
+
+    Private Shared Function Controls(Parent As Control) As IEnumerable(Of Control)
+        Return Parent.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(Controls(c)))
+    End Function
+
+    ''' <summary>Clicks a toolbar button: Mono's PerformClick raises only the button's Click, so the strip's
+    ''' ItemClicked, which FormMain handles, is raised as a mouse click does.</summary>
+    Private Shared Sub Click(Strip As ToolStrip, Name As String)
+        Assert.True(Strip.Items(Name).Enabled, Name)
+        GetType(ToolStrip).GetMethod("OnItemClicked", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Strip, {New ToolStripItemClickedEventArgs(Strip.Items(Name))})
+    End Sub
+
+    ''' <summary>Columns and rows of a table as text: "Name,Vorname,Alter" and "Meier;Hans;42".</summary>
+    Private Shared Function Table(IZ As AxAxTable.AxCtrl) As String()
+        Dim Attributes As New List(Of AxTable.IAttributeBase)
+        For i As Integer = 0 To IZ.Table.GetAllAttributes.Count - 1
+            Attributes.Add(IZ.Table.GetAttributeAtIndex(i))
+        Next
+        Dim Rows As New List(Of String) From {String.Join(",", Attributes.Select(Function(a) a.Name))}
+        Dim Records = IZ.Table.GetAllRecords
+        Records.Start()
+        For i As Integer = 1 To Records.Count
+            Dim Record = Records.MoveNext
+            Rows.Add(String.Join(";", Attributes.Select(Function(a) CStr(Record.Value(a)))))
+        Next
+        Return Rows.ToArray
+    End Function
+
+    ''' <summary>A new project through the File menu and FormNewProject.</summary>
+    Private Shared Sub NewProject(Main As MainWindow, Name As String)
+        MainWindow.WhenOpens(Of FormNewProject)(Sub(f)
+                                                    f.txbProjectName.Text = Name
+                                                    f.txbProjectFolder.Text = Main.Folder
+                                                    f.cmdCreate.PerformClick()
+                                                End Sub)
+        Main.Form.MenuItemNewProject.PerformClick()
+    End Sub
+
+    ''' <summary>A RegExpText container on a file of Lines through the main toolbar, FormAddDataContainer and its data-source form.</summary>
+    Private Shared Function AddText(Main As MainWindow, Name As String, Optional RegExp As String = Pattern) As String
+        Dim sFile As String = Path.Combine(Main.Folder, Name & ".txt")
+        File.WriteAllLines(sFile, Lines)
+        MainWindow.WhenOpens(Of FormAddDataContainer)(Sub(f)
+                                                          f.lvMainDataTypes.Items.Cast(Of ListViewItem).Single(Function(i) i.ImageIndex = MainType.RegExpText).Selected = True
+                                                          f.cmdAdd.PerformClick()
+                                                      End Sub)
+        MainWindow.WhenOpens(Of RegExpText.FormDataSource)(Sub(f)
+                                                               f.txbDataName.Text = Name
+                                                               f.txbFileName.Text = sFile
+                                                               f.txbRegExp.Text = RegExp
+                                                               f.cmdOK.PerformClick()
+                                                           End Sub)
+        Click(Main.Form.ToolStripMain, AltaLinCommandName.AddDataContainer)
+        Return String.Format(RegExpText.ResRegExpText.NodeTextMaskRegExpText, Name)
+    End Function
+
+    Private Shared Function Node(Main As MainWindow, PUN As String) As TreeNode
+        Dim Found = Main.Form.tvProject.Nodes(0).Nodes.Cast(Of TreeNode).Single(Function(n) n.Text = PUN)
+        Main.Form.tvProject.SelectedNode = Found
+        Return Found
+    End Function
+
+    <Fact>
+    Public Sub NewProjectShowsItInTheTree()
+        Using Main As New MainWindow
+            NewProject(Main, "Demo")
+            With Main.Form.tvProject.Nodes(0)
+                Assert.Equal("Demo", .Text)
+                Assert.Equal(ResAltaLin.ProjectAddData, .Nodes(0).Text)
+            End With
+            Assert.True(File.Exists(Path.Combine(Main.Folder, "Demo." & ResAltaLin.FileExtensionProject)))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TextContainerShowsAtTopAndBottom()
+        Using Main As New MainWindow, Box As New Messages(DialogResult.Yes)
+            NewProject(Main, "Demo")
+            Dim PUN As String = AddText(Main, "Kunden")
+            Dim Expected As String() = {"Name,Vorname,Alter", "Meier;Hans;42", "Mueller;Eva;37", "Schulz;;5"}
+            With Main.Form
+                Assert.Equal(IconTreeView.RegExpText, CType(Node(Main, PUN).ImageIndex, IconTreeView))
+                ' The properties name the file as the source.
+                Assert.Equal(String.Format("Kunden.txt ({0})", Path.Combine(Main.Folder, "Kunden.txt")), .lvProperties.Items(0).SubItems(1).Text)
+                ' New data are read from the file.
+                .MenuItemShowDataAtTop.PerformClick()
+                Assert.Equal(PUN, .TitleIZTop.Text)
+                Assert.Equal(Expected, Table(.IZTop))
+
+                Node(Main, PUN)
+                Assert.True(.CMenuItemShowDatacontainerAtBottom.Enabled)
+                .CMenuItemShowDatacontainerAtBottom.PerformClick()
+                Assert.Equal(PUN, .TitleIZBottom.Text)
+                Assert.Equal(String.Empty, .TitleIZTop.Text)
+                Assert.Equal(Expected, Table(.IZBottom))
+
+                ' A double-click shows it in the table it was shown in last, there after asking to read it again.
+                Node(Main, PUN)
+                GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(.tvProject, {EventArgs.Empty})
+                Assert.Equal({String.Format(ResAltaLin.MessageShouldReloadData, PUN)}, Box.Shown)
+                Assert.Equal(PUN, .TitleIZBottom.Text)
+                Assert.Equal(Expected, Table(.IZBottom))
+            End With
+        End Using
+    End Sub
+
+End Class
