@@ -10,6 +10,11 @@ Public Class ProjectTests
     Private Const Pattern As String = "^(?<Name>[^;]*);(?<Vorname>[^;]*);(?<Alter>\d+)$"
     Private Shared ReadOnly Lines As String() = {"Meier;Hans;42", "Mueller;Eva;37", "", "bad line", "Schulz;;5"}
 
+    ''' <summary>Each test begins without a project, as the program does.</summary>
+    Public Sub New()
+        g_CurrentProject = Nothing
+    End Sub
+
     ''' <summary>Answers each message box that opens with the next answer (OK when none is left) and keeps its text.</summary>
     Private Class Messages
         Implements IDisposable
@@ -129,7 +134,7 @@ Public Class ProjectTests
 
     <Fact>
     Public Sub TextContainerShowsAtTopAndBottom()
-        Using Main As New MainWindow, Box As New Messages(DialogResult.Yes)
+        Using Box As New Messages(DialogResult.Yes), Main As New MainWindow
             NewProject(Main, "Demo")
             Dim PUN As String = AddText(Main, "Kunden")
             Dim Expected As String() = {"Name,Vorname,Alter", "Meier;Hans;42", "Mueller;Eva;37", "Schulz;;5"}
@@ -155,6 +160,36 @@ Public Class ProjectTests
                 Assert.Equal({String.Format(ResAltaLin.MessageShouldReloadData, PUN)}, Box.Shown)
                 Assert.Equal(PUN, .TitleIZBottom.Text)
                 Assert.Equal(Expected, Table(.IZBottom))
+            End With
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AttributesAreSelectedAndDataReloaded()
+        Using Box As New Messages, Main As New MainWindow
+            NewProject(Main, "Demo")
+            Dim PUN As String = AddText(Main, "Kunden")
+            Node(Main, PUN)
+            With Main.Form
+                .MenuItemShowDataAtTop.PerformClick()
+
+                MainWindow.WhenOpens(Of FormAttributes)(Sub(f)
+                                                            f.lvAttributes.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = "Vorname").Checked = False
+                                                            f.cmdOK.PerformClick()
+                                                        End Sub)
+                Click(.ToolStripIZTop, AltaLinCommandName.SelectAttributes)
+                Assert.Equal({"Name,Alter", "Meier;42", "Mueller;37", "Schulz;5"}, Table(.IZTop))
+
+                ' The file gains a line, and a lookup table (it comes with the container's meta file) names the ages.
+                File.AppendAllLines(Path.Combine(Main.Folder, "Kunden.txt"), {"Otto;Max;37"})
+                With g_CurrentProject.DataContainer(PUN).SelectedAttributes.Item("Alter", True).ValueLookupTable
+                    .Add(42, "old")
+                    .Add(37, "middle")
+                    .Add(5, "young")
+                End With
+                Click(.ToolStripIZTop, AltaLinCommandName.ReloadDataContainer)
+                Assert.Equal({"Name,Alter", "Meier;old", "Mueller;middle", "Schulz;young", "Otto;middle"}, Table(.IZTop))
+                Assert.Empty(Box.Shown)
             End With
         End Using
     End Sub

@@ -151,7 +151,7 @@ Line1:
                                     Dim FieldName As String = CStr(Source.Groups.Item(Attribute.Name).Value)
                                     'If the lookuplist contains the value, replaced by another in the destnation database, it can be found therefore the translated string will be added here.
                                     Try
-                                        IZRecord.Value(IZAttribute) = Attribute.ValueLookupTable.Item(FieldName)
+                                        IZRecord.Value(IZAttribute) = Attribute.ValueLookupTable.Item(FieldName).Value
                                     Catch ex As Exception
                                         MsgBox(String.Format(ResRegExpText.MessageErrorWhileVerifingAttribute, Attribute.Name) & vbNewLine & ex.Message, MsgBoxStyle.OkOnly)
 

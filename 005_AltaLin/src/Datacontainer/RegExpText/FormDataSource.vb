@@ -72,6 +72,8 @@ Partial Public Class FormDataSource
                 Else
                     Me.ErrorProvider.SetError(txbFileName, String.Empty)
                 End If
+                ' The check only opens the file, so it is closed again at once.
+                m_DataSource.Disconnect()
             End If
             plStatus.Text = String.Empty
             Me.Cursor = Cursors.Default
