@@ -257,13 +257,13 @@ Public Class AltaLinProject
 
         For i As Integer = 0 To m_MetaFiles.Count - 1
             sMetaFile = Folder & Path.DirectorySeparatorChar & m_MetaFiles(i).Name
-            sMetaFileDest = NewFolder & Path.DirectorySeparatorChar & NewProjectName & ModMain.g_Separator & m_MetaFiles(i).NameWithoutProjectName
+            sMetaFileDest = NewFolder & Path.DirectorySeparatorChar & NewProjectName & "." & m_MetaFiles(i).NameWithoutProjectName
             If CopyFiles(sMetaFile, sMetaFileDest) = False Then
                 Exit Sub
             End If
 
             sFoxFile = Folder & Path.DirectorySeparatorChar & m_MetaFiles(i).NameOfFoxFile
-            sFoxFileDest = NewFolder & Path.DirectorySeparatorChar & NewProjectName & ModMain.g_Separator & m_MetaFiles(i).NameOfFoxFileWithoutProjectName
+            sFoxFileDest = NewFolder & Path.DirectorySeparatorChar & NewProjectName & "." & m_MetaFiles(i).NameOfFoxFileWithoutProjectName
             ' A meta file is always copied, but its table file is copied only if it exists.
             If System.IO.File.Exists(sFoxFile) = True Then
                 If CopyFiles(sFoxFile, sFoxFileDest) = False Then
@@ -307,6 +307,9 @@ Public Class AltaLinProject
     ''' The root node always gets an "add data" child first. Each container then adds its own nodes.
     ''' </summary>
     Public Sub ShowInTreeView(ByRef Tree As TreeView)
+        ' The selection goes first: Mono keeps a selected node whose parent is cleared away, and
+        ' that node then has no tree and no FullPath.
+        Tree.SelectedNode = Nothing
         Tree.Nodes.Clear()
         Dim dc As Datacontainer.IDataContainer
         Dim nd As TreeNode = Tree.Nodes.Add(m_sName)

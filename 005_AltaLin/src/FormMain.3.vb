@@ -75,8 +75,6 @@ Partial Public Class FormMain
     Private Sub CommandProjectOpen()
         ' *** Open a project
 
-        CheckSaveFirst()
-
         Dim sFileName As String
         With OpenFileDialog
             .Title = MenuItemOpenProject.Text
@@ -105,7 +103,7 @@ Partial Public Class FormMain
         Application.DoEvents()
         Application.DoEvents()
 
-        ' This overload checks again for unsaved changes, sets status and cursor again, and resets
+        ' This overload checks for unsaved changes, sets status and cursor again, and resets
         ' them itself on every exit path.
         CommandProjectOpen(sFileName)
 

@@ -1,6 +1,6 @@
 ''' <summary>
-''' One metadata file. Name may carry a project prefix before the first g_Separator, which the
-''' WithoutProjectName properties remove.
+''' One metadata file. Name carries the project name before the first dot (as
+''' AltaLinProject.GetMetaFileNameFromPUN joins them), which the WithoutProjectName properties remove.
 ''' </summary>
 <Serializable()> _
 Public Class MetaFile
@@ -21,11 +21,10 @@ Public Class MetaFile
     Public ReadOnly Property NameWithoutProjectName() As String
         Get
             If m_sName = String.Empty Then Return String.Empty
-            If m_sName.IndexOf(g_Separator) < 0 And m_sName.IndexOf(g_Separator) < m_sName.Length - 1 Then Return m_sName
+            If m_sName.IndexOf("."c) < 0 And m_sName.IndexOf("."c) < m_sName.Length - 1 Then Return m_sName
 
-            ' Keeps everything after the first separator: with "#" as separator, "P#t" gives
-            ' "t".
-            Return m_sName.Substring(m_sName.IndexOf(g_Separator) + 1)
+            ' Keeps everything after the first dot: "P.t.pme" gives "t.pme".
+            Return m_sName.Substring(m_sName.IndexOf("."c) + 1)
         End Get
     End Property
 
@@ -43,9 +42,9 @@ Public Class MetaFile
         Get
             Dim sName As String = NameOfFoxFile
             If sName = String.Empty Then Return String.Empty
-            If sName.IndexOf(g_Separator) < 0 And sName.IndexOf(g_Separator) < sName.Length - 1 Then Return sName
+            If sName.IndexOf("."c) < 0 And sName.IndexOf("."c) < sName.Length - 1 Then Return sName
 
-            Return sName.Substring(sName.IndexOf(g_Separator) + 1)
+            Return sName.Substring(sName.IndexOf("."c) + 1)
         End Get
     End Property
 
@@ -69,11 +68,11 @@ Public Class MetaFile
     End Sub
 
     ''' <summary>
-    ''' Replaces an existing prefix instead of stacking a second one. A name without a separator
+    ''' Replaces an existing prefix instead of stacking a second one. A name without a dot
     ''' gains one.
     ''' </summary>
     Public Sub SetProjectName(ByVal ProjectName As String)
-        m_sName = ProjectName & g_Separator & NameWithoutProjectName
+        m_sName = ProjectName & "." & NameWithoutProjectName
     End Sub
 
     Public Overrides Function ToString() As String

@@ -126,11 +126,7 @@ Public Module ModMain
         g_Job = New JobManager(frm.cmdCancel)
 
         frm.Show()
-        If g_CommandLineOption.CommandOpenProjectExist Then
-            frmSplash.lbStatus.Text = String.Format(ResAltaLin.StatusLoadingProject, IO.Path.GetFileName(g_CommandLineOption.CommanOpenProjectFile))
-            Application.DoEvents()
-            frm.CommandProjectOpen(g_CommandLineOption.CommanOpenProjectFile)
-        End If
+        OpenCommandLineProject(frm, frmSplash.lbStatus)
         frmSplash.Close()
 
         Application.Run(frm)
@@ -140,6 +136,17 @@ Public Module ModMain
         Catch ex As Exception
             MsgBox(ex.Message & vbNewLine & ex.InnerException.Message, MsgBoxStyle.Exclamation)
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' Opens the project that the command line names with -o, once the main form shows.
+    ''' </summary>
+    Friend Sub OpenCommandLineProject(ByVal frm As FormMain, ByVal lbStatus As Label)
+        If g_CommandLineOption.CommandOpenProjectExist Then
+            lbStatus.Text = String.Format(ResAltaLin.StatusLoadingProject, IO.Path.GetFileName(g_CommandLineOption.CommanOpenProjectFile))
+            Application.DoEvents()
+            frm.CommandProjectOpen(g_CommandLineOption.CommanOpenProjectFile)
+        End If
     End Sub
 
     Public Sub CopyTextToClipboard(ByVal sText As String)

@@ -50,7 +50,7 @@ Public Class ProjectTests
                          If Open.GetType.Name = "DialogForm" AndAlso Open.Visible Then
                              RemoveHandler Application.Idle, OnIdle
                              Dim All = Controls(Open)
-                             All.OfType(Of ComboBox).First(Function(c) c.GetType Is GetType(ComboBox)).Text = FileName
+                             All.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = FileName
                              All.OfType(Of Button).First(Function(b) b.Text = "Open" OrElse b.Text = "Save").PerformClick()
                              Return
                          End If
@@ -191,6 +191,94 @@ Public Class ProjectTests
                 Assert.Equal({"Name,Alter", "Meier;old", "Mueller;middle", "Schulz;young", "Otto;middle"}, Table(.IZTop))
                 Assert.Empty(Box.Shown)
             End With
+        End Using
+    End Sub
+
+    ''' <summary>Kunden at the top, Alter at the bottom, a link between their names and a colour scheme for Kunden; then saved.</summary>
+    Private Shared Sub TwoTables(Main As MainWindow, Name As String)
+        NewProject(Main, Name)
+        Dim Kunden As String = AddText(Main, "Kunden")
+        Dim Alter As String = AddText(Main, "Alter", "^(?<Name>[^;]*);[^;]*;(?<Alter>\d+)$")
+        With Main.Form
+            Node(Main, Kunden)
+            .MenuItemShowDataAtTop.PerformClick()
+            Node(Main, Alter)
+            .CMenuItemShowDatacontainerAtBottom.PerformClick()
+
+            MainWindow.WhenOpens(Of FormAddContainerLink)(Sub(f)
+                                                              f.cbxTopAttribute.SelectedItem = "Name"
+                                                              f.txbDescription.Text = "Same name"
+                                                              f.cmdAdd.PerformClick()
+                                                          End Sub)
+            Click(.ToolStripMain, AltaLinCommandName.AddAttributeLink)
+
+            Node(Main, Kunden)
+            MainWindow.WhenOpens(Of FormSelectColorScheme)(Sub(f)
+                                                               f.lvColorSchemes.Items.Cast(Of ListViewItem).Single(Function(i) CType(i.Tag, ColorSchemeTypes) = ColorSchemeTypes.Rose).Checked = True
+                                                               f.cmdOK.PerformClick()
+                                                           End Sub)
+            .MenuItemSelectColorScheme.PerformClick()
+            Assert.Equal(g_Configuration.ColorSchemes(ColorSchemeTypes.Rose).Dark.SystemColor, .TitleIZTop.BackColor)
+
+            Click(.ToolStripMain, AltaLinCommandName.SaveProject)
+            Assert.False(g_CurrentProject.IsChanged)
+        End With
+    End Sub
+
+    ''' <summary>What TwoTables made, as it comes back: containers, link, colour scheme and the saved table.</summary>
+    Private Shared Sub AssertTwoTables(Main As MainWindow, Name As String)
+        Dim Kunden As String = String.Format(RegExpText.ResRegExpText.NodeTextMaskRegExpText, "Kunden")
+        Assert.Equal(Name, g_CurrentProject.Name)
+        Assert.Equal({ResAltaLin.ProjectAddData, Kunden, String.Format(RegExpText.ResRegExpText.NodeTextMaskRegExpText, "Alter")},
+                     Main.Form.tvProject.Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
+        Assert.Equal("Same name", g_CurrentProject.LinkList(0).Description)
+        Assert.Equal(ColorSchemeTypes.Rose, g_CurrentProject.DataContainer(Kunden).DefaultInfoZoomColorScheme)
+        ' The table comes from its saved file: the text file is gone.
+        Node(Main, Kunden)
+        Main.Form.MenuItemShowDataAtTop.PerformClick()
+        Assert.Equal({"Name,Vorname,Alter", "Meier;Hans;42", "Mueller;Eva;37", "Schulz;;5"}, Table(Main.Form.IZTop))
+        Assert.Equal(g_Configuration.ColorSchemes(ColorSchemeTypes.Rose).Dark.SystemColor, Main.Form.TitleIZTop.BackColor)
+    End Sub
+
+    <Fact>
+    Public Sub SavedProjectOpensFromTheMenuAndTheCommandLine()
+        Using Box As New Messages, Main As New MainWindow
+            TwoTables(Main, "Demo")
+            Dim sProject As String = Path.Combine(Main.Folder, "Demo." & ResAltaLin.FileExtensionProject)
+            File.Delete(Path.Combine(Main.Folder, "Kunden.txt"))
+            ' A later start opens it from the File menu.
+            g_CurrentProject = Nothing
+            Using Again As New MainWindow
+                ChooseFile(sProject)
+                Again.Form.MenuItemOpenProject.PerformClick()
+                AssertTwoTables(Again, "Demo")
+            End Using
+            ' And with -o from the command line, as Sub Main opens it.
+            g_CurrentProject = Nothing
+            Using Again As New MainWindow("-o", sProject)
+                OpenCommandLineProject(Again.Form, New Label)
+                AssertTwoTables(Again, "Demo")
+            End Using
+            Assert.Empty(Box.Shown)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ProjectCopyOpensUnderItsNewName()
+        Using Box As New Messages, Main As New MainWindow
+            TwoTables(Main, "Demo")
+            Dim sCopy As String = Path.Combine(Main.Folder, "Copy")
+            Directory.CreateDirectory(sCopy)
+            ChooseFile(Path.Combine(sCopy, "Kopie." & ResAltaLin.FileExtensionProject))
+            Main.Form.MenuItemSaveProjectCopyAs.PerformClick()
+            Assert.Equal({String.Format(ResAltaLin.MessageCopyOfProjectCreated, "Kopie", sCopy)}, Box.Shown)
+            Assert.Equal("Demo", g_CurrentProject.Name)
+            File.Delete(Path.Combine(Main.Folder, "Kunden.txt"))
+
+            g_CurrentProject = Nothing
+            ChooseFile(Path.Combine(sCopy, "Kopie." & ResAltaLin.FileExtensionProject))
+            Main.Form.MenuItemOpenProject.PerformClick()
+            AssertTwoTables(Main, "Kopie")
         End Using
     End Sub
 
