@@ -282,4 +282,54 @@ Public Class ProjectTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ContainersMoveUpAndDownAndAreRemoved()
+        Using Box As New Messages(DialogResult.OK, DialogResult.Yes), Main As New MainWindow
+            NewProject(Main, "Demo")
+            Dim Kunden As String = AddText(Main, "Kunden")
+            Dim Alter As String = AddText(Main, "Alter")
+            Dim Order = Function() Main.Form.tvProject.Nodes(0).Nodes.Cast(Of TreeNode).Skip(1).Select(Function(n) n.Text).ToArray
+            With Main.Form
+                Node(Main, Alter)
+                Assert.False(.CMenuItemMoveDataContainerDown.Enabled)
+                .CMenuItemMoveDataContainerUp.PerformClick()
+                Assert.Equal({Alter, Kunden}, Order())
+                Node(Main, Alter)
+                .CMenuItemMoveDataContainerDown.PerformClick()
+                Assert.Equal({Kunden, Alter}, Order())
+
+                ' A text file's source cannot be edited: the message says so.
+                Node(Main, Alter)
+                .MenuItemEditDataSource.PerformClick()
+                Assert.StartsWith(String.Format(ResAltaLin.MessageCantEditDataSourceFromThisDataMainType, MainType.RegExpText), Box.Shown(0))
+
+                Node(Main, Kunden)
+                .MenuItemRemoveDataContainer.PerformClick()
+                Assert.Equal(String.Format(ResAltaLin.MessageShouldRemoveData, Kunden), Box.Shown(1))
+                Assert.Equal({Alter}, Order())
+                Assert.False(File.Exists(g_CurrentProject.GetMetaFileFullPathFromPUN(Kunden)))
+                Assert.True(File.Exists(g_CurrentProject.GetMetaFileFullPathFromPUN(Alter)))
+            End With
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ExitAsksToSaveAChangedProject()
+        Using Box As New Messages(DialogResult.Yes), Main As New MainWindow
+            NewProject(Main, "Demo")
+            Dim Kunden As String = AddText(Main, "Kunden")
+            Main.Form.MenuItemExitProgramm.PerformClick()
+            Assert.Equal({String.Format(ResAltaLin.MessageShouldSaveProjectChangesFirst, "Demo")}, Box.Shown)
+            Assert.True(File.Exists(g_CurrentProject.GetMetaFileFullPathFromPUN(Kunden)))
+            Assert.True(Main.Form.IsDisposed)
+        End Using
+        ' Unchanged, it closes without asking.
+        Using Box As New Messages, Main As New MainWindow
+            NewProject(Main, "Demo")
+            Main.Form.MenuItemExitProgramm.PerformClick()
+            Assert.Empty(Box.Shown)
+            Assert.True(Main.Form.IsDisposed)
+        End Using
+    End Sub
+
 End Class
