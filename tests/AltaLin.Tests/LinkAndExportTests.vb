@@ -1,0 +1,176 @@
+Imports System.Reflection
+
+Public Class LinkAndExportTests
+
+    ''' <summary>Answers every message box with OK (or the given answer) and keeps its text.</summary>
+    Private Class Messages
+        Implements IDisposable
+        Public ReadOnly Texts As New List(Of String)
+        Private ReadOnly OnIdle As EventHandler
+
+        Public Sub New(Optional ByVal Answer As DialogResult = DialogResult.OK)
+            OnIdle = Sub(sender, e)
+                         For Each Open As Form In Application.OpenForms.Cast(Of Form).ToArray
+                             If Open.GetType.Name = "MessageBoxForm" AndAlso Open.Visible Then
+                                 Texts.Add(CStr(Open.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Open)))
+                                 Open.DialogResult = Answer
+                                 Open.Close()
+                             End If
+                         Next
+                     End Sub
+            AddHandler Application.Idle, OnIdle
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            RemoveHandler Application.Idle, OnIdle
+        End Sub
+    End Class
+
+    Private Shared Sub AddTextContainer(ByVal Main As MainWindow, ByVal Name As String, ByVal Lines As String(), ByVal Pattern As String)
+        Dim sFile As String = Path.Combine(Main.Folder, Name & ".txt")
+        File.WriteAllLines(sFile, Lines)
+        ' Until the RegExpText dialog opens under Mono: the container as its manager makes it.
+        g_CurrentProject.DataContainer.Add(New Datacontainer.RegExpText.ContainerRegExpText(Name, sFile, Pattern))
+        g_CurrentProject.ShowInTreeView(Main.Form.tvProject)
+    End Sub
+
+    Private Shared Sub Show(ByVal Main As MainWindow, ByVal Name As String, ByVal Item As ToolStripMenuItem)
+        With Main.Form.tvProject
+            For Each Node As TreeNode In All(.Nodes)
+                If Node.Text.Contains("[" & Name & "]") Then .SelectedNode = Node
+            Next
+        End With
+        Item.PerformClick()
+    End Sub
+
+    Private Shared Iterator Function All(ByVal Nodes As TreeNodeCollection) As IEnumerable(Of TreeNode)
+        For Each Node As TreeNode In Nodes
+            Yield Node
+            For Each Child As TreeNode In All(Node.Nodes)
+                Yield Child
+            Next
+        Next
+    End Function
+
+    ''' <summary>A new project with the customers at the top and their orders at the bottom.</summary>
+    Private Shared Sub ShowCustomersAndOrders(ByVal Main As MainWindow)
+        g_CurrentProject = Nothing ' as at the start of the program
+        MainWindow.WhenOpens(Of FormNewProject)(Sub(f)
+                                                    f.txbProjectName.Text = "Links"
+                                                    f.txbProjectFolder.Text = Main.Folder
+                                                    f.cmdCreate.PerformClick()
+                                                End Sub)
+        Main.Form.MenuItemNewProject.PerformClick()
+        AddTextContainer(Main, "Customers", {"1;Meier;Bonn;2020-01-15", "2;Schulz;Köln;2021-06-30", "3;Weber;Bonn;2019-12-31"}, "^(?<Nr>\d+);(?<Name>[^;]*);(?<City>[^;]*);(?<Since>.*)$")
+        AddTextContainer(Main, "Orders", {"A1;1;Tea", "A2;1;Coffee", "A3;3;Tea", "A4;7;Milk"}, "^(?<Order>\w+);(?<Customer>\d+);(?<Item>.*)$")
+        Show(Main, "Customers", Main.Form.MenuItemShowDataAtTop)
+        Show(Main, "Orders", Main.Form.MenuItemShowDataAtBottom)
+    End Sub
+
+    Private Shared Sub AddLink(ByVal Main As MainWindow, ByVal TopAttribute As String, ByVal BottomAttribute As String)
+        MainWindow.WhenOpens(Of FormAddContainerLink)(Sub(f)
+                                                          f.cbxTopAttribute.SelectedItem = TopAttribute
+                                                          f.cbxBottomAttribute.SelectedItem = BottomAttribute
+                                                          f.cmdAdd.PerformClick()
+                                                      End Sub)
+        Click(Main.Form.ToolStripMain, AltaLinCommandName.AddAttributeLink)
+    End Sub
+
+    ''' <summary>Clicks a toolbar button as Windows Forms does: the strip reports the click, then the button runs it.</summary>
+    Private Shared Sub Click(ByVal Strip As ToolStrip, ByVal Name As String)
+        GetType(ToolStrip).GetMethod("OnItemClicked", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Strip, {New ToolStripItemClickedEventArgs(Strip.Items(Name))})
+        Strip.Items(Name).PerformClick()
+    End Sub
+
+    ''' <summary>The message the table shows in its status line.</summary>
+    Private Shared Function StatusOf(ByVal IZ As AxAxTable.AxCtrl) As String
+        Return DirectCast(IZ.Table, Control).Controls.OfType(Of StatusStrip).First.Items(0).Text
+    End Function
+
+    ''' <summary>The values of an attribute in the shown (or the marked) records.</summary>
+    Private Shared Function Values(ByVal IZ As AxAxTable.AxCtrl, ByVal Name As String, ByVal Optional Marked As Boolean = False) As String
+        Dim Records As AxTable.IRecordIterator = If(Marked, IZ.Table.GetSelectedRecords, IZ.Table.GetQualifiedRecords)
+        Dim Attribute As AxTable.IAttribute = IZ.Table.GetAttributeAtName(Name, 1)
+        Records.Start()
+        Return String.Join(",", Enumerable.Range(0, Records.Count).Select(Function(i) CStr(Records.MoveNext.Value(Attribute))))
+    End Function
+
+    <Fact>
+    Public Sub AddingAttributeLinksAddsTheirButtonsToBothTables()
+        Using Main As New MainWindow, Answers As New Messages
+            ShowCustomersAndOrders(Main)
+            Dim Pairs = From t In {"Nr", "Name", "City", "Since"} From b In {"Order", "Customer", "Item"} Select t, b
+            For Each Pair In Pairs.Take(10)
+                AddLink(Main, Pair.t, Pair.b)
+            Next
+            AddLink(Main, "Nr", "Order")
+            Assert.Equal({ResAltaLin.MessageDataContainerLinkAlreadyExist}, Answers.Texts)
+            Assert.Equal(10, g_CurrentProject.LinkList.Count)
+            For i As Integer = 1 To 10
+                Dim Down As ToolStripItem = Main.Form.ToolStripIZTop.Items("UseAttributeLinkDown" & i.ToString("00"))
+                Assert.Same(g_CurrentProject.LinkList(i - 1), Down.Tag)
+                Assert.Same(Down.Tag, Main.Form.ToolStripIZBottom.Items("UseAttributeLinkUp" & i.ToString("00")).Tag)
+            Next
+            Assert.Equal("Nr<->Order", g_CurrentProject.LinkList(0).Description)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RemovingALinkRemovesItsButtons()
+        Using Main As New MainWindow, Answers As New Messages
+            ShowCustomersAndOrders(Main)
+            AddLink(Main, "Nr", "Customer")
+            AddLink(Main, "Name", "Item")
+            Dim Listed As New List(Of String)
+            MainWindow.WhenOpens(Of FormRemoveContainerLink)(Sub(f)
+                                                                 For Each Item As ListViewItem In f.lvLinkList.Items
+                                                                     Listed.Add(Item.Text & "-" & Item.SubItems(1).Text)
+                                                                 Next
+                                                                 f.lvLinkList.Items(0).Selected = True
+                                                                 f.cmdRemove.PerformClick()
+                                                             End Sub)
+            Click(Main.Form.ToolStripMain, AltaLinCommandName.RemoveAttributeLink)
+            Assert.Equal({"Nr-Customer", "Name-Item"}, Listed)
+            Assert.Equal("Name<->Item", g_CurrentProject.LinkList.Cast(Of Datacontainer.ContainerLink).Single.Description)
+            Assert.Same(g_CurrentProject.LinkList(0), Main.Form.ToolStripIZTop.Items(AltaLinCommandName.UseAttributeLinkDown01).Tag)
+            Assert.False(Main.Form.ToolStripIZBottom.Items.ContainsKey(AltaLinCommandName.UseAttributeLinkUp02))
+            Assert.Empty(Answers.Texts)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ALinkZoomsOrMarksTheRecordsWithTheSameValuesInTheOtherTable()
+        Using Main As New MainWindow, Answers As New Messages
+            ShowCustomersAndOrders(Main)
+            AddLink(Main, "Nr", "Customer")
+            Dim Top As AxAxTable.AxCtrl = Main.Form.IZTop, Bottom As AxAxTable.AxCtrl = Main.Form.IZBottom
+            ' Down: the customers in Bonn zoom the orders to theirs.
+            Top.Table.GetAttributeAtName("City", 1).SelectValue("Bonn", True)
+            Top.Table.ZoomIn()
+            Click(Main.Form.ToolStripIZTop, AltaLinCommandName.UseAttributeLinkDown01)
+            Assert.Equal("A1,A2,A3", Values(Bottom, "Order"))
+            Assert.Equal(String.Format(ResAltaLin.MessageCountOfFoundValuesAndZoomed, 2, "Customer", 3), StatusOf(Bottom))
+
+            ' Up, mark only: all customers stay shown, those with these orders are marked.
+            Click(Main.Form.ToolStripMain, AltaLinCommandName.SetLinkActionToMarkOnly)
+            Click(Main.Form.ToolStripIZBottom, AltaLinCommandName.UseAttributeLinkUp01)
+            Assert.Equal("1,2,3", Values(Top, "Nr"))
+            Assert.Equal("1,3", Values(Top, "Nr", True))
+            Assert.Equal(String.Format(ResAltaLin.MessageCountOfFoundValuesAndMarked, 2, "Nr", 2), StatusOf(Top))
+
+            ' Up, combine: of the customers shown (Meier), those with orders stay; 3 and 7 are not found.
+            Click(Main.Form.ToolStripMain, AltaLinCommandName.SetLinkActionToMarkOnly)
+            Click(Main.Form.ToolStripMain, AltaLinCommandName.SetLinkActionToCombine)
+            Bottom.Table.ShowAll()
+            Top.Table.ShowAll()
+            Top.Table.GetAttributeAtName("Name", 1).SelectValue("Meier", True)
+            Top.Table.ZoomIn()
+            Click(Main.Form.ToolStripIZBottom, AltaLinCommandName.UseAttributeLinkUp01)
+            Assert.Equal("1", Values(Top, "Nr"))
+            Assert.Equal(String.Format(ResAltaLin.MessageCountOfFoundValuesAndZoomed, 1, "Nr", 1), StatusOf(Top))
+            Assert.Equal(String.Format(ResAltaLin.MessageCountOfNotFoundValuesSelectedInAttribute, 2, "Customer"), StatusOf(Bottom))
+            Assert.Equal("A3,A4", Values(Bottom, "Order", True))
+            Assert.Empty(Answers.Texts)
+        End Using
+    End Sub
+End Class
