@@ -62,7 +62,7 @@ Public Class LinkAndExportTests
                                                 End Sub)
         Main.Form.MenuItemNewProject.PerformClick()
         AddTextContainer(Main, "Customers", {"1;Meier;Bonn;2020-01-15", "2;Schulz;Köln;2021-06-30", "3;Weber;Bonn;2019-12-31"}, "^(?<Nr>\d+);(?<Name>[^;]*);(?<City>[^;]*);(?<Since>.*)$")
-        AddTextContainer(Main, "Orders", {"A1;1;Tea", "A2;1;Coffee", "A3;3;Tea", "A4;7;Milk"}, "^(?<Order>\w+);(?<Customer>\d+);(?<Item>.*)$")
+        AddTextContainer(Main, "Orders", {"A1;1;Tea;2020-02-01;", "A2;1;|Coffee|Milk;;", "A3;3;Tea;2020-03-01;", "A4;7;Milk;;"}, "^(?<Order>\w+);(?<Customer>\d+);(?<Item>[^;]*);(?<Shipped>[^;]*);(?<Note>.*)$")
         Show(Main, "Customers", Main.Form.MenuItemShowDataAtTop)
         Show(Main, "Orders", Main.Form.MenuItemShowDataAtBottom)
     End Sub
@@ -112,6 +112,66 @@ Public Class LinkAndExportTests
                 Assert.Same(Down.Tag, Main.Form.ToolStripIZBottom.Items("UseAttributeLinkUp" & i.ToString("00")).Tag)
             Next
             Assert.Equal("Nr<->Order", g_CurrentProject.LinkList(0).Description)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DerivedDateAttributesFollowTheSelectedDateAttribute()
+        Using Main As New MainWindow, Answers As New Messages
+            ShowCustomersAndOrders(Main)
+            Dim Table As AxTable.ITable = Main.Form.IZTop.Table
+            Dim Since As AxTable.IAttribute = Table.GetAttributeAtName("Since", 1)
+            Since.Selected = True
+            Click(Main.Form.ToolStripIZTop, AltaLinCommandName.CreateDateAttributes)
+            Assert.Equal({ResAltaLin.MessagePleaseSelectOneAttributeWithDateValues}, Answers.Texts)
+
+            Since.Format = "tt.mm.jjjj" ' the user gives the column a date format
+            Dim Names As New List(Of String)
+            MainWindow.WhenOpens(Of FormSelectDateAttributes)(Sub(f)
+                                                                  For Each Box As CheckBox In {f.ckbAgeInDays, f.ckbDayOfYear, f.ckbWeekDay, f.ckbCalendarWeek, f.ckbCalendarWeekISO, f.ckbQuarter, f.ckbDay, f.ckbMonth, f.ckbYear}
+                                                                      Box.Checked = True
+                                                                      Names.Add("Since-" & Box.Text)
+                                                                  Next
+                                                                  f.cmdCreate.PerformClick()
+                                                              End Sub)
+            Click(Main.Form.ToolStripIZTop, AltaLinCommandName.CreateDateAttributes)
+            ' Each one is placed right after Since, so the last one made comes first.
+            Dim Shown As String() = Enumerable.Range(3, 10).Select(Function(i) Table.GetAttributeAtIndex(i).Name).ToArray
+            Assert.Equal({"Since"}.Concat(Names.AsEnumerable.Reverse), Shown)
+            ' Meier, customer since Wednesday 15 January 2020 (week 3 by every rule).
+            Dim Day As New Date(2020, 1, 15)
+            Dim Expected As Object() = {(Date.Today - Day).Days, 15, New Globalization.CultureInfo(g_CommandLineOption.LanguageCode).DateTimeFormat.GetDayName(DayOfWeek.Wednesday), 3, 3, 1, 15, 1, 2020}
+            Dim Meier As AxTable.IRecord = Table.GetAllRecords.MoveNext
+            Assert.Equal(Expected.Select(Function(v) CStr(v)), Names.Select(Function(n) CStr(Meier.Value(Table.GetAttributeAtName(n, 1)))))
+            Assert.Single(Answers.Texts)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AttributesWithSeveralOrEmptyValuesAreSelected()
+        Using Main As New MainWindow, Answers As New Messages
+            ShowCustomersAndOrders(Main)
+            Dim Table As AxTable.ITable = Main.Form.IZBottom.Table
+            Dim Chosen As New List(Of String)
+            Dim Run = Sub(Choose As Func(Of FormSelectAttributesWith, RadioButton), Convert As Boolean)
+                          MainWindow.WhenOpens(Of FormSelectAttributesWith)(Sub(f)
+                                                                                Choose(f).Checked = True
+                                                                                f.ckConvertToSingleValueAttribute.Checked = Convert
+                                                                                f.cmdCreate.PerformClick()
+                                                                            End Sub)
+                          Click(Main.Form.ToolStripIZBottom, AltaLinCommandName.SelectAttributesWith)
+                          Dim Selected = Enumerable.Range(0, 5).Select(Function(i) Table.GetAttributeAtIndex(i)).Where(Function(a) a.Selected).Select(Function(a) a.Name)
+                          Chosen.Add(String.Join(",", Selected) & " " & StatusOf(Main.Form.IZBottom))
+                      End Sub
+            Run(Function(f) f.optWithMultiValues, True)
+            Run(Function(f) f.optWithAllValuesAreEmpty, False)
+            Run(Function(f) f.optAtLeastOneValueIsEmpty, False)
+            Assert.Equal({"Item " & String.Format(ResAltaLin.StatusAttrributesSelected, 1),
+                          "Note " & String.Format(ResAltaLin.StatusAttrributesSelected, 1),
+                          "Shipped,Note " & String.Format(ResAltaLin.StatusAttrributesSelected, 2)}, Chosen)
+            ' Converted to a single value: the leading "|" becomes "!".
+            Assert.Equal("!Coffee|Milk", Values(Main.Form.IZBottom, "Item").Split(","c)(1))
+            Assert.Empty(Answers.Texts)
         End Using
     End Sub
 
