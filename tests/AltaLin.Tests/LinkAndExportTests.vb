@@ -1,4 +1,5 @@
 Imports System.Reflection
+Imports Excel = Microsoft.Office.Interop.Excel
 
 Public Class LinkAndExportTests
 
@@ -62,7 +63,7 @@ Public Class LinkAndExportTests
                                                 End Sub)
         Main.Form.MenuItemNewProject.PerformClick()
         AddTextContainer(Main, "Customers", {"1;Meier;Bonn;2020-01-15", "2;Schulz;Köln;2021-06-30", "3;Weber;Bonn;2019-12-31"}, "^(?<Nr>\d+);(?<Name>[^;]*);(?<City>[^;]*);(?<Since>.*)$")
-        AddTextContainer(Main, "Orders", {"A1;1;Tea;2020-02-01;", "A2;1;|Coffee|Milk;;", "A3;3;Tea;2020-03-01;", "A4;7;Milk;;"}, "^(?<Order>\w+);(?<Customer>\d+);(?<Item>[^;]*);(?<Shipped>[^;]*);(?<Note>.*)$")
+        AddTextContainer(Main, "Orders", {"A1;1;Tea;2020-02-01;;", "A2;1;Coffee;;|gift|urgent;", "A3;3;Tea;2020-03-01;;", "A4;7;Milk;;;"}, "^(?<Order>\w+);(?<Customer>\d+);(?<Item>[^;]*);(?<Shipped>[^;]*);(?<Note>[^;]*);(?<Extra>.*)$")
         Show(Main, "Customers", Main.Form.MenuItemShowDataAtTop)
         Show(Main, "Orders", Main.Form.MenuItemShowDataAtBottom)
     End Sub
@@ -160,17 +161,17 @@ Public Class LinkAndExportTests
                                                                                 f.cmdCreate.PerformClick()
                                                                             End Sub)
                           Click(Main.Form.ToolStripIZBottom, AltaLinCommandName.SelectAttributesWith)
-                          Dim Selected = Enumerable.Range(0, 5).Select(Function(i) Table.GetAttributeAtIndex(i)).Where(Function(a) a.Selected).Select(Function(a) a.Name)
+                          Dim Selected = Enumerable.Range(0, 6).Select(Function(i) Table.GetAttributeAtIndex(i)).Where(Function(a) a.Selected).Select(Function(a) a.Name)
                           Chosen.Add(String.Join(",", Selected) & " " & StatusOf(Main.Form.IZBottom))
                       End Sub
             Run(Function(f) f.optWithMultiValues, True)
             Run(Function(f) f.optWithAllValuesAreEmpty, False)
             Run(Function(f) f.optAtLeastOneValueIsEmpty, False)
-            Assert.Equal({"Item " & String.Format(ResAltaLin.StatusAttrributesSelected, 1),
-                          "Note " & String.Format(ResAltaLin.StatusAttrributesSelected, 1),
-                          "Shipped,Note " & String.Format(ResAltaLin.StatusAttrributesSelected, 2)}, Chosen)
+            Assert.Equal({"Note " & String.Format(ResAltaLin.StatusAttrributesSelected, 1),
+                          "Extra " & String.Format(ResAltaLin.StatusAttrributesSelected, 1),
+                          "Shipped,Note,Extra " & String.Format(ResAltaLin.StatusAttrributesSelected, 3)}, Chosen)
             ' Converted to a single value: the leading "|" becomes "!".
-            Assert.Equal("!Coffee|Milk", Values(Main.Form.IZBottom, "Item").Split(","c)(1))
+            Assert.Equal(",!gift|urgent,,", Values(Main.Form.IZBottom, "Note"))
             Assert.Empty(Answers.Texts)
         End Using
     End Sub
@@ -231,6 +232,87 @@ Public Class LinkAndExportTests
             Assert.Equal(String.Format(ResAltaLin.MessageCountOfNotFoundValuesSelectedInAttribute, 2, "Customer"), StatusOf(Bottom))
             Assert.Equal("A3,A4", Values(Bottom, "Order", True))
             Assert.Empty(Answers.Texts)
+        End Using
+    End Sub
+    ''' <summary>The licence a successful check leaves for this edition.</summary>
+    Private Shared Sub LicensedAs(ByVal Edition As String)
+        Dim Field = Function(Name As String) GetType(License.Manager).GetField(Name, BindingFlags.NonPublic Or BindingFlags.Instance)
+        Field("m_oCurrentLicense").SetValue(g_Registrierung, DirectCast(Field("m_oApps").GetValue(g_Registrierung), License.ApplicationVersionList)(Edition))
+    End Sub
+
+    ''' <summary>Exports the marked columns of the bottom table in a format to the target typed into FormEdit.</summary>
+    Private Shared Sub Export(ByVal Main As MainWindow, ByVal Format As Func(Of ExcelExport.FormFormat, RadioButton), ByVal Target As String, Optional ByVal StartCell As String = "A1", Optional ByVal ClearRange As Boolean = False, Optional ByVal Pivot As Action(Of ExcelExport.FormFormat) = Nothing)
+        MainWindow.WhenOpens(Of ExcelExport.FormFormat)(Sub(f)
+                                                            Format(f).Checked = True
+                                                            If Pivot IsNot Nothing Then Pivot(f)
+                                                            f.cmdOK.PerformClick()
+                                                        End Sub)
+        MainWindow.WhenOpens(Of ExcelExport.FormEdit)(Sub(f)
+                                                          f.txbExcelFile.Text = Target
+                                                          If Not f.IsCSVFileExport Then f.cmdCurrentWorksheet.PerformClick() ' creates a new workbook
+                                                          f.txbStartCell.Text = StartCell
+                                                          f.ckClearDataRange.Checked = ClearRange
+                                                          f.cmdOK.PerformClick()
+                                                      End Sub)
+        Click(Main.Form.ToolStripIZBottom, AltaLinCommandName.ExportToExcel)
+    End Sub
+
+    Private Shared Sub Mark(ByVal Table As AxTable.ITable, ByVal ParamArray Names As String())
+        For i As Integer = 0 To Table.GetAllAttributes.Count - 1
+            Table.GetAttributeAtIndex(i).Selected = Names.Contains(Table.GetAttributeAtIndex(i).Name)
+        Next
+    End Sub
+
+    ''' <summary>The first sheet of the workbook open in Excel: "[name]", then its used rows, cells separated by "|".</summary>
+    Private Shared Function Workbook(ByVal FullName As String) As String()
+        Dim Application As Excel.Application = DirectCast(CreateObject("Excel.Application"), Excel.Application)
+        Dim Sheet As Excel.Worksheet = Application.Workbooks.Cast(Of Excel.Workbook).Single(Function(b) b.FullName = FullName).Worksheets.Cast(Of Excel.Worksheet).First
+        Dim Last As Excel.Range = Sheet.Range("A1").SpecialCells(Excel.XlCellType.xlCellTypeLastCell)
+        Return {"[" & Sheet.Name & "]"}.Concat(From r In Enumerable.Range(1, Last.Row) Select String.Join("|", From c In Enumerable.Range(1, Last.Column) Select Convert.ToString(DirectCast(Sheet.Cells(r, c), Excel.Range).Value, Globalization.CultureInfo.InvariantCulture))).ToArray
+    End Function
+
+    <Fact>
+    Public Sub ExportToExcelAsHistogramRawDeduplicatedAndPivotData()
+        Using Main As New MainWindow, Answers As New Messages
+            ShowCustomersAndOrders(Main)
+            Dim Table As AxTable.ITable = Main.Form.IZBottom.Table
+            Dim Book As String = Path.Combine(Main.Folder, "Orders.xlsx")
+            Mark(Table, "Order", "Customer", "Shipped")
+            ' The demo exports no raw data.
+            Dim RawAllowed As Boolean = True
+            MainWindow.WhenOpens(Of ExcelExport.FormFormat)(Sub(f) RawAllowed = f.optRawData.Enabled)
+            Click(Main.Form.ToolStripIZBottom, AltaLinCommandName.ExportToExcel)
+            Assert.False(RawAllowed)
+            Assert.Equal(ResAltaLin.VersionMsgNoRawDataExportInDemoMode, Answers.Texts.Single.Split(ChrW(13), ChrW(10))(0))
+
+            LicensedAs("AltaLin4 Enterprise")
+            Export(Main, Function(f) f.optHistogramm, Book)
+            Assert.True(File.Exists(Book))
+            Export(Main, Function(f) f.optRawData, Book, "H1")
+            Mark(Table, "Customer")
+            Export(Main, Function(f) f.optCompData, Book, "L1")
+            ' Pivot: the orders per customer and year shipped.
+            Table.GetAttributeAtName("Shipped", 1).Format = "tt.mm.jjjj"
+            Mark(Table, "Shipped")
+            MainWindow.WhenOpens(Of FormSelectDateAttributes)(Sub(f)
+                                                                  f.ckbYear.Checked = True
+                                                                  f.cmdCreate.PerformClick()
+                                                              End Sub)
+            Click(Main.Form.ToolStripIZBottom, AltaLinCommandName.CreateDateAttributes)
+            Mark(Table, "Order", "Customer", Table.GetAttributeAtIndex(4).Name)
+            Export(Main, Function(f) f.optPivotTable, Book, "N1", Pivot:=Sub(f) f.cbxPivotColumn.SelectedIndex = 2)
+            ' The record without a year (A2, A4) gets no cell of the pivot.
+            Assert.Equal({"[Sheet1]",
+                          "Order|Anzahl|Customer|Anzahl|Shipped|Anzahl||Order|Customer|Shipped||Customer|||2020",
+                          "A1|1|1|2||2||A1|1|2020-02-01||1||1|A1",
+                          "A2|1|3|1|2020-02-01|1||A2|1|||3||3|A3",
+                          "A3|1|7|1|2020-03-01|1||A3|3|2020-03-01||7||7|",
+                          "A4|1||||||A4|7||||||"}, Workbook(Book))
+            ' Cleared first, the sheet holds only the new data.
+            Dim Year As String = Table.GetAttributeAtIndex(4).Name
+            Export(Main, Function(f) f.optCompData, Book, "B2", True)
+            Assert.Equal({"[Sheet1]", "|||", "|Order|Customer|" & Year, "|A1|1|2020", "|A2|1|", "|A3|3|2020", "|A4|7|"}, Workbook(Book))
+            Assert.Single(Answers.Texts)
         End Using
     End Sub
 End Class

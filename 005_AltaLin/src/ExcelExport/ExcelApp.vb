@@ -699,11 +699,19 @@ EXIT_GET_CELL:
             'objekt freigeben
             If oObject Is Nothing Then Exit Sub
             Do
-                iObjInUse = System.Runtime.InteropServices.Marshal.ReleaseComObject(oObject)
+                iObjInUse = ReleaseComObject(oObject)
                 System.Windows.Forms.Application.DoEvents()
             Loop While iObjInUse > 0
 
         End Sub
+        ''' <summary>
+        ''' Marshal.ReleaseComObject for an object Excel gave through COM; an object that did not come
+        ''' through COM holds no COM reference, so there is nothing to release (count 0).
+        ''' </summary>
+        Private Function ReleaseComObject(ByVal oObject As Object) As Integer
+            If Not System.Runtime.InteropServices.Marshal.IsComObject(oObject) Then Return 0
+            Return System.Runtime.InteropServices.Marshal.ReleaseComObject(oObject)
+        End Function
         Private Sub KillActiveXObjects()
             Dim iObjInUse As Int32
 
@@ -713,7 +721,7 @@ EXIT_GET_CELL:
             If Not m_oWorksheet Is Nothing Then
                 ' Worksheet and workbook are released once; any count left over is reported as an
                 ' error.
-                iObjInUse = System.Runtime.InteropServices.Marshal.ReleaseComObject(m_oWorksheet)
+                iObjInUse = ReleaseComObject(m_oWorksheet)
                 If iObjInUse > 0 Then
                     SetError(String.Format(ResExcelExport.StillActiveExcelObjects, iObjInUse.ToString, "Worksheet(s)"))
                 End If
@@ -722,7 +730,7 @@ EXIT_GET_CELL:
 
             'workbook objekt freigeben
             If Not m_oWorkbook Is Nothing Then
-                iObjInUse = System.Runtime.InteropServices.Marshal.ReleaseComObject(m_oWorkbook)
+                iObjInUse = ReleaseComObject(m_oWorkbook)
                 If iObjInUse > 0 Then
                     SetError(String.Format(ResExcelExport.StillActiveExcelObjects, iObjInUse.ToString, "Workbook(s)"))
                 End If
@@ -733,7 +741,7 @@ EXIT_GET_CELL:
             If Not m_App Is Nothing Then
                 ' Loops until the count is zero so the Excel application object is fully released.
                 Do
-                    iObjInUse = System.Runtime.InteropServices.Marshal.ReleaseComObject(m_App)
+                    iObjInUse = ReleaseComObject(m_App)
                     System.Windows.Forms.Application.DoEvents()
                 Loop While iObjInUse > 0
                 If iObjInUse > 0 Then

@@ -350,6 +350,9 @@ Namespace ExcelExport
             ' iCountDataRow excludes the header row of RecordData, hence the +1 offset when
             ' reading records.
             For intRow = 0 To iCountDataRow - 1
+                ' A record whose row or column value has no header (an empty value) gets no cell.
+                intPosZ = -1
+                intPosS = -1
                 For ZCount = 0 To iCountPivotRow - 1
                     If CStr(DataPivot(ZCount + 1, 0)) = CStr(RecordData(intRow + 1, PivotRow)) Then
                         intPosZ = ZCount
@@ -367,7 +370,7 @@ Namespace ExcelExport
                 End If
                 ' When several records share a row value and a column value, the last one written
                 ' stays in the cell.
-                DataPivot(intPosZ + 1, intPosS + 1) = RecordData(intRow + 1, PivotValue)
+                If intPosZ >= 0 And intPosS >= 0 Then DataPivot(intPosZ + 1, intPosS + 1) = RecordData(intRow + 1, PivotValue)
             Next
 
             PrintStatus(String.Empty)
