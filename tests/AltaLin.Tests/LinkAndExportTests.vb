@@ -315,4 +315,40 @@ Public Class LinkAndExportTests
             Assert.Single(Answers.Texts)
         End Using
     End Sub
+    <Fact>
+    Public Sub ExportToCSVWritesTheFileAndItsSchema()
+        Using Main As New MainWindow, Answers As New Messages
+            ShowCustomersAndOrders(Main)
+            LicensedAs("AltaLin4 Enterprise")
+            Dim Separator As String = If(Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator = ",", ";", ",")
+            Dim Rows = Function(Lines As String()) Lines.Select(Function(Row) Row.Replace(",", Separator)).ToArray
+            Dim Schema = Function(Name As String, Columns As String()) {"[" & Name & ".CSV]", "ColNameHeader=True", "Format=Delimited(" & Separator & ")", "CharacterSet=Ansi", "MaxScanRows=1"}.Concat(Columns.Select(Function(c, i) "Col" & (i + 1) & "=""" & c & """ Text"))
+            Dim Question = Function(File As String) String.Format(ExcelExport.ResExcelExport.CSVFileNotExist, File) & vbCrLf & ExcelExport.ResExcelExport.ShouldCreateFile
+            Mark(Main.Form.IZBottom.Table, "Order", "Customer", "Item")
+            Export(Main, Function(f) f.optRawData, Path.Combine(Main.Folder, "Orders.csv"))
+            Assert.Equal(Rows({"""Order"",""Customer"",""Item""", "A1,1,Tea", "A2,1,Coffee", "A3,3,Tea", "A4,7,Milk"}), File.ReadAllLines(Path.Combine(Main.Folder, "Orders.CSV")))
+            Assert.Equal(Schema("Orders", {"Order", "Customer", "Item"}), File.ReadAllLines(Path.Combine(Main.Folder, "Schema.ini")))
+
+            ' Without Excel (its class gone from the program's folder) the default target, in the
+            ' documents folder, becomes a CSV file.
+            Dim Documents As String = Environment.GetFolderPath(Environment.SpecialFolder.Personal)
+            Dim Installed As String = GetType(Excel.ApplicationClass).Assembly.Location
+            Dim Target As String = Nothing
+            Mark(Main.Form.IZTop.Table, "Nr", "Name")
+            File.Move(Installed, Installed & ".removed")
+            Try
+                MainWindow.WhenOpens(Of ExcelExport.FormFormat)(Sub(f) f.cmdOK.PerformClick())
+                MainWindow.WhenOpens(Of ExcelExport.FormEdit)(Sub(f)
+                                                                  Target = f.txbExcelFile.Text
+                                                                  f.cmdOK.PerformClick()
+                                                              End Sub)
+                Click(Main.Form.ToolStripIZTop, AltaLinCommandName.ExportToExcel)
+            Finally
+                File.Move(Installed & ".removed", Installed)
+            End Try
+            Assert.Equal(Rows({"""Nr"",""Name""", "1,Meier", "2,Schulz", "3,Weber"}), File.ReadAllLines(Path.Combine(Documents, "AltaLin.CSV")))
+            Assert.Equal(Schema("AltaLin", {"Nr", "Name"}), File.ReadAllLines(Path.Combine(Documents, "Schema.ini")))
+            Assert.Equal({Question(Path.Combine(Main.Folder, "Orders.csv")), Question(Target)}, Answers.Texts)
+        End Using
+    End Sub
 End Class
