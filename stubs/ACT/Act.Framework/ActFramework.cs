@@ -1,9 +1,13 @@
 // Stands in for the ACT! SDK (Act.Framework / Act.Shared / Act.UI): a plain stand-in with only the members the project calls.
 // ActFramework is one session on a database: LogOn/LogOff and the managers that 005's ACTFrameworker and 004's plug-in use.
-// Every manager reaches the records through ActData, the one class that knows where they are kept.
+// Every manager reaches the records through ActData: the ACT! database on the database server (host\ACT7), read and
+// written with SQL, so that what the SDK writes is what 005's own SQL reads show.
 using System;
 using System.Collections.Generic;
+using System.Data.SqlClient;
 using System.Linq;
+using System.Security.Cryptography;
+using System.Text;
 using System.Xml.Linq;
 using Act.Framework.Activities;
 using Act.Framework.ActivityAccessors;
@@ -64,9 +68,10 @@ namespace Act.Framework
 
         internal ActData Data => data ?? throw new InvalidOperationException("Not logged on to an ACT! database.");
 
+        /// <summary>Checks the user and password against the users of the database (TBL_USER) on host\ACT7.</summary>
         public void LogOn(string userName, string password, string host, string databaseName)
         {
-            var opened = ActData.Open(host, databaseName);
+            var opened = new ActData(host, databaseName);
             CurrentUser = opened.LogOnUser(userName, password);
             CurrentHost = host;
             CurrentDatabase = databaseName;
@@ -111,71 +116,89 @@ namespace Act.Framework
     }
 
     /// <summary>
-    /// The records of one database (host and name), shared by every session on it in this process. They are held in
-    /// memory; this class is the one place to change when the records come from the database server instead.
+    /// The one way to the records: the database of the session on its server's ACT7 instance, read and written through
+    /// SqlClient with new SQL whose values are parameters (@p0, @p1 …). Names of tables and columns come from the
+    /// field catalogue or from the managers, never from values.
     /// </summary>
     internal sealed class ActData
     {
-        static readonly Dictionary<string, ActData> databases = new Dictionary<string, ActData>(StringComparer.OrdinalIgnoreCase);
+        /// <summary>The SQL login of this framework; the users of ACT! are checked against TBL_USER, not by the server.</summary>
+        const string SqlLogin = "ActFramework";
+        readonly string connection;
 
-        internal static ActData Open(string host, string databaseName)
+        internal ActData(string host, string databaseName)
         {
             if (string.IsNullOrEmpty(host) || string.IsNullOrEmpty(databaseName)) throw new ArgumentException("Host and database name are required.");
-            lock (databases)
-            {
-                if (!databases.TryGetValue(host + "\\" + databaseName, out var data)) databases.Add(host + "\\" + databaseName, data = new ActData());
-                return data;
-            }
+            connection = new SqlConnectionStringBuilder { DataSource = host + "\\ACT7", InitialCatalog = databaseName, UserID = SqlLogin }.ConnectionString;
         }
 
-        internal readonly List<MutableEntity> Entities = new List<MutableEntity>();
-        internal readonly List<MutableEntityFieldDescriptor> Fields = new List<MutableEntityFieldDescriptor>();
-        internal readonly List<Activity> Activities = new List<Activity>();
-        internal readonly List<History> Histories = new List<History>();
-        internal readonly List<User> Users = new List<User>();
-        internal readonly List<Accessor> Accessors = new List<Accessor>();
-        internal readonly List<ActivityType> ActivityTypes = new List<ActivityType>();
-        internal readonly List<ActivityPriority> ActivityPriorities = new List<ActivityPriority>();
-        internal readonly List<HistoryType> HistoryTypes = new List<HistoryType>();
-        internal readonly List<Stage> Stages = new List<Stage>();
-        internal readonly List<Mask> Masks = new List<Mask>();
-        internal readonly Role AdministratorRole = new Role();
-        internal Accessor AdminTeam { get; set; }
-        internal Accessor AllUsersTeam { get; set; }
-        internal Accessor AdminUser { get; set; }
+        internal List<Dictionary<string, object>> Query(string sql, params object[] values)
+        {
+            var rows = new List<Dictionary<string, object>>();
+            using (var db = new SqlConnection(connection))
+            using (var reader = Command(db, sql, values).ExecuteReader())
+                while (reader.Read())
+                {
+                    var row = new Dictionary<string, object>(StringComparer.OrdinalIgnoreCase);
+                    for (int i = 0; i < reader.FieldCount; i++) row[reader.GetName(i)] = reader.IsDBNull(i) ? null : reader.GetValue(i);
+                    rows.Add(row);
+                }
+            return rows;
+        }
+
+        internal int Execute(string sql, params object[] values)
+        {
+            using (var db = new SqlConnection(connection)) return Command(db, sql, values).ExecuteNonQuery();
+        }
+
+        static SqlCommand Command(SqlConnection db, string sql, object[] values)
+        {
+            db.Open();
+            var command = new SqlCommand(sql, db);
+            for (int i = 0; i < values.Length; i++) command.Parameters.AddWithValue("@p" + i, ToDb(values[i]));
+            return command;
+        }
+
+        /// <summary>ACT! keeps times in UTC and phone numbers as their formatted text.</summary>
+        static object ToDb(object value)
+            => value == null ? DBNull.Value : value is DateTime t ? t.ToUniversalTime() : value is PhoneNumber p ? (object)p.FormattedNumber : value;
+
+        internal static DateTime Local(object value) => DateTime.SpecifyKind(Convert.ToDateTime(value), DateTimeKind.Utc).ToLocalTime();
 
         /// <summary>
-        /// A database held in memory starts without users: whoever logs on first under a name becomes a user of it, with
-        /// the administrator role and a contact record of its own. There are no passwords to check.
+        /// The user whose login name matches (in any case) and whose stored password hash is the hash of the password:
+        /// SHA-1 of the UTF-16 text, or SHA-1 of its SHA-512, written as upper-case hex without leading zeros, of the
+        /// password as typed or in lower case.
         /// </summary>
         internal User LogOnUser(string userName, string password)
         {
-            if (string.IsNullOrEmpty(userName)) throw new ArgumentException("A user name is required.");
-            var user = Users.Find(u => string.Equals(u.DisplayName, userName, StringComparison.OrdinalIgnoreCase));
-            if (user != null) return user;
-            user = new User { DisplayName = userName, Role = AdministratorRole, Contact = new Contact { Data = this } };
-            Save(user.Contact);
-            Users.Add(user);
-            Accessors.Add(new Accessor(user.ID, userName, AccessorType.User));
-            return user;
+            var row = Query("SELECT USERID, PASSWORD FROM TBL_USER WHERE UPPER(USERLOGIN) = UPPER(@p0)", userName ?? "").FirstOrDefault();
+            string Hex(byte[] hash) => string.Concat(hash.Select(b => b.ToString("X")));
+            bool Matches(string p)
+            {
+                var text = Encoding.Unicode.GetBytes(p);
+                using (var sha1 = SHA1.Create()) using (var sha512 = SHA512.Create())
+                    return new[] { sha1.ComputeHash(text), sha1.ComputeHash(sha512.ComputeHash(text)) }
+                        .Any(h => string.Equals(Hex(h), Convert.ToString(row["PASSWORD"]), StringComparison.OrdinalIgnoreCase));
+            }
+            if (row == null || !(Matches(password ?? "") || Matches((password ?? "").ToLowerInvariant()))) throw new UnauthorizedAccessException("The user name or password is not valid for this database.");
+            return User((Guid)row["USERID"]);
         }
 
-        // Every write goes through these methods.
-        internal void Save(MutableEntity entity) { if (!Entities.Contains(entity)) Entities.Add(entity); }
-        internal void Delete(MutableEntity entity) => Entities.Remove(entity);
-        internal void SetAccessors(MutableEntity entity, Accessor[] accessors) => entity.Accessors = accessors;
-        internal void Save(Activity activity) { if (!Activities.Contains(activity)) Activities.Add(activity); }
-        internal void Delete(Activity activity, bool allOccurrences)
-            => Activities.RemoveAll(a => a == activity || allOccurrences && a.ActivityId == activity.ActivityId);
-        internal void Save(History history) { if (!Histories.Contains(history)) Histories.Add(history); }
-        internal void Delete(History history) => Histories.Remove(history);
+        internal User User(Guid id)
+        {
+            var row = Query("SELECT U.USERID, U.USERLOGIN, U.CONTACTID, U.ROLEID FROM TBL_USER U WHERE U.USERID = @p0", id).Single();
+            return new User { ID = id, DisplayName = (string)row["USERLOGIN"], Role = new Role((Guid)row["ROLEID"]), ContactID = (Guid)row["CONTACTID"], Data = this };
+        }
+
+        internal Role Role(string name) => new Role((Guid)Query("SELECT ROLEID FROM TBL_ROLE WHERE NAME = @p0", name).Single()["ROLEID"]);
 
         /// <summary>
         /// The records of type T that meet the criteria. Each criterion reads "(" × left, its test, ")" × right, and is
         /// joined to the next one by its own logical operator; And binds before Or. No criteria: every record.
         /// </summary>
-        internal IEnumerable<T> Find<T>(Criteria[] criteria) where T : MutableEntity
-            => Entities.OfType<T>().Where(e => criteria == null || criteria.Length == 0 || Matches(criteria, e));
+        internal IEnumerable<T> Find<T>(Criteria[] criteria) where T : MutableEntity, new()
+            => MutableEntity.Load<T>(this, null).Where(e => criteria == null || criteria.Length == 0 || Matches(criteria, e));
 
         static bool Matches(Criteria[] criteria, MutableEntity entity)
         {

@@ -12,11 +12,25 @@ using Act.Shared.Collections.Collections;
 
 namespace Act.Framework.Contacts
 {
+    /// <summary>A contact's company link is its COMPANYID and COMPANYNAME and its row in TBL_COMPANY_CONTACT.</summary>
     public class Contact : MutableEntity
     {
-        public Guid CompanyID { get; private set; }
-        public void SetCompanyLink(Company company) => CompanyID = company.ID;
-        public void ClearCompanyLink() => CompanyID = Guid.Empty;
+        bool linkChanged;
+        internal override string Entity => "CONTACT";
+        public Guid CompanyID => this["COMPANYID"] is Guid id ? id : Guid.Empty;
+
+        public void SetCompanyLink(Company company) { Set(Table, "COMPANYID", company.ID); Set(Table, "COMPANYNAME", company.Name); linkChanged = true; }
+
+        public void ClearCompanyLink() { Set(Table, "COMPANYID", null); Set(Table, "COMPANYNAME", null); linkChanged = true; }
+
+        internal override void Save()
+        {
+            base.Save();
+            if (!linkChanged) return;
+            Data.Execute("DELETE FROM TBL_COMPANY_CONTACT WHERE CONTACTID = @p0", ID);
+            if (CompanyID != Guid.Empty) Data.Execute("INSERT INTO TBL_COMPANY_CONTACT (COMPANYID, CONTACTID) VALUES (@p0, @p1)", CompanyID, ID);
+            linkChanged = false;
+        }
     }
 
     public class ContactFieldDescriptor : MutableEntityFieldDescriptor { }
@@ -30,7 +44,7 @@ namespace Act.Framework.Contacts
 
     public class ContactManager : MutableEntityManager<Contact>
     {
-        internal ContactManager(ActFramework framework) : base(framework, "TBL_CONTACT") { }
+        internal ContactManager(ActFramework framework) : base(framework) { }
         public ContactList GetContacts(SortCriteria[] sortCriteria = null) => new ContactList(All) { SortCriteria = sortCriteria };
         public ContactList GetContactsByID(SortCriteria[] sortCriteria, Guid[] ids) => new ContactList(ByID(ids)) { SortCriteria = sortCriteria };
         public Contact CreateContact() => Create();
@@ -42,7 +56,8 @@ namespace Act.Framework.Companies
 {
     public class Company : MutableEntity
     {
-        public string Name { get; set; }
+        internal override string Entity => "COMPANY";
+        public string Name { get => this["NAME"] as string; set => Set(Table, "NAME", value); }
     }
 
     public class CompanyFieldDescriptor : MutableEntityFieldDescriptor { }
@@ -54,11 +69,12 @@ namespace Act.Framework.Companies
 
     public class CompanyManager : MutableEntityManager<Company>
     {
-        internal CompanyManager(ActFramework framework) : base(framework, "TBL_COMPANY") { }
+        internal CompanyManager(ActFramework framework) : base(framework) { }
         public CompanyList GetCompanies(SortCriteria[] sortCriteria = null) => new CompanyList(All);
         public CompanyList GetCompaniesByID(SortCriteria[] sortCriteria, Guid[] ids) => new CompanyList(ByID(ids));
         public Company CreateCompany() => Create();
-        public void DeleteCompany(Company company) => Data.Delete(company);
+        public void DeleteCompany(Company company)
+            => Data.Execute("DELETE FROM TBL_COMPANY_CONTACT WHERE COMPANYID = @p0; DELETE FROM TBL_COMPANY WHERE COMPANYID = @p0", company.ID);
         public CompanyFieldDescriptor[] GetCompanyFieldDescriptors() => Fields<CompanyFieldDescriptor>();
         public CompanyFieldDescriptor GetCompanyFieldDescriptor(string name)
             => GetCompanyFieldDescriptors().FirstOrDefault(f => f.Name == name) ?? throw new ArgumentException("Unknown company field '" + name + "'.");
@@ -67,7 +83,7 @@ namespace Act.Framework.Companies
 
 namespace Act.Framework.Groups
 {
-    public class Group : MutableEntity { }
+    public class Group : MutableEntity { internal override string Entity => "GROUP"; }
 
     public class GroupFieldDescriptor : MutableEntityFieldDescriptor { }
 
@@ -78,7 +94,7 @@ namespace Act.Framework.Groups
 
     public class GroupManager : MutableEntityManager<Group>
     {
-        internal GroupManager(ActFramework framework) : base(framework, "TBL_GROUP") { }
+        internal GroupManager(ActFramework framework) : base(framework) { }
         public GroupList GetGroups(SortCriteria[] sortCriteria = null) => new GroupList(All);
         public GroupList GetGroupsByID(SortCriteria[] sortCriteria, Guid[] ids) => new GroupList(ByID(ids));
         public Group CreateGroup() => Create();
@@ -90,21 +106,25 @@ namespace Act.Framework.Opportunities
 {
     public enum OpportunityStatus { Open, Won, Lost, Inactive }
 
+    /// <summary>A stage of a sales process (TBL_STAGE).</summary>
     public class Stage
     {
-        public Guid ID { get; internal set; } = Guid.NewGuid();
+        public Guid ID { get; internal set; }
     }
 
+    /// <summary>Status is STATUSNUM, the stage STAGEID; the total (TOTALEXTENDEDAMT) is the sum of the product lines.</summary>
     public class Opportunity : MutableEntity
     {
-        internal readonly List<OpportunityProduct> Products = new List<OpportunityProduct>();
-        public OpportunityStatus Status { get; set; }
-        public Stage Stage { get; set; }
+        internal override string Entity => "OPPORTUNITY";
+        public OpportunityStatus Status { get => (OpportunityStatus)Convert.ToInt32(this["STATUSNUM"] ?? 0); set => Set(Table, "STATUSNUM", (int)value); }
+        public Stage Stage { get => this["STAGEID"] is Guid id ? new Stage { ID = id } : null; set => Set(Table, "STAGEID", value?.ID); }
 
         public void UpdateProducts(OpportunityProduct[] addedProducts, OpportunityProduct[] removedProducts)
         {
-            Products.AddRange(addedProducts ?? new OpportunityProduct[0]);
-            Products.RemoveAll(p => removedProducts != null && removedProducts.Contains(p));
+            foreach (var product in addedProducts)
+                Data.Execute("INSERT INTO TBL_OPPORTUNITY_PRODUCTSERVICE (OPPORTUNITYID, PRODUCTSERVICEID) VALUES (@p0, @p1)", ID, product.ID);
+            Data.Execute("UPDATE TBL_OPPORTUNITY SET TOTALEXTENDEDAMT = (SELECT SUM(P.TOTAL) FROM TBL_PRODUCTSERVICE P INNER JOIN TBL_OPPORTUNITY_PRODUCTSERVICE L " +
+                         "ON L.PRODUCTSERVICEID = P.PRODUCTSERVICEID WHERE L.OPPORTUNITYID = @p0) WHERE OPPORTUNITYID = @p0", ID);
         }
     }
 
@@ -115,22 +135,33 @@ namespace Act.Framework.Opportunities
 
     public class OpportunityManager : MutableEntityManager<Opportunity>
     {
-        internal OpportunityManager(ActFramework framework) : base(framework, "TBL_OPPORTUNITY") { }
+        internal OpportunityManager(ActFramework framework) : base(framework) { }
         public OpportunityList GetOpportunities(SortCriteria[] sortCriteria = null) => new OpportunityList(All);
         public OpportunityList GetOpportunitiesByID(SortCriteria[] sortCriteria, Guid[] ids) => new OpportunityList(ByID(ids));
-        public Opportunity CreateOpportunity() => Create();
+
+        /// <summary>A new opportunity is open and stands at the first stage of the active sales process.</summary>
+        public Opportunity CreateOpportunity()
+        {
+            var opportunity = Create();
+            opportunity.Status = OpportunityStatus.Open;
+            opportunity.Stage = Framework.StageManager.GetStage((Guid)Data.Query("SELECT S.STAGEID FROM TBL_STAGE S INNER JOIN TBL_PROCESS P " +
+                "ON P.PROCESSID = S.PROCESSID WHERE P.ISACTIVE = 1 ORDER BY S.ORDINAL").First()["STAGEID"]);
+            return opportunity;
+        }
+
         public MutableEntityFieldDescriptor[] GetMutableEntityFieldDescriptors() => Fields<MutableEntityFieldDescriptor>();
     }
 
     public class StageManager : FrameworkManager
     {
         internal StageManager(ActFramework framework) : base(framework) { }
-        public Stage GetStage(Guid id) => Data.Stages.Find(s => s.ID == id);
+        public Stage GetStage(Guid id) => Data.Query("SELECT STAGEID FROM TBL_STAGE WHERE STAGEID = @p0", id).Select(r => new Stage { ID = (Guid)r["STAGEID"] }).FirstOrDefault();
     }
 
-    /// <summary>A product line of opportunities; the caller sets every amount (nothing is calculated here).</summary>
+    /// <summary>A product line (TBL_PRODUCTSERVICE); the caller sets every amount (nothing is calculated here).</summary>
     public class OpportunityProduct : MutableEntity
     {
+        internal override string Entity => "PRODUCTSERVICE";
         public OpportunityProductFields CustomSubEntityFields { get; } = new OpportunityProductFields();
         public ProductCalculations Calculations { get; } = new ProductCalculations();
         public string Name { get; set; }
@@ -141,6 +172,12 @@ namespace Act.Framework.Opportunities
         public decimal Quantity { get; set; }
         public decimal DiscountPrice { get; set; }
         public decimal Total { get; set; }
+
+        internal override void Save()
+        {
+            Set(Table, "NAME", Name); Set(Table, "ITEMNUMBER", ItemNumber); Set(Table, "QUANTITY", Quantity); Set(Table, "PRICE", Price); Set(Table, "TOTAL", Total);
+            base.Save();
+        }
     }
 
     public class OpportunityProductFields
@@ -167,7 +204,7 @@ namespace Act.Framework.Products
 
     public class OpportunityProductManager : MutableEntityManager<OpportunityProduct>
     {
-        internal OpportunityProductManager(ActFramework framework) : base(framework, "TBL_OPPORTUNITY_PRODUCT") { }
+        internal OpportunityProductManager(ActFramework framework) : base(framework) { }
         public OpportunityProduct CreateCustomEntity() => Create();
     }
 }

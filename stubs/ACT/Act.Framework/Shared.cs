@@ -35,7 +35,6 @@ namespace Act.Framework.Phones
     public class Country
     {
         public string Name { get; internal set; }
-        internal int Code { get; set; }
     }
 
     public class Mask { public Country Country { get; internal set; } }
@@ -57,26 +56,25 @@ namespace Act.Framework.Phones
             var value = base.GetValue(entity);
             return value is string text ? new PhoneNumber { FormattedNumber = text, RawNumber = text } : value;
         }
+
+        /// <summary>Written to the table that the field was last changed in, else to the record's main table.</summary>
+        public override void SetValue(MutableEntity entity, object value)
+            => entity.Set(entity.Changed.TryGetValue(Name, out var table) ? table : entity.Table, Name, value);
     }
 
+    /// <summary>The demo database holds no phone masks: there is no default mask and no country code for a country.</summary>
     public class PhoneManager : FrameworkManager
     {
         internal PhoneManager(ActFramework framework) : base(framework) { }
 
         public PhoneNumberFieldDescriptor GetPhoneNumberFieldDescriptor(string name)
-        {
-            var field = Data.Fields.Find(f => f.Name == name && f.ACTFieldType == FieldDataType.PhoneNumber);
-            return field == null ? null : new PhoneNumberFieldDescriptor
-            { TableName = field.TableName, Name = field.Name, DisplayName = field.DisplayName, ACTFieldType = field.ACTFieldType, IsReadOnly = field.IsReadOnly };
-        }
+            => new PhoneNumberFieldDescriptor { Name = name, DisplayName = name, ACTFieldType = FieldDataType.PhoneNumber };
 
-        public Mask GetDefaultMask(string countryName, bool useAnyMaskOfCountry)
-            => Data.Masks.Find(m => string.Equals(m.Country.Name, countryName, StringComparison.OrdinalIgnoreCase));
+        public Mask GetDefaultMask(string countryName, bool useAnyMaskOfCountry) => null;
 
-        /// <summary>The database's default mask is its first one.</summary>
-        public Mask GetDefaultMask(MutableEntity entity) => Data.Masks.FirstOrDefault();
+        public Mask GetDefaultMask(MutableEntity entity) => null;
 
-        public int GetCountryCodeFromCountry(string countryName) => GetDefaultMask(countryName, true)?.Country.Code ?? 0;
+        public int GetCountryCodeFromCountry(string countryName) => 0;
     }
 }
 
@@ -105,26 +103,35 @@ namespace Act.Framework.SupplementalFiles
 
 namespace Act.Framework.Users
 {
-    public class Role { public Guid RoleID { get; } = Guid.NewGuid(); }
+    /// <summary>A role of TBL_ROLE; users have theirs in TBL_USER.ROLEID.</summary>
+    public class Role
+    {
+        internal Role(Guid id) { RoleID = id; }
+        public Guid RoleID { get; }
+    }
 
+    /// <summary>A user of TBL_USER, shown by login name, with the contact record of its own.</summary>
     public class User
     {
-        public Guid ID { get; internal set; } = Guid.NewGuid();
+        internal ActData Data;
+        internal Guid ContactID;
+        public Guid ID { get; internal set; }
         public string DisplayName { get; internal set; }
         public Role Role { get; internal set; }
-        public Contact Contact { get; internal set; }
+        public Contact Contact => MutableEntity.Load<Contact>(Data, new[] { ContactID }).FirstOrDefault();
     }
 
     public class UserManager : FrameworkManager
     {
         internal UserManager(ActFramework framework) : base(framework) { }
-        public User GetUser(string name) => Data.Users.Find(u => string.Equals(u.DisplayName, name, StringComparison.OrdinalIgnoreCase));
+        public User GetUser(string name)
+            => Data.Query("SELECT USERID FROM TBL_USER WHERE UPPER(USERLOGIN) = UPPER(@p0)", name ?? "").Select(r => Data.User((Guid)r["USERID"])).FirstOrDefault();
     }
 
     public class RoleManager : FrameworkManager
     {
         internal RoleManager(ActFramework framework) : base(framework) { }
-        public Role Role_Administrator => Data.AdministratorRole;
+        public Role Role_Administrator => Data.Role("Administrator");
     }
 }
 

@@ -1,0 +1,170 @@
+Imports System.Data.SqlClient
+Imports System.Reflection
+Imports AltaLin.Datacontainer
+Imports AltaLin.Datacontainer.ACT7
+
+''' <summary>
+''' Jobs that write to ACT! through the SDK stand-in (stubs/ACT/Act.Framework), against the database server stand-in
+''' (stubs/ACTDatabaseServer, started by .ci/run) with its demo database Demo/ACTDemo.pad; logins Demo / demo
+''' (administrator) and Chris / chris. Each test puts back the tables it writes.
+''' </summary>
+Public Class ACTWriteTests
+
+    Private Shared ReadOnly PadFile As String = Path.GetFullPath(Path.Combine(Path.GetDirectoryName(GetType(ACTWriteTests).Assembly.Location), _
+        "../../../../../stubs/ACTDatabaseServer/Demo/ACTDemo.pad"))
+
+    ''' <summary>The licence state that a successful check of a licence named Name leaves.</summary>
+    Private Shared Sub LicensedAs(Name As String)
+        Dim Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        Dim Apps As License.ApplicationVersionList = CType(GetType(License.Manager).GetField("m_oApps", Flags).GetValue(g_Registrierung), License.ApplicationVersionList)
+        GetType(License.Manager).GetField("m_oCurrentLicense", Flags).SetValue(g_Registrierung, Apps.Item(Name))
+    End Sub
+
+    ''' <summary>A new project, then the ACT! data source of the demo database (FormAddDataContainer, FormDataSource).</summary>
+    Private Shared Sub AddACTDataSource(Main As MainWindow)
+        MainWindow.WhenOpens(Of FormNewProject)(Sub(f)
+                                                    f.txbProjectName.Text = "ACTProject"
+                                                    f.txbProjectFolder.Text = Main.Folder
+                                                    f.cmdCreate.PerformClick()
+                                                End Sub)
+        Click(Main.Form.ToolStripMain.Items(AltaLinCommandName.NewProject))
+        MainWindow.WhenOpens(Of FormAddDataContainer)(Sub(f)
+                                                         f.lvMainDataTypes.Items(0).Selected = True
+                                                         f.cmdAdd.PerformClick()
+                                                     End Sub)
+        MainWindow.WhenOpens(Of FormDataSource)(Sub(f)
+                                                    f.txbACTPadFile.Text = PadFile
+                                                    f.txbUserName.Text = "Demo"
+                                                    f.txbUserPassword.Text = "demo"
+                                                    f.cmdOK.PerformClick()
+                                                End Sub)
+        Click(Main.Form.ToolStripMain.Items(AltaLinCommandName.AddDataContainer))
+    End Sub
+
+    ''' <summary>A click on a toolbar button: its tool strip's ItemClicked, as a mouse click raises it.</summary>
+    Private Shared Sub Click(Item As ToolStripItem)
+        GetType(ToolStrip).GetMethod("OnItemClicked", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Item.Owner, {New ToolStripItemClickedEventArgs(Item)})
+    End Sub
+
+    ''' <summary>Runs Answer on the next form of type T shown modally (WhenOpens would also catch a form shown modeless).</summary>
+    Private Shared Sub WhenModal(Of T As Form)(Answer As Action(Of T))
+        Dim OnIdle As EventHandler = Nothing
+        OnIdle = Sub(sender, e)
+                     For Each Open As Form In Application.OpenForms.Cast(Of Form).ToList
+                         If TypeOf Open Is T AndAlso Open.Visible AndAlso Open.Modal Then
+                             RemoveHandler Application.Idle, OnIdle
+                             Answer(DirectCast(Open, T))
+                             If Open.Visible AndAlso Open.DialogResult = DialogResult.None Then Open.DialogResult = DialogResult.Cancel
+                             Return
+                         End If
+                     Next
+                 End Sub
+        AddHandler Application.Idle, OnIdle
+    End Sub
+
+    ''' <summary>The ACT! login form with the user and password, then the protocol of the status window.</summary>
+    Private Shared Function LogOnAndReadProtocol(User As String, Password As String, Optional Between As Action = Nothing) As Func(Of String)
+        Dim Protocol As String = Nothing
+        WhenModal(Of FormACTFrameworkerLogin)(Sub(f)
+                                                  f.txbUserName.Text = User
+                                                  f.txbUserPassword.Text = Password
+                                                  f.DialogResult = DialogResult.OK
+                                                  If Between IsNot Nothing Then Between()
+                                                  WhenModal(Of FormACTFrameworkerStatus)(Sub(s)
+                                                                                             Protocol = s.txbProtocol.Text
+                                                                                             s.DialogResult = DialogResult.OK
+                                                                                         End Sub)
+                                              End Sub)
+        Return Function() Protocol
+    End Function
+
+    ''' <summary>Answers every message box with Answer until disposed, and keeps their texts.</summary>
+    Private Class MessageBoxes
+        Implements IDisposable
+        Public ReadOnly Texts As New List(Of String)
+        Private ReadOnly OnIdle As EventHandler
+
+        Public Sub New(Answer As DialogResult)
+            Dim Kind As Type = GetType(Form).Assembly.GetType("System.Windows.Forms.MessageBox+MessageBoxForm")
+            OnIdle = Sub(sender, e)
+                         For Each Open As Form In Application.OpenForms.Cast(Of Form).ToList
+                             If Kind.IsInstanceOfType(Open) AndAlso Open.Visible AndAlso Open.DialogResult = DialogResult.None Then
+                                 Texts.Add(CStr(Kind.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Open)))
+                                 Open.DialogResult = Answer
+                             End If
+                         Next
+                     End Sub
+            AddHandler Application.Idle, OnIdle
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            RemoveHandler Application.Idle, OnIdle
+        End Sub
+    End Class
+
+    ''' <summary>Copies the tables a test writes and puts them back when disposed.</summary>
+    Private Class DemoTables
+        Implements IDisposable
+        Private ReadOnly Tables As String()
+
+        Public Sub New(ParamArray Tables As String())
+            Me.Tables = Tables
+            Execute(Tables.Select(Function(t) String.Format("CREATE TABLE dbo.SAVED_{0} AS SELECT * FROM dbo.{0};", t)))
+        End Sub
+
+        Private Shared Sub Execute(Statements As IEnumerable(Of String))
+            Using Connection As New SqlConnection("Data Source=localhost\ACT7;Initial Catalog=ACTDemo;User ID=" & ResACTSQLConnection.ConstSQLUserName)
+                Connection.Open()
+                Call New SqlCommand(String.Concat(Statements), Connection).ExecuteNonQuery()
+            End Using
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            Execute(Tables.Select(Function(t) String.Format("DELETE FROM dbo.{0}; INSERT INTO dbo.{0} SELECT * FROM dbo.SAVED_{0}; DROP TABLE dbo.SAVED_{0};", t)))
+        End Sub
+    End Class
+
+    ''' <summary>Selects the container's tree node and shows it in the top table; returns the table's rows.</summary>
+    Private Shared Function ShowInTopTable(Main As MainWindow, Category As String, Optional DataName As String = "ACT") As List(Of String)
+        Main.Form.tvProject.SelectedNode = Main.Form.tvProject.Nodes(0).Nodes(1).Nodes.Cast(Of TreeNode).First(Function(n) n.Text = Category) _
+            .Nodes.Cast(Of TreeNode).First(Function(n) n.Text = DataName)
+        Main.Form.MenuItemShowDataAtTop.PerformClick()
+        Return TableRows(Main.Form.IZTop)
+    End Function
+
+    ''' <summary>The names of the table's attributes, then its records, each joined by "|".</summary>
+    Private Shared Function TableRows(IZ As AxAxTable.AxCtrl) As List(Of String)
+        Dim Rows As New List(Of String)
+        With IZ.Table
+            Dim Attributes As New List(Of AxTable.IAttributeBase)
+            For i As Integer = 0 To .GetAllAttributes.Count - 1
+                Attributes.Add(.GetAttributeAtIndex(i))
+            Next
+            Rows.Add(String.Join("|", Attributes.Select(Function(a) a.Name)))
+            Dim Records As AxTable.IRecordIterator = .GetQualifiedRecords
+            Records.Start()
+            For i As Integer = 0 To Records.Count - 1
+                Dim r As AxTable.IRecord = Records.MoveNext
+                Rows.Add(String.Join("|", Attributes.Select(Function(a) If(a.BaseType = AxTable.AttributeBaseType.btAttribute, Convert.ToString(r(a)), ""))))
+            Next
+        End With
+        Return Rows
+    End Function
+
+    <Fact>
+    Public Sub TheLoginFormRefusesAWrongPasswordAndLogsOnWithTheRightOne()
+        Using Main As New MainWindow, Boxes As New MessageBoxes(DialogResult.No)
+            AddACTDataSource(Main)
+            ShowInTopTable(Main, "ACT Contact", "ACT Accessor")
+            Dim Protocol As Func(Of String) = LogOnAndReadProtocol("Demo", "wrong")
+            Click(Main.Form.ToolStripIZTop.Items(ResACTCmdName.EditAccessors))
+            Assert.Contains(String.Format(ResACTFrameworker.CantLogOnACTDatabase, "ACTDemo"), Protocol())
+            Assert.DoesNotContain(String.Format(ResACTFrameworker.ProtocolConnected, "ACTDemo", "LOCALHOST", "Demo"), Protocol())
+
+            ' Logged on, the access dialog opens; cancelling it changes nothing.
+            Protocol = LogOnAndReadProtocol("Demo", "demo", Sub() WhenModal(Of FormACTFrameworkerAccessSettings)(Sub(f) f.DialogResult = DialogResult.Cancel))
+            Click(Main.Form.ToolStripIZTop.Items(ResACTCmdName.EditAccessors))
+            Assert.Contains(String.Format(ResACTFrameworker.ProtocolConnected, "ACTDemo", "LOCALHOST", "Demo"), Protocol())
+        End Using
+    End Sub
+End Class
