@@ -167,4 +167,65 @@ Public Class ACTWriteTests
             Assert.Contains(String.Format(ResACTFrameworker.ProtocolConnected, "ACTDemo", "LOCALHOST", "Demo"), Protocol())
         End Using
     End Sub
+
+    <Fact>
+    Public Sub EditAccessRightsOfTheRecordsInAnAccessorContainer()
+        Using Tables As New DemoTables("TBL_CONTACT_ACL"), Main As New MainWindow, Boxes As New MessageBoxes(DialogResult.Yes)
+            LicensedAs("AltaLin4 Professional")
+            AddACTDataSource(Main)
+            Dim Before As List(Of String) = ShowInTopTable(Main, "ACT Contact", "ACT Accessor")
+            Dim Protocol As Func(Of String) = LogOnAndReadProtocol("Demo", "demo", Sub() WhenModal(Of FormACTFrameworkerAccessSettings)(
+                Sub(f)
+                    f.RadioButtonSetCustomAccess.Checked = True
+                    f.ListBoxUser.SelectedItem = f.ListBoxUser.Items.Cast(Of Object).First(Function(a) a.ToString = "Chris Miller")
+                    f.ButtonAddAccess.PerformClick()
+                    f.DialogResult = DialogResult.OK
+                End Sub))
+            Click(Main.Form.ToolStripIZTop.Items(ResACTCmdName.EditAccessors))
+            Assert.Contains(String.Format(ResACTFrameworker.ProtocolCountChanged, ResACTFrameworker.Contacts, 1), Protocol())
+            ' Eva Klein was seen by Demo User and the Sales Team, now (the reload shows it) only by Chris Miller.
+            Dim Eva As Func(Of List(Of String), String) = Function(Rows) String.Join(",", Rows.Where(Function(r) r.EndsWith("|10000000-0000-0000-0000-000000000004")).Select(Function(r) r.Substring(0, 36)))
+            Assert.Equal("80000000-0000-0000-0000-000000000001,80000000-0000-0000-0000-000000000003", Eva(Before))
+            Assert.Equal("80000000-0000-0000-0000-000000000002", Eva(TableRows(Main.Form.IZTop)))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DeleteContactActivitiesOnlyAsAnACTAdministrator()
+        Using Tables As New DemoTables("TBL_ACTIVITY", "TBL_CONTACT_ACTIVITY", "TBL_COMPANY_ACTIVITY", "TBL_GROUP_ACTIVITY", "TBL_OPPORTUNITY_ACTIVITY",
+                                      "TBL_ACCESSOR_ACTIVITY", "TBL_ACCESSOR_ACTIVITY_CLEARED", "TBL_ATTACHMENT"),
+              Main As New MainWindow, Boxes As New MessageBoxes(DialogResult.Yes)
+            LicensedAs("AltaLin4 Professional")
+            AddACTDataSource(Main)
+            Assert.Equal(4, ShowInTopTable(Main, "ACT Contact", "ACT Activity").Count)
+            Dim Protocol As Func(Of String) = LogOnAndReadProtocol("Chris", "chris")
+            Click(Main.Form.ToolStripIZTop.Items(ResACTCmdName.DeleteContactActivities))
+            Assert.Contains(ResACTContainer.ProtocolOnlyACTAdminsCanDeleteHistories, Protocol())
+            Assert.Equal(4, TableRows(Main.Form.IZTop).Count)
+
+            ' The administrator deletes their own two activities (one of them cleared); Chris's activity has no grantor for Demo.
+            Protocol = LogOnAndReadProtocol("Demo", "demo")
+            Click(Main.Form.ToolStripIZTop.Items(ResACTCmdName.DeleteContactActivities))
+            Assert.Contains(String.Format(ResACTFrameworker.ProtocolCountDeleted, ResACTFrameworker.Activities, 2), Protocol())
+            Assert.Contains(String.Format(ResACTFrameworker.ProtocolCountNotDeleted, ResACTFrameworker.Activities, 1), Protocol())
+            Dim Rows As List(Of String) = TableRows(Main.Form.IZTop)
+            Assert.Equal(2, Rows.Count)
+            Assert.StartsWith("60000000-0000-0000-0000-000000000002|", Rows(1))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DeleteContactHistories()
+        Using Tables As New DemoTables("TBL_HISTORY", "TBL_CONTACT_HISTORY", "TBL_COMPANY_HISTORY", "TBL_GROUP_HISTORY", "TBL_OPPORTUNITY_HISTORY", "TBL_ATTACHMENT"),
+              Main As New MainWindow, Boxes As New MessageBoxes(DialogResult.Yes)
+            LicensedAs("AltaLin4 Professional")
+            AddACTDataSource(Main)
+            Assert.Equal(5, ShowInTopTable(Main, "ACT Contact", "ACT History").Count)
+            Dim Protocol As Func(Of String) = LogOnAndReadProtocol("Demo", "demo")
+            Click(Main.Form.ToolStripIZTop.Items(ResACTCmdName.DeleteContactHistories))
+            Assert.Contains(String.Format(ResACTFrameworker.ProtocolCountDeleted, ResACTFrameworker.Histories, 4), Protocol())
+            Assert.Equal(1, TableRows(Main.Form.IZTop).Count)
+            Assert.Equal(1, ShowInTopTable(Main, "ACT Company", "ACT History").Count)
+        End Using
+    End Sub
 End Class
