@@ -53,6 +53,12 @@ namespace Act.UI
             statusBar.Items.Add(status);
             Controls.AddRange(new Control[] { list, statusBar, menu });
             MainMenuStrip = menu;
+            list.SelectedIndexChanged += (s, e) =>
+            {
+                if (CurrentView == ActView.ContactList) RaiseCurrentContactChanged();
+                else if (CurrentView == ActView.CompanyList) RaiseCurrentCompanyChanged();
+                else if (CurrentView == ActView.GroupList) RaiseCurrentGroupChanged();
+            };
 
             var bar = new CommandBar(MenuBarName);
             bar.ControlCollection.Add(Menu(URNFileMenu, "File", Button(URNFileMenu + "/Exit", "Exit", Close)));
@@ -259,13 +265,12 @@ namespace Act.UI
         readonly ActApplication app;
         internal UIGroupManager(ActApplication app) { this.app = app; }
 
-        /// <summary>Shows the group list with the group selected.</summary>
+        /// <summary>Shows the group list with the group selected, which raises CurrentGroupChanged.</summary>
         public void ShowGroup(Group group)
         {
             app.ApplicationState.CurrentContactQuery = group;
             app.ApplicationState.IsCurrentContactQueryAllContacts = false;
             app.ShowView(ActView.GroupList);
-            app.RaiseCurrentGroupChanged();
         }
     }
 }

@@ -438,7 +438,7 @@ Namespace Datacontainer.ACT7
             Dim ApplicationKey As Microsoft.Win32.RegistryKey = Nothing
             ' The URL is read from HKEY_CURRENT_USER, so each user's running instance registers
             ' its own endpoint.
-            Dim ApplicationKeyName As String = "SOFTWARE\Jalnelia-Solsanor\Remoting\" & RemotingName
+            Dim ApplicationKeyName As String = "SOFTWARE\DalraRel\Remoting\" & RemotingName
             Dim ApplicationKeyValue As String = "RemotingURL"
 
             ''' Den korrekten Pfad aus der Registry lesen
