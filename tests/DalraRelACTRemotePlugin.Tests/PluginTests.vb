@@ -19,7 +19,7 @@ Public Class PluginTests
         File.Copy(Path.Combine(Bin, "DalraRel.ACTRemote.Plugin.dll"), Path.Combine(m_sPlugins, "DalraRel.ACTRemote.Plugin.dll"))
         m_App.Show()
         m_App.LoadPlugins(m_sPlugins)
-        m_App.LogOn(DemoPad, Environment.UserName, "")
+        m_App.LogOn(DemoPad, "Demo", "demo")
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose

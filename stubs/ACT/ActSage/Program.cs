@@ -24,7 +24,7 @@ static class Program
         {
             ShowNavigationBar(app);
             app.LoadPlugins(Path.Combine(folder, "Plugins"));
-            try { app.LogOn(args.Length > 0 ? args[0] : Path.Combine(folder, "ACTDemo.pad"), Environment.UserName, ""); }
+            try { app.LogOn(args.Length > 0 ? args[0] : Path.Combine(folder, "ACTDemo.pad"), "Demo", "demo"); } // the demo database's login
             catch (Exception ex) { app.StatusBarTextCenter = ex.Message; }
             Application.Run(app);
         }
