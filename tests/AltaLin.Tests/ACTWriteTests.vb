@@ -228,4 +228,71 @@ Public Class ACTWriteTests
             Assert.Equal(1, ShowInTopTable(Main, "ACT Company", "ACT History").Count)
         End Using
     End Sub
+
+    ''' <summary>Runs the import into the ACT! contacts at the top from the table at the bottom; returns the protocol.</summary>
+    Private Shared Function ImportContacts(Main As MainWindow) As String
+        WhenModal(Of Import.FormSetting)(Sub(f)
+                                             Click(f.ToolStripMapping.Items(Import.ResImportCmdName.AutoMapping))
+                                             f.ListBoxSource.SelectedItem = f.ListBoxSource.Items.Cast(Of Object).First(Function(a) a.ToString = "CompanyID")
+                                             f.ListBoxDestination.SelectedItem = f.ListBoxDestination.Items.Cast(Of Object).First(Function(a) a.ToString = AltaLin.My.Resources.ResACTDomain.fdnCOMPANYID)
+                                             Click(f.ToolStripMapping.Items(Import.ResImportCmdName.AddMap))
+                                             f.CheckBoxDataOverwrites.Checked = True
+                                             f.CheckBoxCreateNewRecords.Checked = True
+                                             f.ButtonOK.PerformClick()
+                                         End Sub)
+        Dim Protocol As Func(Of String) = LogOnAndReadProtocol("Demo", "demo")
+        Click(Main.Form.ToolStripIZTop.Items(ResACTCmdName.ImportContact))
+        Return Protocol()
+    End Function
+
+    <Fact>
+    Public Sub ImportContactsFromTheOtherTable()
+        Using Tables As New DemoTables("TBL_CONTACT", "TBL_COMPANY_CONTACT"), Main As New MainWindow, Boxes As New MessageBoxes(DialogResult.Yes)
+            AddACTDataSource(Main)
+            ShowInTopTable(Main, "ACT Contact")
+            MainWindow.WhenOpens(Of FormAttributes)(Sub(f)
+                                                       For Each Item As ListViewItem In f.lvAttributes.Items
+                                                           Item.Checked = True
+                                                       Next
+                                                       f.cmdOK.PerformClick()
+                                                   End Sub)
+            Click(Main.Form.ToolStripIZTop.Items(AltaLinCommandName.SelectAttributes))
+            ' The source: a text file with the contact name to link on and the values to import, linked on the name.
+            Dim sFile As String = Path.Combine(Main.Folder, "Import.txt")
+            File.WriteAllLines(sFile, {"Anna Berger;Hamburg;Head of Purchasing;20000000-0000-0000-0000-000000000003", "Nina Neu;Berlin;CEO;20000000-0000-0000-0000-000000000002"})
+            g_CurrentProject.DataContainer.Add(New RegExpText.ContainerRegExpText("Import", sFile, "^(?<Contact>[^;]*);(?<City>[^;]*);(?<Title>[^;]*);(?<CompanyID>.*)$"))
+            g_CurrentProject.ShowInTreeView(Main.Form.tvProject)
+            Main.Form.tvProject.SelectedNode = Main.Form.tvProject.Nodes(0).Nodes.Cast(Of TreeNode).First(Function(n) n.Text.Contains("[Import]"))
+            Main.Form.MenuItemShowDataAtBottom.PerformClick()
+            MainWindow.WhenOpens(Of FormAddContainerLink)(Sub(f)
+                                                              f.cbxTopAttribute.SelectedItem = "Contact"
+                                                              f.cbxBottomAttribute.SelectedItem = "Contact"
+                                                              f.cmdAdd.PerformClick()
+                                                          End Sub)
+            Click(Main.Form.ToolStripMain.Items(AltaLinCommandName.AddAttributeLink))
+            Dim Anna As Func(Of String) = Function() TableRows(Main.Form.IZTop).Single(Function(r) r.Contains("|Anna Berger|"))
+
+            ' The demo licence imports in test mode: the protocol and the log columns tell, the database stays as it was.
+            Assert.Contains(Import.ResImport.ProtocolDemoExecution, ImportContacts(Main))
+            Assert.Contains("|München|Alpha Maschinenbau GmbH|", Anna())
+            Assert.Equal(6, TableRows(Main.Form.IZTop).Count)
+
+            LicensedAs("AltaLin4 Professional")
+            Dim Protocol As String = ImportContacts(Main)
+            Assert.Contains(String.Format(Import.ResImport.ProtocolCountOfCreatedRecords, 1), Protocol)
+            Assert.Contains(String.Format(Import.ResImport.ProtocolCountOfNotChangedBecauseOfAnError, 0), Protocol)
+            ' The reload shows the linked contact changed and linked with another company, and the new one.
+            Assert.Contains("|Hamburg|Beta Handel AG|20000000-0000-0000-0000-000000000003|", Anna())
+            Assert.EndsWith("|Head of Purchasing", Anna())
+            Dim Nina As String = TableRows(Main.Form.IZTop).Single(Function(r) r.Contains("|Nina Neu|"))
+            Assert.Contains("|Nina Neu|0 (Contact)|", Nina)
+            Assert.Contains("|Berlin|Alpha Service GmbH|20000000-0000-0000-0000-000000000002|", Nina)
+            Assert.EndsWith("|CEO", Nina)
+            ' The log columns in the source table.
+            Dim Source As List(Of String) = TableRows(Main.Form.IZBottom)
+            Assert.Equal("Contact|City|Title|CompanyID|" & Import.ResImport.AttributeNameACTImportInfo & "|" & Import.ResImport.AttributeNameACTImportError, Source(0))
+            Assert.EndsWith("|" & String.Format(ResACTFrameworker.MaskRecordImportInfo, 3, 1, 0) & "|", Source(1))
+            Assert.EndsWith("|" & String.Format(Import.ResImport.LogCreated, String.Format(ResACTFrameworker.MaskRecordImportInfo, 3, 1, 0)) & "|", Source(2))
+        End Using
+    End Sub
 End Class

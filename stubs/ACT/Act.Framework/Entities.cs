@@ -47,7 +47,13 @@ namespace Act.Framework.Contacts
         internal ContactManager(ActFramework framework) : base(framework) { }
         public ContactList GetContacts(SortCriteria[] sortCriteria = null) => new ContactList(All) { SortCriteria = sortCriteria };
         public ContactList GetContactsByID(SortCriteria[] sortCriteria, Guid[] ids) => new ContactList(ByID(ids)) { SortCriteria = sortCriteria };
-        public Contact CreateContact() => Create();
+        /// <summary>A new contact is of the type contact (TYPENUM 0), not user.</summary>
+        public Contact CreateContact()
+        {
+            var contact = Create();
+            contact.Set(contact.Table, "TYPENUM", 0);
+            return contact;
+        }
         public ContactFieldDescriptor[] GetContactFieldDescriptors() => Fields<ContactFieldDescriptor>();
     }
 }

@@ -3773,10 +3773,10 @@ endproc:
 
                 For i = 0 To FieldNames.Length - 1
                     'Pruefen ob es sich um eine Kontakt-Firmenverlinkung handelt
-                    If lACTDomain = ACTFrameworker.DataDomain.Contact And FieldNames(i).ToLower = "COMPANYID".ToLower Then
+                    If lACTDomain = ACTFrameworker.DataDomain.Contact And FieldNames(i).ToLower = ResACTDomain.fdnCOMPANYID.ToLower Then
 
-                        ' The names COMPANYID and STAGEID, and the status and total-amount display
-                        ' names, are matched case-insensitively. They are handled by dedicated
+                        ' The company ID display name, the name STAGEID, and the status and
+                        ' total-amount display names, are matched case-insensitively. They are handled by dedicated
                         ' routines instead of a field descriptor. Those routines return False both
                         ' for skipped values and for errors. Errors are counted inside them, and a
                         ' skip lands in neither counter.
