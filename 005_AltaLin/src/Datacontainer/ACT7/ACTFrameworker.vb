@@ -4432,9 +4432,7 @@ endproc:
 
             If newStageID = Guid.Empty And Not bEmptyOverwrites Then GoTo endproc
 
-            If oOpportunity.Stage.ID <> Guid.Empty And Not bDataOverwrites Then
-
-            End If
+            If oOpportunity.Stage.ID <> Guid.Empty And Not bDataOverwrites Then GoTo endproc
 
             'Leerer Stage-ID
 
@@ -4549,7 +4547,7 @@ endproc:
             ' The amount is parsed with the current culture.
             If Not Decimal.TryParse(sPrice, decPrice) Then
 
-                SetImportError(ResACTFrameworker.ErrorEntityIsNotAnOpportunity)
+                SetImportError(String.Format(ResACTFrameworker.ErrorUnableToConvertValueXToDecimal, sPrice))
 
                 m_lImportErrors += 1
 
@@ -4590,7 +4588,7 @@ endproc:
 
                     m_lImportErrors += 1
 
-                    SetImportError(String.Format(ResACTFrameworker.ErrorWhileSettingStageIDForOpportunity, sPrice) & " " & ex.Message)
+                    SetImportError(String.Format(ResACTFrameworker.ErrorWhileAddingProductPriceXToOpportunity, sPrice) & " " & ex.Message)
 
                     GoTo endproc
 

@@ -384,7 +384,7 @@ Namespace Datacontainer.ACT7.Import
             Act = New ACTFrameworker(fStatus.txbProtocol, fStatus.plStatus)
             Act.Connect(m_ACTHostName, m_ACTDatabaseName, g_Configuration.ACT.DefaultUserName, "", True)
 
-            If Not Act.IsConnected Then Return
+            If Not Act.IsConnected Then GoTo CloseStatus
 
             Act.PrintProtocol(ResImport.ProtocolDataImportToACT)
             datStart = Now
@@ -547,6 +547,7 @@ Namespace Datacontainer.ACT7.Import
             m_bDataChanged = (iImport > 0 Or iCreated > 0)
             m_IZSource.Table.Refresh()
 
+CloseStatus:
             If fStatus IsNot Nothing Then
                 fStatus.Running = False
                 fStatus.Hide()
