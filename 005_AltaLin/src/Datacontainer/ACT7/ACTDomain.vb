@@ -3090,8 +3090,8 @@ Namespace Datacontainer.ACT7
             'Company Company
             oField = New ACTField
             ' A second TBL_COMPANY join for the parent. Its type column differs from the root
-            ' field's, so it gets its own alias. The join is inner, so companies without a
-            ' matching parent drop out when this field is selected.
+            ' field's, so it gets its own alias. The join is left outer, so companies without a
+            ' parent keep their row with NULL as the parent name.
             With oField
                 .Name = "NAME"
                 .DisplayName = My.Resources.ResACTDomain.fdnCOMPANYPARENT
@@ -3100,7 +3100,7 @@ Namespace Datacontainer.ACT7
                 .Table = "TBL_COMPANY"
                 .TableTypeNum = ACTTableTypeNum.NonCustomBase
                 .Type = ACTFieldDataType.Character
-                .FieldTypeNum = ACTFieldTypeNum.ReferenceWithJoinColumn
+                .FieldTypeNum = ACTFieldTypeNum.ReferenceWithLeftOuterJoinColumn
                 .Reference = New ACTReferenceField("dbo.TBL_COMPANY.NAME", "dbo.TBL_COMPANY.PARENTCOMPANYID", Nothing, "dbo.TBL_COMPANY.COMPANYID", "", "")
             End With
             m_Fields.Add(oField)
@@ -3168,7 +3168,7 @@ Namespace Datacontainer.ACT7
 
             'Group Group
             oField = New ACTField
-            ' Unlike the company parent, this join is left outer, so groups without a matching
+            ' Like the company parent, this join is left outer, so groups without a matching
             ' parent keep their row with NULL as the parent name.
             With oField
                 .Name = "NAME"
