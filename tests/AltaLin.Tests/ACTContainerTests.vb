@@ -1,0 +1,259 @@
+Imports System.Data.SqlClient
+Imports System.Reflection
+Imports AltaLin.Datacontainer
+Imports AltaLin.Datacontainer.ACT7
+
+''' <summary>
+''' ACT! containers against the database server stand-in (stubs/ACTDatabaseServer, started by .ci/run)
+''' with its demo database Demo/ACTDemo.pad, login Demo / demo.
+''' </summary>
+Public Class ACTContainerTests
+
+    Private Shared ReadOnly PadFile As String = Path.GetFullPath(Path.Combine(Path.GetDirectoryName(GetType(ACTContainerTests).Assembly.Location), _
+        "../../../../../stubs/ACTDatabaseServer/Demo/ACTDemo.pad"))
+
+    ''' <summary>A new project through the toolbar, then an ACT! data source through FormAddDataContainer and FormDataSource.</summary>
+    Private Shared Sub AddACTDataSource(Main As MainWindow, Optional Answer As Action(Of FormDataSource) = Nothing)
+        g_CurrentProject = Nothing ' as at the program's start
+        MainWindow.WhenOpens(Of FormNewProject)(Sub(f)
+                                                    f.txbProjectName.Text = "ACTProject"
+                                                    f.txbProjectFolder.Text = Main.Folder
+                                                    f.cmdCreate.PerformClick()
+                                                End Sub)
+        Click(Main.Form.ToolStripMain.Items(AltaLinCommandName.NewProject))
+        MainWindow.WhenOpens(Of FormAddDataContainer)(Sub(f)
+                                                         f.lvMainDataTypes.Items(0).Selected = True
+                                                         f.cmdAdd.PerformClick()
+                                                     End Sub)
+        MainWindow.WhenOpens(Of FormDataSource)(If(Answer, Sub(f) LogOn(f, PadFile, "demo")))
+        Click(Main.Form.ToolStripMain.Items(AltaLinCommandName.AddDataContainer))
+    End Sub
+
+    Private Shared Sub LogOn(f As FormDataSource, Pad As String, Password As String)
+        f.txbACTPadFile.Text = Pad
+        f.txbUserName.Text = "Demo"
+        f.txbUserPassword.Text = Password
+        f.cmdOK.PerformClick()
+    End Sub
+
+    ''' <summary>A click on a toolbar button: its tool strip's ItemClicked, as a mouse click raises it.</summary>
+    Private Shared Sub Click(Item As ToolStripItem)
+        GetType(ToolStrip).GetMethod("OnItemClicked", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Item.Owner, {New ToolStripItemClickedEventArgs(Item)})
+    End Sub
+
+    ''' <summary>Answers every message box that opens until disposed, and keeps their texts.</summary>
+    Private Class MessageBoxes
+        Implements IDisposable
+        Public ReadOnly Texts As New List(Of String)
+        Private ReadOnly OnIdle As EventHandler
+
+        Public Sub New(Optional Answer As DialogResult = DialogResult.OK)
+            Dim Kind As Type = GetType(Form).Assembly.GetType("System.Windows.Forms.MessageBox+MessageBoxForm")
+            OnIdle = Sub(sender, e)
+                         For Each Open As Form In Application.OpenForms.Cast(Of Form).ToList
+                             If Kind.IsInstanceOfType(Open) AndAlso Open.Visible AndAlso Open.DialogResult = DialogResult.None Then
+                                 Texts.Add(CStr(Kind.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Open)))
+                                 Open.DialogResult = Answer
+                             End If
+                         Next
+                     End Sub
+            AddHandler Application.Idle, OnIdle
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            RemoveHandler Application.Idle, OnIdle
+        End Sub
+    End Class
+
+    Private Shared Function DatabaseNode(Main As MainWindow) As TreeNode
+        Return Main.Form.tvProject.Nodes(0).Nodes(1)
+    End Function
+
+    ''' <summary>Selects the tree node of the container and shows it in the top table.</summary>
+    Private Shared Function ShowInTopTable(Main As MainWindow, Category As String, Optional DataName As String = "ACT") As List(Of String)
+        Main.Form.tvProject.SelectedNode = DatabaseNode(Main).Nodes.Cast(Of TreeNode).First(Function(n) n.Text = Category).Nodes.Cast(Of TreeNode).First(Function(n) n.Text = DataName)
+        Main.Form.MenuItemShowDataAtTop.PerformClick()
+        Return TableRows(Main.Form.IZTop)
+    End Function
+
+    ''' <summary>The names of the table's attributes, then its records, each joined by "|".</summary>
+    Private Shared Function TableRows(IZ As AxAxTable.AxCtrl) As List(Of String)
+        Dim Rows As New List(Of String)
+        With IZ.Table
+            Dim Attributes As New List(Of AxTable.IAttributeBase)
+            For i As Integer = 0 To .GetAllAttributes.Count - 1
+                Attributes.Add(.GetAttributeAtIndex(i))
+            Next
+            Rows.Add(String.Join("|", Attributes.Select(Function(a) a.Name)))
+            Dim Records As AxTable.IRecordIterator = .GetQualifiedRecords
+            Records.Start()
+            For i As Integer = 0 To Records.Count - 1
+                Dim r As AxTable.IRecord = Records.MoveNext
+                Rows.Add(String.Join("|", Attributes.Select(Function(a) If(a.BaseType = AxTable.AttributeBaseType.btAttribute, Convert.ToString(r(a)), ""))))
+            Next
+        End With
+        Return Rows
+    End Function
+
+    ''' <summary>Checks every attribute of the container shown in the top table in FormAttributes.</summary>
+    Private Shared Sub SelectAllAttributes(Main As MainWindow)
+        MainWindow.WhenOpens(Of FormAttributes)(Sub(f)
+                                                   For Each Item As ListViewItem In f.lvAttributes.Items
+                                                       Item.Checked = True
+                                                   Next
+                                                   f.cmdOK.PerformClick()
+                                               End Sub)
+        Click(Main.Form.ToolStripIZTop.Items(AltaLinCommandName.SelectAttributes))
+    End Sub
+
+    <Fact>
+    Public Sub AddACTDataSourceChecksTheLoginAndShowsAllContainersInTheTree()
+        Using Main As New MainWindow
+            Dim Shown As String = Nothing, WrongLogin As String = Nothing
+            AddACTDataSource(Main, Sub(f)
+                                       LogOn(f, PadFile, "wrong")
+                                       WrongLogin = f.ErrorProvider.GetError(f.txbUserName)
+                                       LogOn(f, PadFile, "demo")
+                                       Shown = f.txbHostName.Text & "|" & f.txbDatabaseName.Text & "|" & f.txbDatabaseVersion.Text & "|" & f.ErrorProvider.GetError(f.txbUserName)
+                                   End Sub)
+            Assert.Equal(ResACTDatabase.ErrorProviderPleaseEnterAValidUserName, WrongLogin)
+            Assert.Equal("localhost\ACT7|ACTDemo|14.0.0.0|", Shown)
+
+            Dim Database As TreeNode = DatabaseNode(Main)
+            Assert.Equal("[ACTDemo]  localhost_ACT7", Database.Text)
+            Dim Tree As String = String.Join(";", Database.Nodes.Cast(Of TreeNode).Select(Function(c) c.Text & ":" & String.Join(",", c.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))))
+            Assert.Equal("ACT Contact:ACT,ACT History,ACT Notes,ACT Activity,ACT Opportunity,ACT Accessor;" & _
+                         "ACT Company:ACT,ACT History,ACT Notes,ACT Activity,ACT Opportunity,ACT Accessor;" & _
+                         "ACT Group:ACT,ACT History,ACT Notes,ACT Activity,ACT Opportunity,ACT Accessor;" & _
+                         "ACT Opportunity All:ACT,ACT History,ACT Notes,ACT Activity,ACT Accessor", Tree)
+            Assert.Equal(23, g_CurrentProject.DataContainer.Count)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub EachKindShowsTheRowsOfTheDemoDatabaseInATable()
+        Dim ZoneField As FieldInfo = GetType(TimeZone).GetField("currentTimeZone", BindingFlags.NonPublic Or BindingFlags.Static)
+        Dim Zone As String = Environment.GetEnvironmentVariable("TZ")
+        ' ACT! keeps UTC; the tables show local time, here that of Berlin (winter +1 h, summer +2 h).
+        Environment.SetEnvironmentVariable("TZ", "Europe/Berlin")
+        TimeZoneInfo.ClearCachedData()
+        ZoneField.SetValue(Nothing, Nothing)
+        Try
+            Using Main As New MainWindow, Boxes As New MessageBoxes
+                AddACTDataSource(Main)
+                Dim Counts As New List(Of String)
+                For Each Category As TreeNode In DatabaseNode(Main).Nodes
+                    For Each Node As TreeNode In Category.Nodes
+                        Counts.Add(ShowInTopTable(Main, Category.Text, Node.Text).Count - 1 & "")
+                    Next
+                Next
+                Assert.Equal("5,4,2,3,3,3;4,2,1,1,3,3;4,1,1,1,2,3;3,2,1,1,3", String.Join(";", {0, 6, 12, 18}.Select(Function(i) String.Join(",", Counts.Skip(i).Take(If(i = 18, 5, 6))))))
+
+                Assert.Equal({"CONTACTID|Contact|Type",
+                              "10000000-0000-0000-0000-000000000001|Demo User|1 (User)",
+                              "10000000-0000-0000-0000-000000000002|Anna Berger|0 (Contact)",
+                              "10000000-0000-0000-0000-000000000003|Max Huber|0 (Contact)",
+                              "10000000-0000-0000-0000-000000000004|Eva Klein|0 (Contact)",
+                              "10000000-0000-0000-0000-000000000005|Chris Miller|1 (User)"}, ShowInTopTable(Main, "ACT Contact"))
+                Assert.Equal("40000000-0000-0000-0000-000000000001|Offer follow-up|" & New Date(2024, 2, 5, 10, 0, 0).ToString & "|Call Completed|Call|10000000-0000-0000-0000-000000000002",
+                             ShowInTopTable(Main, "ACT Contact", "ACT History")(1))
+                Assert.Equal("60000000-0000-0000-0000-000000000001|1|" & New Date(2024, 4, 2, 10, 30, 0).ToString & "|Call about delivery dates|Call|10000000-0000-0000-0000-000000000002|Demo User|0 (Accepted)|",
+                             ShowInTopTable(Main, "ACT Contact", "ACT Activity")(1))
+                Assert.Equal("50000000-0000-0000-0000-000000000002|" & New Date(2024, 2, 13, 11, 0, 0).ToString & "|Credit limit raised to 50.000 EUR.|20000000-0000-0000-0000-000000000001",
+                             ShowInTopTable(Main, "ACT Company", "ACT Notes")(1))
+                Assert.Equal("70000000-0000-0000-0000-000000000002|Service contract 2024|10000000-0000-0000-0000-000000000003||20000000-0000-0000-0000-000000000002|Order",
+                             ShowInTopTable(Main, "ACT Opportunity All")(2))
+                Assert.Empty(Boxes.Texts)
+            End Using
+        Finally
+            Environment.SetEnvironmentVariable("TZ", Zone)
+            TimeZoneInfo.ClearCachedData()
+            ZoneField.SetValue(Nothing, Nothing)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TheDemoLicenceShowsAtMost1000Contacts()
+        Using Connection As New SqlConnection("Data Source=localhost\ACT7;Initial Catalog=ACTDemo;User ID=" & ResACTSQLConnection.ConstSQLUserName)
+            Connection.Open()
+            Dim Command As New SqlCommand("INSERT INTO TBL_CONTACT (CONTACTID, FULLNAME, TYPENUM) WITH RECURSIVE n(i) AS (SELECT 1 UNION ALL SELECT i + 1 FROM n WHERE i < @Count) " & _
+                                          "SELECT printf('C0000000-0000-0000-0000-%012d', i), 'Contact ' || i, 0 FROM n", Connection)
+            Command.Parameters.AddWithValue("@Count", 1200)
+            Command.ExecuteNonQuery()
+            Try
+                Using Main As New MainWindow, Boxes As New MessageBoxes
+                    AddACTDataSource(Main)
+                    Assert.Equal(1001, ShowInTopTable(Main, "ACT Contact").Count)
+                    Assert.Equal({ResAltaLin.VersionMsgOnly1000ACTContactsInDemoMode & vbCrLf & String.Format(ResAltaLin.VersionRestriction, License.ApplicationType.AltaLin_Basic.ToString)}, Boxes.Texts)
+                End Using
+            Finally
+                Command = New SqlCommand("DELETE FROM TBL_CONTACT WHERE CONTACTID LIKE 'C0000000%'", Connection)
+                Command.ExecuteNonQuery()
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AttributesComeFromTheACTFieldCatalogue()
+        Using Main As New MainWindow, Boxes As New MessageBoxes
+            AddACTDataSource(Main)
+            ShowInTopTable(Main, "ACT Company")
+            SelectAllAttributes(Main)
+            Dim Rows As List(Of String) = TableRows(Main.Form.IZTop)
+            Assert.Equal("Company ID|Company|CONTACTID|Access Level|City|Company ID/Status|Contact ID|Create Date|Parent Company|Parent Company ID|Phone|Root Company|Web Site", Rows(0))
+            ' Every company, with or without a parent company, once per contact of each of the two contact links.
+            Assert.Equal(7, Rows.Count)
+            Assert.Equal("20000000-0000-0000-0000-000000000002|Alpha Service GmbH|10000000-0000-0000-0000-000000000003|Public|Augsburg|Customer|10000000-0000-0000-0000-000000000003|" & _
+                         New Date(2023, 3, 1, 12, 0, 0).Add(TimeZone.CurrentTimeZone.GetUtcOffset(New Date(2023, 3, 1, 12, 0, 0))).ToString & _
+                         "|Alpha Maschinenbau GmbH|20000000-0000-0000-0000-000000000001|+49 821 555-0|Alpha Maschinenbau GmbH|www.alpha-service.example", Rows(5))
+            Assert.StartsWith("20000000-0000-0000-0000-000000000003|Beta Handel AG|10000000-0000-0000-0000-000000000004|Limited|Wien|Prospect|", Rows(6))
+
+            ShowInTopTable(Main, "ACT Contact")
+            SelectAllAttributes(Main)
+            Rows = TableRows(Main.Form.IZTop)
+            Assert.Contains("|Hobby|", Rows(0))
+            Assert.Contains("|Record Manager|", Rows(0))
+            Assert.Contains("|Sailing|Customer|Berger|+49 89 1234-20|Demo|Purchasing", Rows(2))
+            Assert.Contains("|K-10002|", Rows(4))
+            Assert.Empty(Boxes.Texts)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub EditTheDataSourceMovesAllContainersToTheNewServer()
+        Using Main As New MainWindow, Boxes As New MessageBoxes
+            AddACTDataSource(Main)
+            Dim OtherPad As String = Path.Combine(Main.Folder, "ACTDemo127.pad")
+            File.WriteAllText(OtherPad, "<ACTDatabase name=""ACTDemo"" host=""127.0.0.1"" />")
+            Main.Form.tvProject.SelectedNode = DatabaseNode(Main)
+            MainWindow.WhenOpens(Of FormDataSource)(Sub(f) LogOn(f, OtherPad, "demo"))
+            Main.Form.MenuItemEditDataSource.PerformClick()
+
+            Assert.Equal({ResAltaLin.MessageAttenttionBeforeEditDataSource}, Boxes.Texts)
+            Assert.Equal("[ACTDemo]  127.0.0.1_ACT7", DatabaseNode(Main).Text)
+            Assert.All(g_CurrentProject.DataContainer.Cast(Of IDataContainer), Sub(dc) Assert.Equal("127.0.0.1\ACT7", dc.SourceName))
+            Assert.Equal(6, ShowInTopTable(Main, "ACT Contact").Count)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SaveAndReopenAProjectWithACTContainers()
+        Dim Folder As String
+        Using Main As New MainWindow, Boxes As New MessageBoxes
+            AddACTDataSource(Main)
+            ShowInTopTable(Main, "ACT Contact")
+            SelectAllAttributes(Main)
+            Main.Form.MenuItemSaveProject.PerformClick()
+            Folder = Main.Folder
+            Using Reopened As New MainWindow
+                Reopened.Form.CommandProjectOpen(Path.Combine(Folder, "ACTProject." & ResAltaLin.FileExtensionProject))
+                Assert.Equal(23, g_CurrentProject.DataContainer.Count)
+                Assert.Equal(DatabaseNode(Main).Nodes.Count, DatabaseNode(Reopened).Nodes.Count)
+                Dim Rows As List(Of String) = ShowInTopTable(Reopened, "ACT Contact")
+                Assert.Equal(TableRows(Main.Form.IZTop), Rows)
+                Assert.Contains("|Hobby|", Rows(0))
+            End Using
+            Assert.Empty(Boxes.Texts)
+        End Using
+    End Sub
+End Class
