@@ -254,9 +254,9 @@ Partial Public Class FormMain
             Select Case e.ClickedItem.Name
 
                     ' Command: Print
-                Case AltaLinCommandText.PrintTable
+                Case AltaLinCommandName.PrintTable
                     oCurrentAxAxTable.Table.PrintTable()
-                Case AltaLinCommandText.EditPrintPreferences
+                Case AltaLinCommandName.EditPrintPreferences
                     oCurrentAxAxTable.Table.PageSetup()
                 Case AltaLinCommandName.PrintPreview
                     oCurrentAxAxTable.Table.PrintPreview()

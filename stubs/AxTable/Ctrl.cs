@@ -37,6 +37,7 @@ namespace AxTable
         private CultureInfo culture = CultureInfo.CurrentCulture;
         private Font bold;
         private int printRow;
+        private static readonly StringFormat unclipped = new StringFormat(StringFormatFlags.NoWrap | StringFormatFlags.NoClip);
 
         public Ctrl()
         {
@@ -344,8 +345,10 @@ namespace AxTable
 
         #region Printing
         public void PageSetup() { using (var d = new PageSetupDialog { Document = printDocument }) d.ShowDialog(this); }
-        public void PrintPreview() { using (var d = new PrintPreviewDialog { Document = printDocument }) d.ShowDialog(this); }
-        public void PrintTable() { using (var d = new PrintDialog { Document = printDocument, UseEXDialog = true }) if (d.ShowDialog(this) == DialogResult.OK) printDocument.Print(); }
+        // Mono's preview keeps a controller with a status dialog that it finds on the document (left there by printing),
+        // and would print with it; and it leaves its own there: each sets the controller it needs.
+        public void PrintPreview() { printDocument.PrintController = new PreviewPrintController(); using (var d = new PrintPreviewDialog { Document = printDocument }) d.ShowDialog(this); }
+        public void PrintTable() { printDocument.PrintController = new StandardPrintController(); using (var d = new PrintDialog { Document = printDocument, UseEXDialog = true }) if (d.ShowDialog(this) == DialogResult.OK) printDocument.Print(); }
 
         /// <summary>Prints the shown columns of the qualified records, a header line on every page.</summary>
         private void PrintPage(object sender, PrintPageEventArgs e)
@@ -355,7 +358,9 @@ namespace AxTable
             float height = grid.Font.GetHeight(e.Graphics) + 4, y = m.Top, width = columns.Count == 0 ? 0 : (float)m.Width / columns.Count;
             void Line(Func<Attr, string> text, Font font)
             {
-                for (int i = 0; i < columns.Count; i++) e.Graphics.DrawString(text(columns[i]), font, Brushes.Black, new RectangleF(m.Left + i * width, y, width - 2, height));
+                // libgdiplus measures printer text at the printer's resolution and drops (or clips away) a line that
+                // then seems not to fit its cell, so cells are neither clipped nor wrapped.
+                for (int i = 0; i < columns.Count; i++) e.Graphics.DrawString(text(columns[i]), font, Brushes.Black, new RectangleF(m.Left + i * width, y, width - 2, height), unclipped);
                 y += height;
             }
             Line(a => a.Name, Bold);
