@@ -92,13 +92,12 @@ Public Class MainWindowTests
                 ' A command of the table's own bar lets FormMain update its toolbar for the records.
                 DirectCast(DirectCast(Table, Control).Controls.Find("Query", True)(0), ToolStrip).Items("ShowAll").PerformClick()
                 ' A click on a toolbar button reaches FormMain through its toolbar's ItemClicked.
-                Dim Button = Function(Command As String) New ToolStripItemClickedEventArgs(.ToolStripIZTop.Items(Command))
-                Dim Click = Sub(e As ToolStripItemClickedEventArgs) GetType(ToolStrip).GetMethod("OnItemClicked", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(.ToolStripIZTop, {e})
+                Dim Click = Sub(Command As String) GetType(ToolStrip).GetMethod("OnItemClicked", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(.ToolStripIZTop, {New ToolStripItemClickedEventArgs(.ToolStripIZTop.Items(Command))})
 
                 Directory.CreateDirectory(PrintedFolder)
                 Dim Before As String() = Directory.GetFiles(PrintedFolder, "*.pdf")
                 WhenOpens(Function(f) f.Text = "Print", Sub(f) f.AcceptButton.PerformClick())
-                Click(Button(AltaLinCommandName.PrintTable))
+                Click(AltaLinCommandName.PrintTable)
                 Dim Printed As String() = {}
                 For i As Integer = 1 To 60
                     Printed = Directory.GetFiles(PrintedFolder, "*.pdf").Except(Before).ToArray
@@ -115,7 +114,7 @@ Public Class MainWindowTests
                                                                  Setup = True
                                                                  f.AcceptButton.PerformClick()
                                                              End Sub)
-                Click(Button(AltaLinCommandName.EditPrintPreferences))
+                Click(AltaLinCommandName.EditPrintPreferences)
                 Assert.True(Setup)
 
                 Dim Pages As Integer
@@ -123,7 +122,7 @@ Public Class MainWindowTests
                                                                 AddHandler Preview.Document.PrintPage, Sub(s, e) Pages += 1
                                                                 Preview.PrintPreviewControl.Refresh()
                                                             End Sub)
-                Click(Button(AltaLinCommandName.PrintPreview))
+                Click(AltaLinCommandName.PrintPreview)
                 Assert.Equal(1, Pages)
             End With
         End Using
