@@ -176,11 +176,13 @@ Public Class MainWindowTests
                 Environment.SetEnvironmentVariable("PATH", OldPath)
             End Try
         End Using
-        For i As Integer = 1 To 20
-            If File.Exists(Path.Combine(Shell, "opened")) Then Exit For
+        Dim Opened As New FileInfo(Path.Combine(Shell, "opened"))
+        For i As Integer = 1 To 40
+            Opened.Refresh()
+            If Opened.Exists AndAlso Opened.Length >= ResAltaLin.URLAltaLinVarianten.Length Then Exit For
             Threading.Thread.Sleep(250)
         Next
-        Assert.EndsWith(ResAltaLin.URLAltaLinVarianten, File.ReadAllText(Path.Combine(Shell, "opened")))
+        Assert.EndsWith(ResAltaLin.URLAltaLinVarianten, File.ReadAllText(Opened.FullName))
         Directory.Delete(Shell, True)
     End Sub
 
