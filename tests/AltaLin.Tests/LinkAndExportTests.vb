@@ -3,30 +3,6 @@ Imports Excel = Microsoft.Office.Interop.Excel
 
 Public Class LinkAndExportTests
 
-    ''' <summary>Answers every message box with OK (or the given answer) and keeps its text.</summary>
-    Private Class Messages
-        Implements IDisposable
-        Public ReadOnly Texts As New List(Of String)
-        Private ReadOnly OnIdle As EventHandler
-
-        Public Sub New(Optional ByVal Answer As DialogResult = DialogResult.OK)
-            OnIdle = Sub(sender, e)
-                         For Each Open As Form In Application.OpenForms.Cast(Of Form).ToArray
-                             If Open.GetType.Name = "MessageBoxForm" AndAlso Open.Visible Then
-                                 Texts.Add(CStr(Open.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Open)))
-                                 Open.DialogResult = Answer
-                                 Open.Close()
-                             End If
-                         Next
-                     End Sub
-            AddHandler Application.Idle, OnIdle
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            RemoveHandler Application.Idle, OnIdle
-        End Sub
-    End Class
-
     Private Shared Sub AddTextContainer(ByVal Main As MainWindow, ByVal Name As String, ByVal Lines As String(), ByVal Pattern As String)
         Dim sFile As String = Path.Combine(Main.Folder, Name & ".txt")
         File.WriteAllLines(sFile, Lines)
@@ -98,7 +74,7 @@ Public Class LinkAndExportTests
 
     <Fact>
     Public Sub AddingAttributeLinksAddsTheirButtonsToBothTables()
-        Using Main As New MainWindow, Answers As New Messages
+        Using Main As New MainWindow, Answers As New MessageBoxes(DialogResult.Yes)
             ShowCustomersAndOrders(Main)
             Dim Pairs = From t In {"Nr", "Name", "City", "Since"} From b In {"Order", "Customer", "Item"} Select t, b
             For Each Pair In Pairs.Take(10)
@@ -118,7 +94,7 @@ Public Class LinkAndExportTests
 
     <Fact>
     Public Sub DerivedDateAttributesFollowTheSelectedDateAttribute()
-        Using Main As New MainWindow, Answers As New Messages
+        Using Main As New MainWindow, Answers As New MessageBoxes(DialogResult.Yes)
             ShowCustomersAndOrders(Main)
             Dim Table As AxTable.ITable = Main.Form.IZTop.Table
             Dim Since As AxTable.IAttribute = Table.GetAttributeAtName("Since", 1)
@@ -150,7 +126,7 @@ Public Class LinkAndExportTests
 
     <Fact>
     Public Sub AttributesWithSeveralOrEmptyValuesAreSelected()
-        Using Main As New MainWindow, Answers As New Messages
+        Using Main As New MainWindow, Answers As New MessageBoxes(DialogResult.Yes)
             ShowCustomersAndOrders(Main)
             Dim Table As AxTable.ITable = Main.Form.IZBottom.Table
             Dim Chosen As New List(Of String)
@@ -178,7 +154,7 @@ Public Class LinkAndExportTests
 
     <Fact>
     Public Sub RemovingALinkRemovesItsButtons()
-        Using Main As New MainWindow, Answers As New Messages
+        Using Main As New MainWindow, Answers As New MessageBoxes(DialogResult.Yes)
             ShowCustomersAndOrders(Main)
             AddLink(Main, "Nr", "Customer")
             AddLink(Main, "Name", "Item")
@@ -201,7 +177,7 @@ Public Class LinkAndExportTests
 
     <Fact>
     Public Sub ALinkZoomsOrMarksTheRecordsWithTheSameValuesInTheOtherTable()
-        Using Main As New MainWindow, Answers As New Messages
+        Using Main As New MainWindow, Answers As New MessageBoxes(DialogResult.Yes)
             ShowCustomersAndOrders(Main)
             AddLink(Main, "Nr", "Customer")
             Dim Top As AxAxTable.AxCtrl = Main.Form.IZTop, Bottom As AxAxTable.AxCtrl = Main.Form.IZBottom
@@ -273,7 +249,7 @@ Public Class LinkAndExportTests
 
     <Fact>
     Public Sub ExportToExcelAsHistogramRawDeduplicatedAndPivotData()
-        Using Main As New MainWindow, Answers As New Messages
+        Using Main As New MainWindow, Answers As New MessageBoxes(DialogResult.Yes)
             ShowCustomersAndOrders(Main)
             Dim Table As AxTable.ITable = Main.Form.IZBottom.Table
             Dim Book As String = Path.Combine(Main.Folder, "Orders.xlsx")
@@ -317,7 +293,7 @@ Public Class LinkAndExportTests
     End Sub
     <Fact>
     Public Sub ExportToCSVWritesTheFileAndItsSchema()
-        Using Main As New MainWindow, Answers As New Messages
+        Using Main As New MainWindow, Answers As New MessageBoxes(DialogResult.Yes)
             ShowCustomersAndOrders(Main)
             LicensedAs("AltaLin4 Enterprise")
             Dim Separator As String = If(Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator = ",", ";", ",")
