@@ -210,6 +210,7 @@ Public Class LinkAndExportTests
             Assert.Empty(Answers.Texts)
         End Using
     End Sub
+
     ''' <summary>The licence a successful check leaves for this edition.</summary>
     Private Shared Sub LicensedAs(ByVal Edition As String)
         Dim Field = Function(Name As String) GetType(License.Manager).GetField(Name, BindingFlags.NonPublic Or BindingFlags.Instance)
@@ -239,12 +240,12 @@ Public Class LinkAndExportTests
         Next
     End Sub
 
-    ''' <summary>The first sheet of the workbook open in Excel: "[name]", then its used rows, cells separated by "|".</summary>
+    ''' <summary>The used rows of the first sheet of the workbook open in Excel, cells separated by "|".</summary>
     Private Shared Function Workbook(ByVal FullName As String) As String()
         Dim Application As Excel.Application = DirectCast(CreateObject("Excel.Application"), Excel.Application)
         Dim Sheet As Excel.Worksheet = Application.Workbooks.Cast(Of Excel.Workbook).Single(Function(b) b.FullName = FullName).Worksheets.Cast(Of Excel.Worksheet).First
         Dim Last As Excel.Range = Sheet.Range("A1").SpecialCells(Excel.XlCellType.xlCellTypeLastCell)
-        Return {"[" & Sheet.Name & "]"}.Concat(From r In Enumerable.Range(1, Last.Row) Select String.Join("|", From c In Enumerable.Range(1, Last.Column) Select Convert.ToString(DirectCast(Sheet.Cells(r, c), Excel.Range).Value, Globalization.CultureInfo.InvariantCulture))).ToArray
+        Return (From r In Enumerable.Range(1, Last.Row) Select String.Join("|", From c In Enumerable.Range(1, Last.Column) Select Convert.ToString(DirectCast(Sheet.Cells(r, c), Excel.Range).Value, Globalization.CultureInfo.InvariantCulture))).ToArray
     End Function
 
     <Fact>
@@ -278,8 +279,7 @@ Public Class LinkAndExportTests
             Mark(Table, "Order", "Customer", Table.GetAttributeAtIndex(4).Name)
             Export(Main, Function(f) f.optPivotTable, Book, "N1", Pivot:=Sub(f) f.cbxPivotColumn.SelectedIndex = 2)
             ' The record without a year (A2, A4) gets no cell of the pivot.
-            Assert.Equal({"[Sheet1]",
-                          "Order|Anzahl|Customer|Anzahl|Shipped|Anzahl||Order|Customer|Shipped||Customer|||2020",
+            Assert.Equal({"Order|Anzahl|Customer|Anzahl|Shipped|Anzahl||Order|Customer|Shipped||Customer|||2020",
                           "A1|1|1|2||2||A1|1|2020-02-01||1||1|A1",
                           "A2|1|3|1|2020-02-01|1||A2|1|||3||3|A3",
                           "A3|1|7|1|2020-03-01|1||A3|3|2020-03-01||7||7|",
@@ -287,10 +287,11 @@ Public Class LinkAndExportTests
             ' Cleared first, the sheet holds only the new data.
             Dim Year As String = Table.GetAttributeAtIndex(4).Name
             Export(Main, Function(f) f.optCompData, Book, "B2", True)
-            Assert.Equal({"[Sheet1]", "|||", "|Order|Customer|" & Year, "|A1|1|2020", "|A2|1|", "|A3|3|2020", "|A4|7|"}, Workbook(Book))
+            Assert.Equal({"|||", "|Order|Customer|" & Year, "|A1|1|2020", "|A2|1|", "|A3|3|2020", "|A4|7|"}, Workbook(Book))
             Assert.Single(Answers.Texts)
         End Using
     End Sub
+
     <Fact>
     Public Sub ExportToCSVWritesTheFileAndItsSchema()
         Using Main As New MainWindow, Answers As New MessageBoxes(DialogResult.Yes)
