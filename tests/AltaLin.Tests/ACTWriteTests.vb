@@ -63,7 +63,7 @@ Public Class ACTWriteTests
     End Sub
 
     ''' <summary>The ACT! login form with the user and password, then the protocol of the status window.</summary>
-    Private Shared Function LogOnAndReadProtocol(User As String, Password As String, Optional Between As Action = Nothing) As Func(Of String)
+    Private Shared Function LogOnAndReadProtocol(User As String, Password As String, Optional Between As Action = Nothing, Optional ProtocolFile As String = Nothing) As Func(Of String)
         Dim Protocol As String = Nothing
         WhenModal(Of FormACTFrameworkerLogin)(Sub(f)
                                                   f.txbUserName.Text = User
@@ -72,6 +72,10 @@ Public Class ACTWriteTests
                                                   If Between IsNot Nothing Then Between()
                                                   WhenModal(Of FormACTFrameworkerStatus)(Sub(s)
                                                                                              Protocol = s.txbProtocol.Text
+                                                                                             If ProtocolFile IsNot Nothing Then
+                                                                                                 WhenFileDialog(s.SaveFileDialog, ProtocolFile)
+                                                                                                 s.mnuSave.PerformClick()
+                                                                                             End If
                                                                                              s.DialogResult = DialogResult.OK
                                                                                          End Sub)
                                               End Sub)
@@ -293,6 +297,100 @@ Public Class ACTWriteTests
             Assert.Equal("Contact|City|Title|CompanyID|" & Import.ResImport.AttributeNameACTImportInfo & "|" & Import.ResImport.AttributeNameACTImportError, Source(0))
             Assert.EndsWith("|" & String.Format(ResACTFrameworker.MaskRecordImportInfo, 3, 1, 0) & "|", Source(1))
             Assert.EndsWith("|" & String.Format(Import.ResImport.LogCreated, String.Format(ResACTFrameworker.MaskRecordImportInfo, 3, 1, 0)) & "|", Source(2))
+        End Using
+    End Sub
+
+    ''' <summary>Shows only the named attributes in the top table (FormAttributes).</summary>
+    Private Shared Sub SelectAttributes(Main As MainWindow, ParamArray Names As String())
+        MainWindow.WhenOpens(Of FormAttributes)(Sub(f)
+                                                   For Each Item As ListViewItem In f.lvAttributes.Items
+                                                       Item.Checked = Names.Contains(Item.Text)
+                                                   Next
+                                                   f.cmdOK.PerformClick()
+                                               End Sub)
+        Click(Main.Form.ToolStripIZTop.Items(AltaLinCommandName.SelectAttributes))
+    End Sub
+
+    ''' <summary>A text file of Lines, read by Pattern, in the bottom table; linked on the column Link with the top table's column of that name.</summary>
+    Private Shared Sub SourceAtBottom(Main As MainWindow, Lines As String(), Pattern As String, Optional Link As String = Nothing)
+        Dim sFile As String = Path.Combine(Main.Folder, "Import.txt")
+        File.WriteAllLines(sFile, Lines)
+        g_CurrentProject.DataContainer.Add(New RegExpText.ContainerRegExpText("Import", sFile, Pattern))
+        g_CurrentProject.ShowInTreeView(Main.Form.tvProject)
+        Main.Form.tvProject.SelectedNode = Main.Form.tvProject.Nodes(0).Nodes.Cast(Of TreeNode).First(Function(n) n.Text.Contains("[Import]"))
+        Main.Form.MenuItemShowDataAtBottom.PerformClick()
+        If Link Is Nothing Then Return
+        MainWindow.WhenOpens(Of FormAddContainerLink)(Sub(f)
+                                                          f.cbxTopAttribute.SelectedItem = Link
+                                                          f.cbxBottomAttribute.SelectedItem = Link
+                                                          f.cmdAdd.PerformClick()
+                                                      End Sub)
+        Click(Main.Form.ToolStripMain.Items(AltaLinCommandName.AddAttributeLink))
+    End Sub
+
+    ''' <summary>Maps the source attribute with the destination attribute in the import settings.</summary>
+    Private Shared Sub Map(f As Import.FormSetting, Source As String, Destination As String)
+        f.ListBoxSource.SelectedItem = f.ListBoxSource.Items.Cast(Of Object).First(Function(a) a.ToString = Source)
+        f.ListBoxDestination.SelectedItem = f.ListBoxDestination.Items.Cast(Of Object).First(Function(a) a.ToString = Destination)
+        Click(f.ToolStripMapping.Items(Import.ResImportCmdName.AddMap))
+    End Sub
+
+    ''' <summary>Runs the top table's import Command with the settings Setting makes (then OK) as Demo; returns the protocol.</summary>
+    Private Shared Function ImportInto(Main As MainWindow, Command As String, Setting As Action(Of Import.FormSetting), Optional ProtocolFile As String = Nothing) As String
+        WhenModal(Of Import.FormSetting)(Sub(f)
+                                             Setting(f)
+                                             f.ButtonOK.PerformClick()
+                                         End Sub)
+        Dim Protocol As Func(Of String) = LogOnAndReadProtocol("Demo", "demo", ProtocolFile:=ProtocolFile)
+        Click(Main.Form.ToolStripIZTop.Items(Command))
+        Return Protocol()
+    End Function
+
+    ''' <summary>Types FileName into the file dialog when it shows (Mono's own dialog form) and clicks its Open/Save button.</summary>
+    Private Shared Sub WhenFileDialog(Dialog As FileDialog, FileName As String)
+        Dim Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        Dim OnIdle As EventHandler = Nothing
+        OnIdle = Sub(sender, e)
+                     Dim Shown As Form = CType(GetType(CommonDialog).GetField("form", Flags).GetValue(Dialog), Form)
+                     If Shown Is Nothing OrElse Not Shown.Visible Then Return
+                     RemoveHandler Application.Idle, OnIdle
+                     CType(GetType(FileDialog).GetField("fileNameComboBox", Flags).GetValue(Dialog), ComboBox).Text = FileName
+                     CType(GetType(FileDialog).GetField("openSaveButton", Flags).GetValue(Dialog), Button).PerformClick()
+                 End Sub
+        AddHandler Application.Idle, OnIdle
+    End Sub
+
+    <Fact>
+    Public Sub ImportOpportunitiesWithStageStatusAndTotalSavingMappingAndProtocol()
+        Using Tables As New DemoTables("TBL_OPPORTUNITY", "TBL_PRODUCTSERVICE", "TBL_OPPORTUNITY_PRODUCTSERVICE"), Main As New MainWindow, Boxes As New MessageBoxes(DialogResult.Yes)
+            LicensedAs("AltaLin4 Professional")
+            AddACTDataSource(Main)
+            ShowInTopTable(Main, "ACT Opportunity All")
+            SelectAttributes(Main, "Opportunity ID", "Opportunity", "Stage", "Stage ID", "Status", "Total")
+            SourceAtBottom(Main, {"Beta first order;B0000000-0000-0000-0000-000000000003;Won;1500", "Gamma pilot plant;B0000000-0000-0000-0000-000000000002;Open;900"},
+                           "^(?<Opportunity>[^;]*);(?<StageID>[^;]*);(?<Status>[^;]*);(?<Total>.*)$", "Opportunity")
+            Dim sMapping As String = Path.Combine(Main.Folder, "Opportunity.map"), sProtocol As String = Path.Combine(Main.Folder, "Protocol.txt")
+            Dim Protocol As String = ImportInto(Main, ResACTCmdName.ImportOpportunity, Sub(f)
+                                                                                          Click(f.ToolStripMapping.Items(Import.ResImportCmdName.AutoMapping))
+                                                                                          Map(f, "StageID", "Stage ID")
+                                                                                          WhenFileDialog(f.SaveFileDialog, sMapping)
+                                                                                          Click(f.ToolStripMapping.Items(Import.ResImportCmdName.SaveMappingFile))
+                                                                                          f.CheckBoxDataOverwrites.Checked = True
+                                                                                          f.CheckBoxCreateNewRecords.Checked = True
+                                                                                      End Sub, sProtocol)
+            Assert.Equal({"Opportunity->Opportunity", "Status->Status", "Total->Total", "StageID->Stage ID"}, File.ReadAllLines(sMapping))
+            Assert.Contains(String.Format(Import.ResImport.ProtocolCountOfCreatedRecords, 1), Protocol)
+            Assert.Contains(String.Format(Import.ResImport.ProtocolCountOfNotChangedBecauseOfAnError, 0), Protocol)
+            ' The status window saved its protocol (Mono's text box breaks long lines where it wraps them).
+            Assert.Equal(Text.RegularExpressions.Regex.Replace(Protocol, "\s", ""), Text.RegularExpressions.Regex.Replace(File.ReadAllText(sProtocol), "\s", ""))
+            ' The reload: stage, status and the total with its new product line; the new opportunity at its stage.
+            Dim Rows As List(Of String) = TableRows(Main.Form.IZTop)
+            Assert.Contains("70000000-0000-0000-0000-000000000003|Beta first order|Order|b0000000-0000-0000-0000-000000000003|1 (Won)|5100.0000", Rows)
+            Assert.EndsWith("|Gamma pilot plant|Offer|b0000000-0000-0000-0000-000000000002|0 (Open)|900.0000", Rows(4))
+            Assert.Equal({"Opportunity|StageID|Status|Total|" & Import.ResImport.AttributeNameACTImportInfo & "|" & Import.ResImport.AttributeNameACTImportError,
+                          "Beta first order|B0000000-0000-0000-0000-000000000003|Won|1500|" & String.Format(ResACTFrameworker.MaskRecordImportInfo, 3, 1, 0) & "|",
+                          "Gamma pilot plant|B0000000-0000-0000-0000-000000000002|Open|900|" & String.Format(Import.ResImport.LogCreated, String.Format(ResACTFrameworker.MaskRecordImportInfo, 2, 1, 0)) & "|"},
+                         TableRows(Main.Form.IZBottom))
         End Using
     End Sub
 End Class

@@ -3775,8 +3775,8 @@ endproc:
                     'Pruefen ob es sich um eine Kontakt-Firmenverlinkung handelt
                     If lACTDomain = ACTFrameworker.DataDomain.Contact And FieldNames(i).ToLower = ResACTDomain.fdnCOMPANYID.ToLower Then
 
-                        ' The company ID display name, the name STAGEID, and the status and
-                        ' total-amount display names, are matched case-insensitively. They are handled by dedicated
+                        ' The company ID display name, the stage ID (STAGEID, or Stage ID as the
+                        ' catalogue shows it), and the status and total-amount display names, are matched case-insensitively. They are handled by dedicated
                         ' routines instead of a field descriptor. Those routines return False both
                         ' for skipped values and for errors. Errors are counted inside them, and a
                         ' skip lands in neither counter.
@@ -3788,7 +3788,7 @@ endproc:
 
                         End If
 
-                    ElseIf lACTDomain = ACTFrameworker.DataDomain.Opportunity And FieldNames(i).ToLower = "STAGEID".ToLower Then
+                    ElseIf lACTDomain = ACTFrameworker.DataDomain.Opportunity And FieldNames(i).Replace(" ", "").ToLower = "STAGEID".ToLower Then
 
                         If TrySetOpportunityStageID(oEntity, FieldValues(i), bEmptyOverwrites, bDataOverwrites) Then
 

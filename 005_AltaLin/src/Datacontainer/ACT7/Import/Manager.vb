@@ -67,9 +67,9 @@ Namespace Datacontainer.ACT7.Import
 
                     m_Import.SourceList = GetAttributeListFromSource(m_IZSource.Table)
                     m_Import.DestinationList = GetAttributeListFromDestinantion(m_IZDestination.Table)
-                    ' DestinationID is the destination column named after the domain's main table
-                    ' key. Each of its values must parse as a GUID when the link table is built.
-                    m_Import.DestinationID = GetAttributeAtName(oACTDomain.MainTableKey, m_IZDestination.Table)
+                    ' DestinationID is the destination column of the domain's main table key, under
+                    ' its display name. Each of its values must parse as a GUID when the link table is built.
+                    m_Import.DestinationID = GetAttributeAtName(oACTDomain.Fields(oACTDomain.MainTableKey).DisplayName, m_IZDestination.Table)
                     m_Import.Links = GetMapListFromContainerLinkList()
                     m_Import.Picture = Picture
                     ' True only when a filter is active. For example, 500 records with 120
