@@ -393,4 +393,30 @@ Public Class ACTWriteTests
                          TableRows(Main.Form.IZBottom))
         End Using
     End Sub
+    <Theory>
+    <InlineData("ACT Company", "TBL_COMPANY", "Company ID", "Company", "City", "Beta Handel AG|Graz", "Gamma Werke KG|Linz")>
+    <InlineData("ACT Group", "TBL_GROUP", "Group ID", "Group", "Description", "Trade Fair 2024|Visitors 2024", "Newsletter|Readers")>
+    Public Sub ImportCompaniesAndGroups(Category As String, Table As String, ID As String, Name As String, Other As String, Changed As String, Created As String)
+        Using Tables As New DemoTables(Table), Main As New MainWindow, Boxes As New MessageBoxes(DialogResult.Yes)
+            LicensedAs("AltaLin4 Professional")
+            AddACTDataSource(Main)
+            ShowInTopTable(Main, Category)
+            SelectAttributes(Main, ID, Name, Other)
+            SourceAtBottom(Main, {Changed, Created}, String.Format("^(?<{0}>[^|]*)\|(?<{1}>.*)$", Name, Other), Name)
+            Dim Protocol As String = ImportInto(Main, If(Table = "TBL_COMPANY", ResACTCmdName.ImportCompany, ResACTCmdName.ImportGroup),
+                                                Sub(f)
+                                                    Click(f.ToolStripMapping.Items(Import.ResImportCmdName.AutoMapping))
+                                                    f.CheckBoxDataOverwrites.Checked = True
+                                                    f.CheckBoxCreateNewRecords.Checked = True
+                                                End Sub)
+            Assert.Contains(String.Format(Import.ResImport.ProtocolCountOfCreatedRecords, 1), Protocol)
+            Assert.Contains(String.Format(Import.ResImport.ProtocolCountOfNotChangedBecauseOfAnError, 0), Protocol)
+            ' The reload shows the linked record changed and the new one.
+            Dim Rows As List(Of String) = TableRows(Main.Form.IZTop)
+            Assert.Equal(5, Rows.Count)
+            Assert.Single(Rows, Function(r) r.EndsWith("|" & Changed))
+            Assert.Single(Rows, Function(r) r.EndsWith("|" & Created))
+            Assert.EndsWith("|" & String.Format(ResACTFrameworker.MaskRecordImportInfo, 1, 1, 0) & "|", TableRows(Main.Form.IZBottom)(1))
+        End Using
+    End Sub
 End Class
