@@ -419,4 +419,45 @@ Public Class ACTWriteTests
             Assert.EndsWith("|" & String.Format(ResACTFrameworker.MaskRecordImportInfo, 1, 1, 0) & "|", TableRows(Main.Form.IZBottom)(1))
         End Using
     End Sub
+    <Theory>
+    <InlineData("ACT History", "TBL_HISTORY|TBL_CONTACT_HISTORY|TBL_COMPANY_HISTORY|TBL_ATTACHMENT", "History Type|Regarding|Details|Start Time|End Time|Reference Field|Record Manager|Attachment",
+                "Call Completed;Price list;Sent the price list.;2024-05-02 10:00;2024-05-02 10:15;anna.berger@alpha.example;Demo;", "10000000-0000-0000-0000-000000000002|")>
+    <InlineData("ACT Activity", "TBL_ACTIVITY|TBL_ACCESSOR_ACTIVITY|TBL_CONTACT_ACTIVITY|TBL_ATTACHMENT", "Activity Type|Priority|Regarding|Details|Location|Start Time|End Time|Scheduled For|Reference Field|Attachment",
+                "Meeting;High;Plant tour;Show the new line.;Augsburg;2024-06-03 09:00;2024-06-03 11:00;Demo;max.huber@alpha-service.example;",
+                "10000000-0000-0000-0000-000000000003|10000000-0000-0000-0000-000000000001")>
+    Public Sub ImportContactHistoriesAndActivitiesWithAMappingFile(DataName As String, Tables As String, Fields As String, Line As String, ExpectedContacts As String)
+        Using Saved As New DemoTables(Tables.Split("|"c)), Main As New MainWindow, Boxes As New MessageBoxes(DialogResult.Yes)
+            LicensedAs("AltaLin4 Professional")
+            AddACTDataSource(Main)
+            Dim Before As List(Of String) = ShowInTopTable(Main, "ACT Contact", DataName)
+            ' The source names its columns like the fields without blanks; the mapping file maps them. The second row's contact
+            ' is unknown: a history is not created, an activity is created for the contact of the user it is scheduled for.
+            Dim Names As String() = Fields.Split("|"c)
+            SourceAtBottom(Main, {Line, Line.Replace("@", "@unknown.")}, "^" & String.Join(";", Names.Select(Function(n) "(?<" & n.Replace(" ", "") & ">[^;]*)")) & "$")
+            Dim sMapping As String = Path.Combine(Main.Folder, "Mapping.txt")
+            File.WriteAllText(sMapping, String.Join(vbCrLf, Names.Select(Function(n) n.Replace(" ", "") & " -> " & n)))
+            Dim Command As String = If(DataName = "ACT History", ResACTCmdName.ImportContactHistory, ResACTCmdName.ImportContactActivity)
+            Dim Protocol As String = ImportInto(Main, Command, Sub(f)
+                                                                   f.ComboBoxDataContainerLink.SelectedItem = f.ComboBoxDataContainerLink.Items.Cast(Of Import.Map).First(Function(m) m.Source.ID = "E-mail")
+                                                                   WhenFileDialog(f.OpenFileDialog, sMapping)
+                                                                   Click(f.ToolStripMapping.Items(Import.ResImportCmdName.OpenMappingFile))
+                                                               End Sub)
+            Dim Contacts As String() = ExpectedContacts.Split("|"c)
+            Assert.Contains(String.Format(Import.ResImport.ProtocolCountOfCreatedRecords, Contacts.Count(Function(c) c <> "")), Protocol)
+            Assert.Contains(String.Format(Import.ResImport.ProtocolCountOfNotFoundedReferences, Contacts.Count(Function(c) c = ""), "Contact"), Protocol)
+            ' The error log column names each new record, which the reload shows with its contact.
+            Dim Rows As List(Of String) = TableRows(Main.Form.IZTop), Source As List(Of String) = TableRows(Main.Form.IZBottom)
+            Dim Regarding As String = Line.Split(";"c)(Array.IndexOf(Names, "Regarding"))
+            Assert.Equal(Before.Count + Contacts.Count(Function(c) c <> ""), Rows.Count)
+            For i As Integer = 0 To 1
+                Dim Log As String() = Source(i + 1).Split("|"c).Skip(Names.Length).ToArray
+                If Contacts(i) = "" Then
+                    Assert.Equal(Import.ResImport.LogNotFoundInDestinationData, Log(0))
+                Else
+                    Assert.Equal(String.Format(Import.ResImport.LogCreated, ""), Log(0))
+                    Assert.Single(Rows, Function(r) r.StartsWith(Log(1) & "|") AndAlso r.Contains("|" & Regarding & "|") AndAlso r.Contains("|" & Contacts(i)))
+                End If
+            Next
+        End Using
+    End Sub
 End Class
