@@ -63,7 +63,7 @@ Public Class ACTWriteTests
     End Sub
 
     ''' <summary>The ACT! login form with the user and password, then the protocol of the status window.</summary>
-    Private Shared Function LogOnAndReadProtocol(User As String, Password As String, Optional Between As Action = Nothing) As Func(Of String)
+    Private Shared Function LogOnAndReadProtocol(User As String, Password As String, Optional Between As Action = Nothing, Optional ProtocolFile As String = Nothing) As Func(Of String)
         Dim Protocol As String = Nothing
         WhenModal(Of FormACTFrameworkerLogin)(Sub(f)
                                                   f.txbUserName.Text = User
@@ -72,6 +72,10 @@ Public Class ACTWriteTests
                                                   If Between IsNot Nothing Then Between()
                                                   WhenModal(Of FormACTFrameworkerStatus)(Sub(s)
                                                                                              Protocol = s.txbProtocol.Text
+                                                                                             If ProtocolFile IsNot Nothing Then
+                                                                                                 WhenFileDialog(s.SaveFileDialog, ProtocolFile)
+                                                                                                 s.mnuSave.PerformClick()
+                                                                                             End If
                                                                                              s.DialogResult = DialogResult.OK
                                                                                          End Sub)
                                               End Sub)
@@ -293,6 +297,167 @@ Public Class ACTWriteTests
             Assert.Equal("Contact|City|Title|CompanyID|" & Import.ResImport.AttributeNameACTImportInfo & "|" & Import.ResImport.AttributeNameACTImportError, Source(0))
             Assert.EndsWith("|" & String.Format(ResACTFrameworker.MaskRecordImportInfo, 3, 1, 0) & "|", Source(1))
             Assert.EndsWith("|" & String.Format(Import.ResImport.LogCreated, String.Format(ResACTFrameworker.MaskRecordImportInfo, 3, 1, 0)) & "|", Source(2))
+        End Using
+    End Sub
+
+    ''' <summary>Shows only the named attributes in the top table (FormAttributes).</summary>
+    Private Shared Sub SelectAttributes(Main As MainWindow, ParamArray Names As String())
+        MainWindow.WhenOpens(Of FormAttributes)(Sub(f)
+                                                   For Each Item As ListViewItem In f.lvAttributes.Items
+                                                       Item.Checked = Names.Contains(Item.Text)
+                                                   Next
+                                                   f.cmdOK.PerformClick()
+                                               End Sub)
+        Click(Main.Form.ToolStripIZTop.Items(AltaLinCommandName.SelectAttributes))
+    End Sub
+
+    ''' <summary>A text file of Lines, read by Pattern, in the bottom table; linked on the column Link with the top table's column of that name.</summary>
+    Private Shared Sub SourceAtBottom(Main As MainWindow, Lines As String(), Pattern As String, Optional Link As String = Nothing)
+        Dim sFile As String = Path.Combine(Main.Folder, "Import.txt")
+        File.WriteAllLines(sFile, Lines)
+        g_CurrentProject.DataContainer.Add(New RegExpText.ContainerRegExpText("Import", sFile, Pattern))
+        g_CurrentProject.ShowInTreeView(Main.Form.tvProject)
+        Main.Form.tvProject.SelectedNode = Main.Form.tvProject.Nodes(0).Nodes.Cast(Of TreeNode).First(Function(n) n.Text.Contains("[Import]"))
+        Main.Form.MenuItemShowDataAtBottom.PerformClick()
+        If Link Is Nothing Then Return
+        MainWindow.WhenOpens(Of FormAddContainerLink)(Sub(f)
+                                                          f.cbxTopAttribute.SelectedItem = Link
+                                                          f.cbxBottomAttribute.SelectedItem = Link
+                                                          f.cmdAdd.PerformClick()
+                                                      End Sub)
+        Click(Main.Form.ToolStripMain.Items(AltaLinCommandName.AddAttributeLink))
+    End Sub
+
+    ''' <summary>Maps the source attribute with the destination attribute in the import settings.</summary>
+    Private Shared Sub Map(f As Import.FormSetting, Source As String, Destination As String)
+        f.ListBoxSource.SelectedItem = f.ListBoxSource.Items.Cast(Of Object).First(Function(a) a.ToString = Source)
+        f.ListBoxDestination.SelectedItem = f.ListBoxDestination.Items.Cast(Of Object).First(Function(a) a.ToString = Destination)
+        Click(f.ToolStripMapping.Items(Import.ResImportCmdName.AddMap))
+    End Sub
+
+    ''' <summary>Runs the top table's import Command with the settings Setting makes (then OK) as Demo; returns the protocol.</summary>
+    Private Shared Function ImportInto(Main As MainWindow, Command As String, Setting As Action(Of Import.FormSetting), Optional ProtocolFile As String = Nothing) As String
+        WhenModal(Of Import.FormSetting)(Sub(f)
+                                             Setting(f)
+                                             f.ButtonOK.PerformClick()
+                                         End Sub)
+        Dim Protocol As Func(Of String) = LogOnAndReadProtocol("Demo", "demo", ProtocolFile:=ProtocolFile)
+        Click(Main.Form.ToolStripIZTop.Items(Command))
+        Return Protocol()
+    End Function
+
+    ''' <summary>Types FileName into the file dialog when it shows (Mono's own dialog form) and clicks its Open/Save button.</summary>
+    Private Shared Sub WhenFileDialog(Dialog As FileDialog, FileName As String)
+        Dim Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        Dim OnIdle As EventHandler = Nothing
+        OnIdle = Sub(sender, e)
+                     Dim Shown As Form = CType(GetType(CommonDialog).GetField("form", Flags).GetValue(Dialog), Form)
+                     If Shown Is Nothing OrElse Not Shown.Visible Then Return
+                     RemoveHandler Application.Idle, OnIdle
+                     CType(GetType(FileDialog).GetField("fileNameComboBox", Flags).GetValue(Dialog), ComboBox).Text = FileName
+                     CType(GetType(FileDialog).GetField("openSaveButton", Flags).GetValue(Dialog), Button).PerformClick()
+                 End Sub
+        AddHandler Application.Idle, OnIdle
+    End Sub
+
+    <Fact>
+    Public Sub ImportOpportunitiesWithStageStatusAndTotalSavingMappingAndProtocol()
+        Using Tables As New DemoTables("TBL_OPPORTUNITY", "TBL_PRODUCTSERVICE", "TBL_OPPORTUNITY_PRODUCTSERVICE"), Main As New MainWindow, Boxes As New MessageBoxes(DialogResult.Yes)
+            LicensedAs("AltaLin4 Professional")
+            AddACTDataSource(Main)
+            ShowInTopTable(Main, "ACT Opportunity All")
+            SelectAttributes(Main, "Opportunity ID", "Opportunity", "Stage", "Stage ID", "Status", "Total")
+            SourceAtBottom(Main, {"Beta first order;B0000000-0000-0000-0000-000000000003;Won;1500", "Gamma pilot plant;B0000000-0000-0000-0000-000000000002;Open;900"},
+                           "^(?<Opportunity>[^;]*);(?<StageID>[^;]*);(?<Status>[^;]*);(?<Total>.*)$", "Opportunity")
+            Dim sMapping As String = Path.Combine(Main.Folder, "Opportunity.map"), sProtocol As String = Path.Combine(Main.Folder, "Protocol.txt")
+            Dim Protocol As String = ImportInto(Main, ResACTCmdName.ImportOpportunity, Sub(f)
+                                                                                          Click(f.ToolStripMapping.Items(Import.ResImportCmdName.AutoMapping))
+                                                                                          Map(f, "StageID", "Stage ID")
+                                                                                          WhenFileDialog(f.SaveFileDialog, sMapping)
+                                                                                          Click(f.ToolStripMapping.Items(Import.ResImportCmdName.SaveMappingFile))
+                                                                                          f.CheckBoxDataOverwrites.Checked = True
+                                                                                          f.CheckBoxCreateNewRecords.Checked = True
+                                                                                      End Sub, sProtocol)
+            Assert.Equal({"Opportunity->Opportunity", "Status->Status", "Total->Total", "StageID->Stage ID"}, File.ReadAllLines(sMapping))
+            Assert.Contains(String.Format(Import.ResImport.ProtocolCountOfCreatedRecords, 1), Protocol)
+            Assert.Contains(String.Format(Import.ResImport.ProtocolCountOfNotChangedBecauseOfAnError, 0), Protocol)
+            ' The status window saved its protocol (Mono's text box breaks long lines where it wraps them).
+            Assert.Equal(Text.RegularExpressions.Regex.Replace(Protocol, "\s", ""), Text.RegularExpressions.Regex.Replace(File.ReadAllText(sProtocol), "\s", ""))
+            ' The reload: stage, status and the total with its new product line; the new opportunity at its stage.
+            Dim Rows As List(Of String) = TableRows(Main.Form.IZTop)
+            Assert.Contains("70000000-0000-0000-0000-000000000003|Beta first order|Order|b0000000-0000-0000-0000-000000000003|1 (Won)|5100.0000", Rows)
+            Assert.EndsWith("|Gamma pilot plant|Offer|b0000000-0000-0000-0000-000000000002|0 (Open)|900.0000", Rows(4))
+            Assert.Equal({"Opportunity|StageID|Status|Total|" & Import.ResImport.AttributeNameACTImportInfo & "|" & Import.ResImport.AttributeNameACTImportError,
+                          "Beta first order|B0000000-0000-0000-0000-000000000003|Won|1500|" & String.Format(ResACTFrameworker.MaskRecordImportInfo, 3, 1, 0) & "|",
+                          "Gamma pilot plant|B0000000-0000-0000-0000-000000000002|Open|900|" & String.Format(Import.ResImport.LogCreated, String.Format(ResACTFrameworker.MaskRecordImportInfo, 2, 1, 0)) & "|"},
+                         TableRows(Main.Form.IZBottom))
+        End Using
+    End Sub
+    <Theory>
+    <InlineData("ACT Company", "TBL_COMPANY", "Company ID", "Company", "City", "Beta Handel AG|Graz", "Gamma Werke KG|Linz")>
+    <InlineData("ACT Group", "TBL_GROUP", "Group ID", "Group", "Description", "Trade Fair 2024|Visitors 2024", "Newsletter|Readers")>
+    Public Sub ImportCompaniesAndGroups(Category As String, Table As String, ID As String, Name As String, Other As String, Changed As String, Created As String)
+        Using Tables As New DemoTables(Table), Main As New MainWindow, Boxes As New MessageBoxes(DialogResult.Yes)
+            LicensedAs("AltaLin4 Professional")
+            AddACTDataSource(Main)
+            ShowInTopTable(Main, Category)
+            SelectAttributes(Main, ID, Name, Other)
+            SourceAtBottom(Main, {Changed, Created}, String.Format("^(?<{0}>[^|]*)\|(?<{1}>.*)$", Name, Other), Name)
+            Dim Protocol As String = ImportInto(Main, If(Table = "TBL_COMPANY", ResACTCmdName.ImportCompany, ResACTCmdName.ImportGroup),
+                                                Sub(f)
+                                                    Click(f.ToolStripMapping.Items(Import.ResImportCmdName.AutoMapping))
+                                                    f.CheckBoxDataOverwrites.Checked = True
+                                                    f.CheckBoxCreateNewRecords.Checked = True
+                                                End Sub)
+            Assert.Contains(String.Format(Import.ResImport.ProtocolCountOfCreatedRecords, 1), Protocol)
+            Assert.Contains(String.Format(Import.ResImport.ProtocolCountOfNotChangedBecauseOfAnError, 0), Protocol)
+            ' The reload shows the linked record changed and the new one.
+            Dim Rows As List(Of String) = TableRows(Main.Form.IZTop)
+            Assert.Equal(5, Rows.Count)
+            Assert.Single(Rows, Function(r) r.EndsWith("|" & Changed))
+            Assert.Single(Rows, Function(r) r.EndsWith("|" & Created))
+            Assert.EndsWith("|" & String.Format(ResACTFrameworker.MaskRecordImportInfo, 1, 1, 0) & "|", TableRows(Main.Form.IZBottom)(1))
+        End Using
+    End Sub
+    <Theory>
+    <InlineData("ACT History", "TBL_HISTORY|TBL_CONTACT_HISTORY|TBL_COMPANY_HISTORY|TBL_ATTACHMENT", "History Type|Regarding|Details|Start Time|End Time|Reference Field|Record Manager|Attachment",
+                "Call Completed;Price list;Sent the price list.;2024-05-02 10:00;2024-05-02 10:15;anna.berger@alpha.example;Demo;", "10000000-0000-0000-0000-000000000002|")>
+    <InlineData("ACT Activity", "TBL_ACTIVITY|TBL_ACCESSOR_ACTIVITY|TBL_CONTACT_ACTIVITY|TBL_ATTACHMENT", "Activity Type|Priority|Regarding|Details|Location|Start Time|End Time|Scheduled For|Reference Field|Attachment",
+                "Meeting;High;Plant tour;Show the new line.;Augsburg;2024-06-03 09:00;2024-06-03 11:00;Demo;max.huber@alpha-service.example;",
+                "10000000-0000-0000-0000-000000000003|10000000-0000-0000-0000-000000000001")>
+    Public Sub ImportContactHistoriesAndActivitiesWithAMappingFile(DataName As String, Tables As String, Fields As String, Line As String, ExpectedContacts As String)
+        Using Saved As New DemoTables(Tables.Split("|"c)), Main As New MainWindow, Boxes As New MessageBoxes(DialogResult.Yes)
+            LicensedAs("AltaLin4 Professional")
+            AddACTDataSource(Main)
+            Dim Before As List(Of String) = ShowInTopTable(Main, "ACT Contact", DataName)
+            ' The source names its columns like the fields without blanks; the mapping file maps them. The second row's contact
+            ' is unknown: a history is not created, an activity is created for the contact of the user it is scheduled for.
+            Dim Names As String() = Fields.Split("|"c)
+            SourceAtBottom(Main, {Line, Line.Replace("@", "@unknown.")}, "^" & String.Join(";", Names.Select(Function(n) "(?<" & n.Replace(" ", "") & ">[^;]*)")) & "$")
+            Dim sMapping As String = Path.Combine(Main.Folder, "Mapping.txt")
+            File.WriteAllText(sMapping, String.Join(vbCrLf, Names.Select(Function(n) n.Replace(" ", "") & " -> " & n)))
+            Dim Command As String = If(DataName = "ACT History", ResACTCmdName.ImportContactHistory, ResACTCmdName.ImportContactActivity)
+            Dim Protocol As String = ImportInto(Main, Command, Sub(f)
+                                                                   f.ComboBoxDataContainerLink.SelectedItem = f.ComboBoxDataContainerLink.Items.Cast(Of Import.Map).First(Function(m) m.Source.ID = "E-mail")
+                                                                   WhenFileDialog(f.OpenFileDialog, sMapping)
+                                                                   Click(f.ToolStripMapping.Items(Import.ResImportCmdName.OpenMappingFile))
+                                                               End Sub)
+            Dim Contacts As String() = ExpectedContacts.Split("|"c)
+            Assert.Contains(String.Format(Import.ResImport.ProtocolCountOfCreatedRecords, Contacts.Count(Function(c) c <> "")), Protocol)
+            Assert.Contains(String.Format(Import.ResImport.ProtocolCountOfNotFoundedReferences, Contacts.Count(Function(c) c = ""), "Contact"), Protocol)
+            ' The error log column names each new record, which the reload shows with its contact.
+            Dim Rows As List(Of String) = TableRows(Main.Form.IZTop), Source As List(Of String) = TableRows(Main.Form.IZBottom)
+            Dim Regarding As String = Line.Split(";"c)(Array.IndexOf(Names, "Regarding"))
+            Assert.Equal(Before.Count + Contacts.Count(Function(c) c <> ""), Rows.Count)
+            For i As Integer = 0 To 1
+                Dim Log As String() = Source(i + 1).Split("|"c).Skip(Names.Length).ToArray
+                If Contacts(i) = "" Then
+                    Assert.Equal(Import.ResImport.LogNotFoundInDestinationData, Log(0))
+                Else
+                    Assert.Equal(String.Format(Import.ResImport.LogCreated, ""), Log(0))
+                    Assert.Single(Rows, Function(r) r.StartsWith(Log(1) & "|") AndAlso r.Contains("|" & Regarding & "|") AndAlso r.Contains("|" & Contacts(i)))
+                End If
+            Next
         End Using
     End Sub
 End Class
