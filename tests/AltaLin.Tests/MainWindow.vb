@@ -45,6 +45,11 @@ Friend Class MainWindow
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        ' The dialogs the program leaves to the finalizer are disposed now, while the display is
+        ' still there (under Mono a form finalized at process exit ends the process with an error).
+        For Each Dialog As Form In Form.OwnedForms
+            Dialog.Dispose()
+        Next
         Form.Dispose()
         Application.DoEvents()
         Directory.Delete(Folder, True)
