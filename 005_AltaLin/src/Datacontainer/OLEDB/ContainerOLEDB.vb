@@ -820,13 +820,13 @@ Ende:       ' disconnect from the datasource
                 ' apart.
                 Return ""
             Finally
-                If objADOConnection IsNot Nothing Then
+                If objADOConnection IsNot Nothing AndAlso Runtime.InteropServices.Marshal.IsComObject(objADOConnection) Then
                     ' Releases the COM objects at once instead of waiting for garbage collection.
                     Runtime.InteropServices.Marshal.ReleaseComObject(objADOConnection)
                     objADOConnection = Nothing
                 End If
 
-                If objWOOPConnection IsNot Nothing Then
+                If objWOOPConnection IsNot Nothing AndAlso Runtime.InteropServices.Marshal.IsComObject(objWOOPConnection) Then
                     Runtime.InteropServices.Marshal.ReleaseComObject(objWOOPConnection)
                     objWOOPConnection = Nothing
                 End If
@@ -867,12 +867,12 @@ Ende:       ' disconnect from the datasource
                 ' Errors return an empty string, the same as a cancelled edit.
                 Return ""
             Finally
-                If objADOConnection IsNot Nothing Then
+                If objADOConnection IsNot Nothing AndAlso Runtime.InteropServices.Marshal.IsComObject(objADOConnection) Then
                     Runtime.InteropServices.Marshal.ReleaseComObject(objADOConnection)
                     objADOConnection = Nothing
                 End If
 
-                If objWOOPConnection IsNot Nothing Then
+                If objWOOPConnection IsNot Nothing AndAlso Runtime.InteropServices.Marshal.IsComObject(objWOOPConnection) Then
                     Runtime.InteropServices.Marshal.ReleaseComObject(objWOOPConnection)
                     objWOOPConnection = Nothing
                 End If

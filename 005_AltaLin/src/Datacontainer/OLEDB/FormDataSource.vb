@@ -485,7 +485,8 @@ Terminate:
         RootNode.ImageIndex = CType(icoTree.Database, Integer)
         RootNode.SelectedImageIndex = RootNode.ImageIndex
 
-        If TestDataSource() = False Then
+        m_DataSource.Connect()
+        If m_DataSource.IsConnected = False Then
             GoTo Terminate
         End If
 
@@ -535,6 +536,7 @@ Terminate:
         End If
 
 Terminate:
+        m_DataSource.Disconnect()
         plStatus.Text = String.Empty
     End Sub
 

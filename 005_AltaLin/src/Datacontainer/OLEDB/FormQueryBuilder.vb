@@ -209,20 +209,19 @@ Public Class FormQueryBuilder
         End Select
     End Sub
     Private Sub ToolBar_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles ToolBar.ButtonClick
-        ' OK and Cancel only hide the form, so Closing does not run and the window settings are
-        ' saved only when the form is really closed. The caller reads ChangeSQLQuery after the
-        ' form is hidden.
+        ' OK and Cancel close the dialog, so Closing saves the window settings. A closed modal
+        ' form is not disposed, so the caller still reads ChangeSQLQuery and the SQL afterwards.
         If e.Button Is btnOK Then
             If MsgBox(ResOLEDB.MessageShouldCopySQLQueryToOLEDBConfiguration, MsgBoxStyle.Question Or MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                 ChangeSQLQuery = True
             Else
                 ChangeSQLQuery = False
             End If
-            Hide()
+            Close()
         End If
         If e.Button Is btnCancel Then
             ChangeSQLQuery = False
-            Hide()
+            Close()
         End If
         If e.Button Is btnObjectTree Then
             QueryBuilder.TreeVisible = e.Button.Pushed

@@ -1,0 +1,268 @@
+Imports System.Data.Odbc
+Imports AltaLin.Datacontainer
+
+''' <summary>
+''' OLEDB containers through their ODBC branch (provider MSDASQL, unixodbc and the SQLite ODBC driver),
+''' the query builder, the Data Link dialog and AdressPLUS containers, each begun from FormMain.
+''' </summary>
+Public Class OledbTests
+
+    ''' <summary>A small SQLite database of its own, made through ODBC; returns the OLE DB connection string.</summary>
+    Private Shared Function NewDatabase(ByVal Folder As String, Optional ByVal Extra As String = "") As String
+        Dim sFile As String = Path.Combine(Folder, "kunden.db")
+        Using cn As New OdbcConnection("Driver=SQLite3;Database=" & sFile)
+            cn.Open()
+            For Each sSQL As String In {"CREATE TABLE Kunden (Id INTEGER, Name TEXT, Ort TEXT)",
+                                        "INSERT INTO Kunden VALUES (1, 'Meier', 'Bonn'), (2, 'Schulz', 'Köln'), (3, 'Weber', 'Ulm')"}
+                Using cmd As New OdbcCommand(sSQL, cn)
+                    cmd.ExecuteNonQuery()
+                End Using
+            Next
+        End Using
+        Return "Provider=MSDASQL;" & Extra & "Extended Properties=""Driver=SQLite3;Database=" & sFile & """"
+    End Function
+
+    ''' <summary>Runs Answer on the next shown form that Fits (a modal dialog without a type of its own), then closes it.</summary>
+    Friend Shared Sub WhenShown(ByVal Fits As Func(Of Form, Boolean), ByVal Answer As Action(Of Form))
+        Dim OnIdle As EventHandler = Nothing
+        OnIdle = Sub(sender, e)
+                     For Each Open As Form In Application.OpenForms
+                         If Open.Visible AndAlso Fits(Open) Then
+                             RemoveHandler Application.Idle, OnIdle
+                             Answer(Open)
+                             If Open.Visible Then
+                                 If Open.DialogResult = DialogResult.None Then Open.DialogResult = DialogResult.Cancel
+                                 Open.Close()
+                             End If
+                             Return
+                         End If
+                     Next
+                 End Sub
+        AddHandler Application.Idle, OnIdle
+    End Sub
+
+    ''' <summary>Answers the next message box (Mono's MessageBoxForm) and keeps its text.</summary>
+    Friend Shared Sub WhenMessage(ByVal Result As DialogResult, Optional ByVal Texts As List(Of String) = Nothing)
+        WhenShown(Function(f) f.GetType.Name = "MessageBoxForm",
+                  Sub(f)
+                      If Texts IsNot Nothing Then Texts.Add(CStr(f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
+                      f.DialogResult = Result
+                  End Sub)
+    End Sub
+
+    ''' <summary>Types a connection string into the Data Link dialog (stand-in) and confirms it; keeps the string it showed.</summary>
+    Friend Shared Sub WhenDataLink(ByVal ConnectionString As String, Optional ByVal Shown As List(Of String) = Nothing)
+        WhenShown(Function(f) f.Text = "Data Link Properties",
+                  Sub(f)
+                      Dim box As TextBox = f.Controls.OfType(Of TextBox).Single
+                      If Shown IsNot Nothing Then Shown.Add(box.Text)
+                      box.Text = ConnectionString
+                      f.AcceptButton.PerformClick()
+                  End Sub)
+    End Sub
+
+    Friend Shared Sub ClickToolBar(ByVal Bar As ToolBar, ByVal Button As ToolBarButton)
+        GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Bar, {New ToolBarButtonClickEventArgs(Button)})
+    End Sub
+
+    Friend Shared Sub NewProject(ByVal Main As MainWindow, ByVal Name As String)
+        MainWindow.WhenOpens(Of FormNewProject)(Sub(f)
+                                                    f.txbProjectName.Text = Name
+                                                    f.txbProjectFolder.Text = Main.Folder
+                                                    f.cmdCreate.PerformClick()
+                                                End Sub)
+        Main.Form.MenuItemNewProject.PerformClick()
+    End Sub
+
+    ''' <summary>Chooses the container type with this image index in the add dialog, then runs Fill on its data-source form.</summary>
+    Friend Shared Sub AddContainer(Of T As Form)(ByVal Main As MainWindow, ByVal TypeIndex As Integer, ByVal Fill As Action(Of T))
+        MainWindow.WhenOpens(Of FormAddDataContainer)(Sub(f)
+                                                          f.lvMainDataTypes.Items.Cast(Of ListViewItem).Single(Function(i) i.ImageIndex = TypeIndex).Selected = True
+                                                          MainWindow.WhenOpens(Of T)(Fill)
+                                                          f.cmdAdd.PerformClick()
+                                                      End Sub)
+        Main.Form.MenuItemAddDataContainer.PerformClick()
+    End Sub
+
+    ''' <summary>The values of the table's column Name, record by record.</summary>
+    Friend Shared Function Column(ByVal Table As AxTable.ITable, ByVal Name As String) As String()
+        Dim Values As New List(Of String), Records As AxTable.IRecordIterator = Table.GetAllRecords
+        Records.Start()
+        For i As Integer = 1 To Records.Count
+            Values.Add(CStr(Records.MoveNext.Value(Table.GetAttributeAtName(Name, 1))))
+        Next
+        Return Values.ToArray
+    End Function
+
+    ''' <summary>Adds an OLEDB container with a connection string typed into the Data Link dialog.</summary>
+    Friend Shared Sub AddOledb(ByVal Main As MainWindow, ByVal Name As String, ByVal Connection As String, ByVal SQL As String, Optional ByVal Work As Action(Of OLEDB.FormDataSource) = Nothing)
+        AddContainer(Of OLEDB.FormDataSource)(Main, 1, Sub(f)
+                                                             f.txbDataName.Text = Name
+                                                             MainWindow.WhenOpens(Of OLEDB.FormOLEDBConnection)(Sub(c) c.ButtonContinue.PerformClick())
+                                                             WhenDataLink(Connection)
+                                                             f.cmdNewConnectionString.PerformClick()
+                                                             f.txbSQLQuery.Text = SQL
+                                                             If Work IsNot Nothing Then Work(f)
+                                                             f.cmdOK.PerformClick()
+                                                         End Sub)
+    End Sub
+
+    ''' <summary>Shows the container of the project's node Index in the bottom table.</summary>
+    Friend Shared Sub ShowAtBottom(ByVal Main As MainWindow, ByVal Index As Integer)
+        Main.Form.tvProject.SelectedNode = Main.Form.tvProject.Nodes(0).Nodes(Index)
+        WhenMessage(DialogResult.OK)
+        Main.Form.MenuItemShowDataAtBottom.PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub AddOledbContainerShowsPreviewSchemaAndRows()
+        Using Main As New MainWindow
+            NewProject(Main, "Oledb")
+            Dim Preview As New List(Of String), Messages As New List(Of String), Tree As Integer = 0
+            AddOledb(Main, "Kunden", NewDatabase(Main.Folder), "SELECT Id, Name, Ort FROM Kunden",
+                     Sub(f)
+                         f.cmdTestQuery.PerformClick()
+                         For Each Item As ListViewItem In f.lvData.Items
+                             Preview.Add(Item.SubItems(2).Text)
+                         Next
+                         WhenMessage(DialogResult.OK, Messages)
+                         ClickToolBar(f.ToolBar, f.btnReadDataSourceScheme)
+                         Tree = f.tvDataSource.GetNodeCount(True)
+                     End Sub)
+            Assert.Equal({"Meier", "Schulz", "Weber"}, Preview)
+            ' The schema tree: an ODBC source says that it gives no structure (OLE DB sources list tables and columns).
+            Assert.Equal({OLEDB.ResOLEDB.MessageCantGetDatabaseStructureFromODBCSource}, Messages)
+            Assert.Equal(1, Tree)
+
+            Assert.Equal("OLEDB [Kunden]", Main.Form.tvProject.Nodes(0).Nodes(1).Text)
+            ShowAtBottom(Main, 1)
+            Assert.Equal({"Meier", "Schulz", "Weber"}, Column(Main.Form.IZBottom.Table, "Name"))
+            Assert.Equal({"Bonn", "Köln", "Ulm"}, Column(Main.Form.IZBottom.Table, "Ort"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub EditDataSourceKeepsItsPasswordEncodedInTheProjectFile()
+        Using Main As New MainWindow
+            Dim sConnection As String = NewDatabase(Main.Folder, "Password=geheim;")
+            NewProject(Main, "Passwort")
+            AddOledb(Main, "Kunden", sConnection, "SELECT Name FROM Kunden")
+            Main.Form.MenuItemSaveProject.PerformClick()
+            Dim Saved As String = String.Concat(Directory.GetFiles(Main.Folder, "Passwort*").Select(Function(f) File.ReadAllText(f)))
+            Assert.DoesNotContain("geheim", Saved)
+            Assert.Contains(New GarraLia("AltaLin2").Encode("geheim"), Saved)
+
+            ' Reopened, the edit shows the password in plain text in the Data Link dialog.
+            Main.Form.CommandProjectOpen(Path.Combine(Main.Folder, "Passwort.proj"))
+            Dim Shown As New List(Of String)
+            Main.Form.tvProject.SelectedNode = Main.Form.tvProject.Nodes(0).Nodes(1)
+            WhenMessage(DialogResult.OK)
+            MainWindow.WhenOpens(Of OLEDB.FormDataSource)(Sub(f)
+                                                              WhenDataLink(sConnection, Shown)
+                                                              f.cmdChangeConnectionString.PerformClick()
+                                                              f.txbSQLQuery.Text = "SELECT Name FROM Kunden WHERE Ort <> 'Ulm'"
+                                                              f.cmdOK.PerformClick()
+                                                          End Sub)
+            Main.Form.MenuItemEditDataSource.PerformClick()
+            Assert.Contains("Password=""geheim""", Shown.Single)
+            ShowAtBottom(Main, 1)
+            Assert.Equal({"Meier", "Schulz"}, Column(Main.Form.IZBottom.Table, "Name"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub QueryBuilderGivesItsSQLBackToTheDataSourceForm()
+        Using Main As New MainWindow
+            NewProject(Main, "Abfrage")
+            Dim Rows As Integer = 0, Query As String = ""
+            AddOledb(Main, "Kunden", NewDatabase(Main.Folder), "SELECT * FROM Kunden",
+                     Sub(f)
+                         MainWindow.WhenOpens(Of OLEDB.FormQueryBuilder)(Sub(q)
+                                                                             q.QueryBuilder.SQL = "SELECT Name FROM Kunden WHERE Id > 1"
+                                                                             q.TabControl.SelectedTab = q.tabData
+                                                                             Rows = CType(q.dgData.DataSource, DataTable).Rows.Count
+                                                                             WhenMessage(DialogResult.Yes)
+                                                                             ClickToolBar(q.ToolBar, q.btnOK)
+                                                                         End Sub)
+                         f.cmdEditQuery.PerformClick()
+                         Query = f.txbSQLQuery.Text
+                     End Sub)
+            Assert.Equal(2, Rows)
+            Assert.Equal("SELECT Name FROM Kunden WHERE Id > 1", Query)
+            ShowAtBottom(Main, 1)
+            Assert.Equal({"Schulz", "Weber"}, Column(Main.Form.IZBottom.Table, "Name"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ConnectionFormBuildsExcelAndTextStringsAndWritesSchemaIni()
+        Using Main As New MainWindow
+            NewProject(Main, "Dateien")
+            Dim Strings As New List(Of String), sText As String = Path.Combine(Main.Folder, "kunden.csv")
+            Dim Choose As Action(Of OLEDB.FormDataSource, Action(Of OLEDB.FormOLEDBConnection)) =
+                Sub(f, Fill)
+                    MainWindow.WhenOpens(Of OLEDB.FormOLEDBConnection)(Sub(c)
+                                                                           Fill(c)
+                                                                           c.ButtonContinue.PerformClick()
+                                                                       End Sub)
+                    f.cmdNewConnectionString.PerformClick()
+                    Strings.Add(f.txbConnectionString.Text)
+                End Sub
+            ' Opening these strings needs the Jet/ACE OLE DB providers (Windows), so the form is cancelled.
+            AddContainer(Of OLEDB.FormDataSource)(Main, 1, Sub(f)
+                                                                Choose(f, Sub(c)
+                                                                              c.TextBoxExcelFile.Text = "C:\Daten\Kunden.xls"
+                                                                              c.RadioButtonExcel.Checked = True
+                                                                              c.ComboBoxExcelFomat.SelectedIndex = 1
+                                                                          End Sub)
+                                                                Choose(f, Sub(c)
+                                                                              c.TextBoxExcel2007File.Text = "C:\Daten\Kunden.xlsx"
+                                                                              c.RadioButtonExcel2007.Checked = True
+                                                                          End Sub)
+                                                                Choose(f, Sub(c)
+                                                                              c.TextBoxTextFile.Text = sText
+                                                                              c.RadioButtonTextFile.Checked = True
+                                                                              c.ComboBoxTextFormat.SelectedIndex = 2
+                                                                              c.CheckBoxTextFileHDRYes.Checked = True
+                                                                              c.ComboBoxTextCoding.SelectedIndex = 3
+                                                                          End Sub)
+                                                                f.cmdCancel.PerformClick()
+                                                            End Sub)
+            Assert.Equal({"Provider=""Microsoft.Jet.OLEDB.4.0"";Data Source=""C:\Daten\Kunden.xls"";Extended Properties=""Excel 8.0;IMEX=1""",
+                          "Provider=""Microsoft.ACE.OLEDB.12.0"";Data Source=""C:\Daten\Kunden.xlsx"";Extended Properties=""EXCEL 12.0 XML;HDR=YES;IMEX=1""",
+                          "Provider=""Microsoft.Jet.OLEDB.4.0"";Data Source=""" & Main.Folder & """;Extended Properties=""Text;"""}, Strings)
+            Assert.Equal({"[kunden.csv]", "Format=Delimited(,)", "ColNameHeader=True", "CharacterSet=65001"}, File.ReadAllLines(Path.Combine(Main.Folder, "schema.ini")))
+            Assert.Equal(1, Main.Form.tvProject.Nodes(0).Nodes.Count)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DataLinkDialogEditsTheConnectionStringOfBothDataSourceForms()
+        Using Main As New MainWindow
+            NewProject(Main, "DataLink")
+            Dim sConnection As String = NewDatabase(Main.Folder)
+            Dim Shown As New List(Of String), Edited As String = ""
+            ' OLEDB's copy: "change" shows the string the form holds and takes the one typed.
+            AddOledb(Main, "Kunden", sConnection.Replace("SQLite3", "Falsch"), "SELECT Name FROM Kunden",
+                     Sub(f)
+                         WhenDataLink(sConnection, Shown)
+                         f.cmdChangeConnectionString.PerformClick()
+                     End Sub)
+            ShowAtBottom(Main, 1)
+            Assert.Equal({"Meier", "Schulz", "Weber"}, Column(Main.Form.IZBottom.Table, "Name"))
+
+            ' AdressPLUS's copy, on the ADL tab of its data-source form: "new" starts from the SQL Server provider.
+            AddContainer(Of AdressPLUS.FormDataSource)(Main, 2, Sub(f)
+                                                                     f.TabControl.SelectedTab = f.tpADLDatabase
+                                                                     WhenDataLink("Provider=SQLOLEDB.1;Data Source=srv;Initial Catalog=adl;User ID=sa;Password=geheim", Shown)
+                                                                     f.cmdNewConnectionString.PerformClick()
+                                                                     Edited = f.txbConnectionString.Text
+                                                                     f.cmdCancel.PerformClick()
+                                                                 End Sub)
+            Assert.Contains("Driver=Falsch;", Shown(0))
+            Assert.Equal("Provider=""SQLOLEDB.1""", Shown(1))
+            Assert.Equal("Provider=""SQLOLEDB.1"";Data Source=""srv"";Initial Catalog=""adl"";User ID=""sa"";Password=""" & New GarraLia("AltaLin2").Encode("geheim") & """", Edited)
+        End Using
+    End Sub
+
+End Class
