@@ -3773,10 +3773,10 @@ endproc:
 
                 For i = 0 To FieldNames.Length - 1
                     'Pruefen ob es sich um eine Kontakt-Firmenverlinkung handelt
-                    If lACTDomain = ACTFrameworker.DataDomain.Contact And FieldNames(i).ToLower = "COMPANYID".ToLower Then
+                    If lACTDomain = ACTFrameworker.DataDomain.Contact And FieldNames(i).ToLower = ResACTDomain.fdnCOMPANYID.ToLower Then
 
-                        ' The names COMPANYID and STAGEID, and the status and total-amount display
-                        ' names, are matched case-insensitively. They are handled by dedicated
+                        ' The company ID display name, the stage ID (STAGEID, or Stage ID as the
+                        ' catalogue shows it), and the status and total-amount display names, are matched case-insensitively. They are handled by dedicated
                         ' routines instead of a field descriptor. Those routines return False both
                         ' for skipped values and for errors. Errors are counted inside them, and a
                         ' skip lands in neither counter.
@@ -3788,7 +3788,7 @@ endproc:
 
                         End If
 
-                    ElseIf lACTDomain = ACTFrameworker.DataDomain.Opportunity And FieldNames(i).ToLower = "STAGEID".ToLower Then
+                    ElseIf lACTDomain = ACTFrameworker.DataDomain.Opportunity And FieldNames(i).Replace(" ", "").ToLower = "STAGEID".ToLower Then
 
                         If TrySetOpportunityStageID(oEntity, FieldValues(i), bEmptyOverwrites, bDataOverwrites) Then
 
@@ -4432,9 +4432,7 @@ endproc:
 
             If newStageID = Guid.Empty And Not bEmptyOverwrites Then GoTo endproc
 
-            If oOpportunity.Stage.ID <> Guid.Empty And Not bDataOverwrites Then
-
-            End If
+            If oOpportunity.Stage.ID <> Guid.Empty And Not bDataOverwrites Then GoTo endproc
 
             'Leerer Stage-ID
 
@@ -4549,7 +4547,7 @@ endproc:
             ' The amount is parsed with the current culture.
             If Not Decimal.TryParse(sPrice, decPrice) Then
 
-                SetImportError(ResACTFrameworker.ErrorEntityIsNotAnOpportunity)
+                SetImportError(String.Format(ResACTFrameworker.ErrorUnableToConvertValueXToDecimal, sPrice))
 
                 m_lImportErrors += 1
 
@@ -4590,7 +4588,7 @@ endproc:
 
                     m_lImportErrors += 1
 
-                    SetImportError(String.Format(ResACTFrameworker.ErrorWhileSettingStageIDForOpportunity, sPrice) & " " & ex.Message)
+                    SetImportError(String.Format(ResACTFrameworker.ErrorWhileAddingProductPriceXToOpportunity, sPrice) & " " & ex.Message)
 
                     GoTo endproc
 
