@@ -307,6 +307,8 @@ Public Class AltaLinProject
     ''' The root node always gets an "add data" child first. Each container then adds its own nodes.
     ''' </summary>
     Public Sub ShowInTreeView(ByRef Tree As TreeView)
+        ' Mono's Clear keeps the selection on the removed node, whose FullPath then throws.
+        Tree.SelectedNode = Nothing
         Tree.Nodes.Clear()
         Dim dc As Datacontainer.IDataContainer
         Dim nd As TreeNode = Tree.Nodes.Add(m_sName)

@@ -41,15 +41,6 @@ Public Class OledbTests
         AddHandler Application.Idle, OnIdle
     End Sub
 
-    ''' <summary>Answers the next message box (Mono's MessageBoxForm) and keeps its text.</summary>
-    Friend Shared Sub WhenMessage(ByVal Result As DialogResult, Optional ByVal Texts As List(Of String) = Nothing)
-        WhenShown(Function(f) f.GetType.Name = "MessageBoxForm",
-                  Sub(f)
-                      If Texts IsNot Nothing Then Texts.Add(CStr(f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
-                      f.DialogResult = Result
-                  End Sub)
-    End Sub
-
     ''' <summary>Types a connection string into the Data Link dialog (stand-in) and confirms it; keeps the string it showed.</summary>
     Friend Shared Sub WhenDataLink(ByVal ConnectionString As String, Optional ByVal Shown As List(Of String) = Nothing)
         WhenShown(Function(f) f.Text = "Data Link Properties",
@@ -110,28 +101,26 @@ Public Class OledbTests
     ''' <summary>Shows the container of the project's node Index in the bottom table.</summary>
     Friend Shared Sub ShowAtBottom(ByVal Main As MainWindow, ByVal Index As Integer)
         Main.Form.tvProject.SelectedNode = Main.Form.tvProject.Nodes(0).Nodes(Index)
-        WhenMessage(DialogResult.OK)
         Main.Form.MenuItemShowDataAtBottom.PerformClick()
     End Sub
 
     <Fact>
     Public Sub AddOledbContainerShowsPreviewSchemaAndRows()
-        Using Main As New MainWindow
+        Using Main As New MainWindow, Answers As New MessageBoxes(DialogResult.Yes)
             NewProject(Main, "Oledb")
-            Dim Preview As New List(Of String), Messages As New List(Of String), Tree As Integer = 0
+            Dim Preview As New List(Of String), Tree As Integer = 0
             AddOledb(Main, "Kunden", NewDatabase(Main.Folder), "SELECT Id, Name, Ort FROM Kunden",
                      Sub(f)
                          f.cmdTestQuery.PerformClick()
                          For Each Item As ListViewItem In f.lvData.Items
                              Preview.Add(Item.SubItems(2).Text)
                          Next
-                         WhenMessage(DialogResult.OK, Messages)
                          ClickToolBar(f.ToolBar, f.btnReadDataSourceScheme)
                          Tree = f.tvDataSource.GetNodeCount(True)
                      End Sub)
             Assert.Equal({"Meier", "Schulz", "Weber"}, Preview)
             ' The schema tree: an ODBC source says that it gives no structure (OLE DB sources list tables and columns).
-            Assert.Equal({OLEDB.ResOLEDB.MessageCantGetDatabaseStructureFromODBCSource}, Messages)
+            Assert.Equal(OLEDB.ResOLEDB.MessageCantGetDatabaseStructureFromODBCSource, Answers.Texts.Last)
             Assert.Equal(1, Tree)
 
             Assert.Equal("OLEDB [Kunden]", Main.Form.tvProject.Nodes(0).Nodes(1).Text)
@@ -143,7 +132,7 @@ Public Class OledbTests
 
     <Fact>
     Public Sub EditDataSourceKeepsItsPasswordEncodedInTheProjectFile()
-        Using Main As New MainWindow
+        Using Main As New MainWindow, Answers As New MessageBoxes(DialogResult.Yes)
             Dim sConnection As String = NewDatabase(Main.Folder, "Password=geheim;")
             NewProject(Main, "Passwort")
             AddOledb(Main, "Kunden", sConnection, "SELECT Name FROM Kunden")
@@ -156,7 +145,6 @@ Public Class OledbTests
             Main.Form.CommandProjectOpen(Path.Combine(Main.Folder, "Passwort.proj"))
             Dim Shown As New List(Of String)
             Main.Form.tvProject.SelectedNode = Main.Form.tvProject.Nodes(0).Nodes(1)
-            WhenMessage(DialogResult.OK)
             MainWindow.WhenOpens(Of OLEDB.FormDataSource)(Sub(f)
                                                               WhenDataLink(sConnection, Shown)
                                                               f.cmdChangeConnectionString.PerformClick()
@@ -172,7 +160,7 @@ Public Class OledbTests
 
     <Fact>
     Public Sub QueryBuilderGivesItsSQLBackToTheDataSourceForm()
-        Using Main As New MainWindow
+        Using Main As New MainWindow, Answers As New MessageBoxes(DialogResult.Yes)
             NewProject(Main, "Abfrage")
             Dim Rows As Integer = 0, Query As String = ""
             AddOledb(Main, "Kunden", NewDatabase(Main.Folder), "SELECT * FROM Kunden",
@@ -181,7 +169,6 @@ Public Class OledbTests
                                                                              q.QueryBuilder.SQL = "SELECT Name FROM Kunden WHERE Id > 1"
                                                                              q.TabControl.SelectedTab = q.tabData
                                                                              Rows = CType(q.dgData.DataSource, DataTable).Rows.Count
-                                                                             WhenMessage(DialogResult.Yes)
                                                                              ClickToolBar(q.ToolBar, q.btnOK)
                                                                          End Sub)
                          f.cmdEditQuery.PerformClick()
@@ -196,7 +183,7 @@ Public Class OledbTests
 
     <Fact>
     Public Sub ConnectionFormBuildsExcelAndTextStringsAndWritesSchemaIni()
-        Using Main As New MainWindow
+        Using Main As New MainWindow, Answers As New MessageBoxes(DialogResult.Yes)
             NewProject(Main, "Dateien")
             Dim Strings As New List(Of String), sText As String = Path.Combine(Main.Folder, "kunden.csv")
             Dim Choose As Action(Of OLEDB.FormDataSource, Action(Of OLEDB.FormOLEDBConnection)) =
@@ -238,7 +225,7 @@ Public Class OledbTests
 
     <Fact>
     Public Sub DataLinkDialogEditsTheConnectionStringOfBothDataSourceForms()
-        Using Main As New MainWindow
+        Using Main As New MainWindow, Answers As New MessageBoxes(DialogResult.Yes)
             NewProject(Main, "DataLink")
             Dim sConnection As String = NewDatabase(Main.Folder)
             Dim Shown As New List(Of String), Edited As String = ""
