@@ -252,4 +252,39 @@ Public Class OledbTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub AdressPlusFormChecksBothTabsAndItsContainersKeepTheirDomains()
+        Using Main As New MainWindow, Answers As New MessageBoxes(DialogResult.Yes)
+            NewProject(Main, "Adressen")
+            ' Its form checks each tab before it connects; connecting and reading the tables need OLE DB (Windows).
+            Dim Errors As New List(Of String)
+            AddContainer(Of AdressPLUS.FormDataSource)(Main, 2, Sub(f)
+                                                                     f.TabControl.SelectedTab = f.tpADRDatabase
+                                                                     f.txbADRFile.Text = Path.Combine(Main.Folder, "fehlt.adr")
+                                                                     f.cmdOK.PerformClick()
+                                                                     Errors.Add(f.ErrorProvider.GetError(f.txbADRFile))
+                                                                     f.TabControl.SelectedTab = f.tpADLDatabase
+                                                                     f.cmdOK.PerformClick()
+                                                                     Errors.Add(f.ErrorProvider.GetError(f.txbConnectionString))
+                                                                     f.cmdCancel.PerformClick()
+                                                                 End Sub)
+            Assert.Equal({AdressPLUS.ResAdressPLUS.ErrorProviderDatabaseFileDoesNotExist, AdressPLUS.ResAdressPLUS.ErrorProviderConnectionStringMissing}, Errors)
+
+            ' The containers that its manager makes from the tables, as the project file gives them back.
+            Dim Domains As AdressPLUS.DomainTypes() = {AdressPLUS.DomainTypes.Address, AdressPLUS.DomainTypes.Contact, AdressPLUS.DomainTypes.Keyword, AdressPLUS.DomainTypes.Additional03}
+            For Each dc As AdressPLUS.ContainerBase In {New AdressPLUS.ContainerAddress, New AdressPLUS.ContainerContact, New AdressPLUS.ContainerKeyword, New AdressPLUS.ContainerAdditional}
+                dc.Domain = Domains(g_CurrentProject.DataContainer.Count)
+                CType(dc, IDataContainer).SourceName = "Kunden"
+                CType(dc, IDataContainer).SourceString = "Provider=""Microsoft.Jet.OLEDB.4.0"";Data Source=""kunden.adr"""
+                CType(dc, IDataContainer).DataName = dc.Domain.ToString
+                g_CurrentProject.DataContainer.Add(CType(dc, IDataContainer))
+            Next
+            g_CurrentProject.IsChanged = True
+            Main.Form.MenuItemSaveProject.PerformClick()
+            Main.Form.CommandProjectOpen(Path.Combine(Main.Folder, "Adressen.proj"))
+            Assert.Equal(Domains, g_CurrentProject.DataContainer.Cast(Of AdressPLUS.ContainerBase).Select(Function(dc) dc.Domain).ToArray)
+            Assert.Equal(4, Main.Form.tvProject.Nodes(0).Nodes(1).Nodes.Count)
+        End Using
+    End Sub
+
 End Class

@@ -262,6 +262,18 @@ Namespace Datacontainer.AdressPLUS
         End Sub
 
         ''' <summary>
+        ''' Public so that the project's meta file keeps it: a reopened container reads its own table.
+        ''' </summary>
+        Public Property Domain() As DomainTypes
+            Get
+                Return m_Domain
+            End Get
+            Set(ByVal Value As DomainTypes)
+                m_Domain = Value
+            End Set
+        End Property
+
+        ''' <summary>
         ''' Finds the table column imported for CurrentAttribute by comparing ImportName with IZID.
         ''' Only IAttribute columns whose ImportName starts with g_IZAttributeIDPrefix are
         ''' considered. It returns the first match, or Nothing.

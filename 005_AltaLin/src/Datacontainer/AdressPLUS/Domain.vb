@@ -11,8 +11,8 @@ Namespace Datacontainer.AdressPLUS
     ''' <summary>
     ''' {0} receives MainTableName, which is always one of the fixed names below or empty.
     ''' </summary>
-    Dim m_cSQLQuery_TableAndFieldDefs As String = "SELECT AP_FIELDINFOS.ID             AS [ID], AP_FIELDINFOS.LOGICAL_NAME   AS [Name], AP_FIELDINFOS.USERLEVEL_NAME AS [DisplayName], AP_FIELDINFOS.TYPE           AS [DataType], AP_TABLES.LOGICAL_NAME       AS [TableName], AP_TABLES.USERLEVEL_NAME     AS [TableDisplayName]FROM AP_TABLES INNER JOIN AP_FIELDINFOS ON AP_TABLES.ID = AP_FIELDINFOS.TABLE_ID WHERE AP_TABLES.LOGICAL_NAME='{0}'"
-    Dim m_cSQLQuery_TableDisplayName As String = "SELECT AP_TABLES.USERLEVEL_NAME     AS [TableDisplayName]FROM AP_TABLES WHERE AP_TABLES.LOGICAL_NAME='{0}'"
+    Dim m_cSQLQuery_TableAndFieldDefs As String = "SELECT AP_FIELDINFOS.ID             AS [ID], AP_FIELDINFOS.LOGICAL_NAME   AS [Name], AP_FIELDINFOS.USERLEVEL_NAME AS [DisplayName], AP_FIELDINFOS.TYPE           AS [DataType], AP_TABLES.LOGICAL_NAME       AS [TableName], AP_TABLES.USERLEVEL_NAME     AS [TableDisplayName] FROM AP_TABLES INNER JOIN AP_FIELDINFOS ON AP_TABLES.ID = AP_FIELDINFOS.TABLE_ID WHERE AP_TABLES.LOGICAL_NAME='{0}'"
+    Dim m_cSQLQuery_TableDisplayName As String = "SELECT AP_TABLES.USERLEVEL_NAME     AS [TableDisplayName] FROM AP_TABLES WHERE AP_TABLES.LOGICAL_NAME='{0}'"
 
     Dim m_DataSource As DataSource
     Dim m_Type As DomainTypes

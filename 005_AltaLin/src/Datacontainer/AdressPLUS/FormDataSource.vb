@@ -97,9 +97,9 @@ Public Class FormDataSource
             Select Case oAdressPLUS.DatabaseType
                 Case APDatabaseTypes.Access
                     TabControl.SelectedTab = tpADRDatabase
-                    ' The extension is swapped after lowercasing, e.g. C:\Data\Kunden.ADI becomes
-                    ' c:\data\kunden.adr.
-                    txbADRFile.Text = oAdressPLUS.DatabaseFileName.ToLower().Replace(".adi", ".adr")
+                    ' The extension is swapped in any case, e.g. C:\Data\Kunden.ADI becomes
+                    ' C:\Data\Kunden.adr.
+                    txbADRFile.Text = System.Text.RegularExpressions.Regex.Replace(oAdressPLUS.DatabaseFileName, "\.adi$", ".adr", System.Text.RegularExpressions.RegexOptions.IgnoreCase)
                     txbSourceName.Text = oAdressPLUS.DatabaseName
                 Case APDatabaseTypes.SQL
                     TabControl.SelectedTab = tpADLDatabase
