@@ -307,8 +307,7 @@ Public Class AltaLinProject
     ''' The root node always gets an "add data" child first. Each container then adds its own nodes.
     ''' </summary>
     Public Sub ShowInTreeView(ByRef Tree As TreeView)
-        ' The selection goes first: Mono keeps a selected node whose parent is cleared away, and
-        ' that node then has no tree and no FullPath.
+        ' Mono's Clear keeps the selection on the removed node, whose FullPath then throws.
         Tree.SelectedNode = Nothing
         Tree.Nodes.Clear()
         Dim dc As Datacontainer.IDataContainer

@@ -67,9 +67,9 @@ Namespace Datacontainer.ACT7.Import
 
                     m_Import.SourceList = GetAttributeListFromSource(m_IZSource.Table)
                     m_Import.DestinationList = GetAttributeListFromDestinantion(m_IZDestination.Table)
-                    ' DestinationID is the destination column named after the domain's main table
-                    ' key. Each of its values must parse as a GUID when the link table is built.
-                    m_Import.DestinationID = GetAttributeAtName(oACTDomain.MainTableKey, m_IZDestination.Table)
+                    ' DestinationID is the destination column of the domain's main table key, under
+                    ' its display name. Each of its values must parse as a GUID when the link table is built.
+                    m_Import.DestinationID = GetAttributeAtName(oACTDomain.Fields(oACTDomain.MainTableKey).DisplayName, m_IZDestination.Table)
                     m_Import.Links = GetMapListFromContainerLinkList()
                     m_Import.Picture = Picture
                     ' True only when a filter is active. For example, 500 records with 120
@@ -384,7 +384,7 @@ Namespace Datacontainer.ACT7.Import
             Act = New ACTFrameworker(fStatus.txbProtocol, fStatus.plStatus)
             Act.Connect(m_ACTHostName, m_ACTDatabaseName, g_Configuration.ACT.DefaultUserName, "", True)
 
-            If Not Act.IsConnected Then Return
+            If Not Act.IsConnected Then GoTo CloseStatus
 
             Act.PrintProtocol(ResImport.ProtocolDataImportToACT)
             datStart = Now
@@ -547,6 +547,7 @@ Namespace Datacontainer.ACT7.Import
             m_bDataChanged = (iImport > 0 Or iCreated > 0)
             m_IZSource.Table.Refresh()
 
+CloseStatus:
             If fStatus IsNot Nothing Then
                 fStatus.Running = False
                 fStatus.Hide()
