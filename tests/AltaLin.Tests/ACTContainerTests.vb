@@ -14,7 +14,6 @@ Public Class ACTContainerTests
 
     ''' <summary>A new project through the toolbar, then an ACT! data source through FormAddDataContainer and FormDataSource.</summary>
     Private Shared Sub AddACTDataSource(Main As MainWindow, Optional Answer As Action(Of FormDataSource) = Nothing)
-        g_CurrentProject = Nothing ' as at the program's start
         MainWindow.WhenOpens(Of FormNewProject)(Sub(f)
                                                     f.txbProjectName.Text = "ACTProject"
                                                     f.txbProjectFolder.Text = Main.Folder

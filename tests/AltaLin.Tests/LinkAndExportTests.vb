@@ -31,7 +31,6 @@ Public Class LinkAndExportTests
 
     ''' <summary>A new project with the customers at the top and their orders at the bottom.</summary>
     Private Shared Sub ShowCustomersAndOrders(ByVal Main As MainWindow)
-        g_CurrentProject = Nothing ' as at the start of the program
         MainWindow.WhenOpens(Of FormNewProject)(Sub(f)
                                                     f.txbProjectName.Text = "Links"
                                                     f.txbProjectFolder.Text = Main.Folder

@@ -10,6 +10,7 @@ Friend Class MainWindow
 
     Public Sub New(ParamArray Args As String())
         Directory.CreateDirectory(Folder)
+        g_CurrentProject = Nothing ' as at the program's start
         g_CommandLineOption = New CommandArgsManager(Args)
         g_Configuration = AltaLinConfiguration.Load(Path.Combine(Folder, "config.xml"))
         g_Registrierung = New License.Manager

@@ -43,7 +43,6 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub CopyPropertyValuePutsTheSelectedValueOnTheClipboard()
-        g_CurrentProject = Nothing
         Using Main As New MainWindow
             With Main.Form
                 MainWindow.WhenOpens(Of FormNewProject)(Sub(f)
@@ -60,7 +59,6 @@ Public Class MainWindowTests
                 Assert.Equal(Main.Folder, Clipboard.GetText)
             End With
         End Using
-        g_CurrentProject = Nothing
     End Sub
 
     <Fact>
@@ -130,7 +128,6 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub InfoShowsProductVersionAndLicenceAndChangingTheLicenceIsRefused()
-        g_CurrentProject = Nothing
         Using Main As New MainWindow, Answers As New MessageBoxes(DialogResult.OK)
             With Main.Form
                 Dim Shown As New List(Of String)

@@ -10,11 +10,6 @@ Public Class ProjectTests
     Private Const Pattern As String = "^(?<Name>[^;]*);(?<Vorname>[^;]*);(?<Alter>\d+)$"
     Private Shared ReadOnly Lines As String() = {"Meier;Hans;42", "Mueller;Eva;37", "", "bad line", "Schulz;;5"}
 
-    ''' <summary>Each test begins without a project, as the program does.</summary>
-    Public Sub New()
-        g_CurrentProject = Nothing
-    End Sub
-
     ''' <summary>Answers each message box that opens with the next answer (OK when none is left) and keeps its text.</summary>
     Private Class Messages
         Implements IDisposable
@@ -247,14 +242,12 @@ Public Class ProjectTests
             Dim sProject As String = Path.Combine(Main.Folder, "Demo." & ResAltaLin.FileExtensionProject)
             File.Delete(Path.Combine(Main.Folder, "Kunden.txt"))
             ' A later start opens it from the File menu.
-            g_CurrentProject = Nothing
             Using Again As New MainWindow
                 ChooseFile(sProject)
                 Again.Form.MenuItemOpenProject.PerformClick()
                 AssertTwoTables(Again, "Demo")
             End Using
             ' And with -o from the command line, as Sub Main opens it.
-            g_CurrentProject = Nothing
             Using Again As New MainWindow("-o", sProject)
                 OpenCommandLineProject(Again.Form, New Label)
                 AssertTwoTables(Again, "Demo")
