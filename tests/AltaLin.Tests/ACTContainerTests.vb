@@ -9,102 +9,6 @@ Imports AltaLin.Datacontainer.ACT7
 ''' </summary>
 Public Class ACTContainerTests
 
-    Private Shared ReadOnly PadFile As String = Path.GetFullPath(Path.Combine(Path.GetDirectoryName(GetType(ACTContainerTests).Assembly.Location), _
-        "../../../../../stubs/ACTDatabaseServer/Demo/ACTDemo.pad"))
-
-    ''' <summary>A new project through the toolbar, then an ACT! data source through FormAddDataContainer and FormDataSource.</summary>
-    Private Shared Sub AddACTDataSource(Main As MainWindow, Optional Answer As Action(Of FormDataSource) = Nothing)
-        MainWindow.WhenOpens(Of FormNewProject)(Sub(f)
-                                                    f.txbProjectName.Text = "ACTProject"
-                                                    f.txbProjectFolder.Text = Main.Folder
-                                                    f.cmdCreate.PerformClick()
-                                                End Sub)
-        Click(Main.Form.ToolStripMain.Items(AltaLinCommandName.NewProject))
-        MainWindow.WhenOpens(Of FormAddDataContainer)(Sub(f)
-                                                         f.lvMainDataTypes.Items(0).Selected = True
-                                                         f.cmdAdd.PerformClick()
-                                                     End Sub)
-        MainWindow.WhenOpens(Of FormDataSource)(If(Answer, Sub(f) LogOn(f, PadFile, "demo")))
-        Click(Main.Form.ToolStripMain.Items(AltaLinCommandName.AddDataContainer))
-    End Sub
-
-    Private Shared Sub LogOn(f As FormDataSource, Pad As String, Password As String)
-        f.txbACTPadFile.Text = Pad
-        f.txbUserName.Text = "Demo"
-        f.txbUserPassword.Text = Password
-        f.cmdOK.PerformClick()
-    End Sub
-
-    ''' <summary>A click on a toolbar button: its tool strip's ItemClicked, as a mouse click raises it.</summary>
-    Private Shared Sub Click(Item As ToolStripItem)
-        GetType(ToolStrip).GetMethod("OnItemClicked", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Item.Owner, {New ToolStripItemClickedEventArgs(Item)})
-    End Sub
-
-    ''' <summary>Answers every message box that opens until disposed, and keeps their texts.</summary>
-    Private Class MessageBoxes
-        Implements IDisposable
-        Public ReadOnly Texts As New List(Of String)
-        Private ReadOnly OnIdle As EventHandler
-
-        Public Sub New(Optional Answer As DialogResult = DialogResult.OK)
-            Dim Kind As Type = GetType(Form).Assembly.GetType("System.Windows.Forms.MessageBox+MessageBoxForm")
-            OnIdle = Sub(sender, e)
-                         For Each Open As Form In Application.OpenForms.Cast(Of Form).ToList
-                             If Kind.IsInstanceOfType(Open) AndAlso Open.Visible AndAlso Open.DialogResult = DialogResult.None Then
-                                 Texts.Add(CStr(Kind.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Open)))
-                                 Open.DialogResult = Answer
-                             End If
-                         Next
-                     End Sub
-            AddHandler Application.Idle, OnIdle
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            RemoveHandler Application.Idle, OnIdle
-        End Sub
-    End Class
-
-    Private Shared Function DatabaseNode(Main As MainWindow) As TreeNode
-        Return Main.Form.tvProject.Nodes(0).Nodes(1)
-    End Function
-
-    ''' <summary>Selects the tree node of the container and shows it in the top table.</summary>
-    Private Shared Function ShowInTopTable(Main As MainWindow, Category As String, Optional DataName As String = "ACT") As List(Of String)
-        Main.Form.tvProject.SelectedNode = DatabaseNode(Main).Nodes.Cast(Of TreeNode).First(Function(n) n.Text = Category).Nodes.Cast(Of TreeNode).First(Function(n) n.Text = DataName)
-        Main.Form.MenuItemShowDataAtTop.PerformClick()
-        Return TableRows(Main.Form.IZTop)
-    End Function
-
-    ''' <summary>The names of the table's attributes, then its records, each joined by "|".</summary>
-    Private Shared Function TableRows(IZ As AxAxTable.AxCtrl) As List(Of String)
-        Dim Rows As New List(Of String)
-        With IZ.Table
-            Dim Attributes As New List(Of AxTable.IAttributeBase)
-            For i As Integer = 0 To .GetAllAttributes.Count - 1
-                Attributes.Add(.GetAttributeAtIndex(i))
-            Next
-            Rows.Add(String.Join("|", Attributes.Select(Function(a) a.Name)))
-            Dim Records As AxTable.IRecordIterator = .GetQualifiedRecords
-            Records.Start()
-            For i As Integer = 0 To Records.Count - 1
-                Dim r As AxTable.IRecord = Records.MoveNext
-                Rows.Add(String.Join("|", Attributes.Select(Function(a) If(a.BaseType = AxTable.AttributeBaseType.btAttribute, Convert.ToString(r(a)), ""))))
-            Next
-        End With
-        Return Rows
-    End Function
-
-    ''' <summary>Checks every attribute of the container shown in the top table in FormAttributes.</summary>
-    Private Shared Sub SelectAllAttributes(Main As MainWindow)
-        MainWindow.WhenOpens(Of FormAttributes)(Sub(f)
-                                                   For Each Item As ListViewItem In f.lvAttributes.Items
-                                                       Item.Checked = True
-                                                   Next
-                                                   f.cmdOK.PerformClick()
-                                               End Sub)
-        Click(Main.Form.ToolStripIZTop.Items(AltaLinCommandName.SelectAttributes))
-    End Sub
-
     <Fact>
     Public Sub AddACTDataSourceChecksTheLoginAndShowsAllContainersInTheTree()
         Using Main As New MainWindow
@@ -197,7 +101,7 @@ Public Class ACTContainerTests
         Using Main As New MainWindow, Boxes As New MessageBoxes
             AddACTDataSource(Main)
             ShowInTopTable(Main, "ACT Company")
-            SelectAllAttributes(Main)
+            SelectAttributes(Main)
             Dim Rows As List(Of String) = TableRows(Main.Form.IZTop)
             Assert.Equal("Company ID|Company|CONTACTID|Access Level|City|Company ID/Status|Contact ID|Create Date|Parent Company|Parent Company ID|Phone|Root Company|Web Site", Rows(0))
             ' Every company, with or without a parent company, once per contact of each of the two contact links.
@@ -208,7 +112,7 @@ Public Class ACTContainerTests
             Assert.StartsWith("20000000-0000-0000-0000-000000000003|Beta Handel AG|10000000-0000-0000-0000-000000000004|Limited|Wien|Prospect|", Rows(6))
 
             ShowInTopTable(Main, "ACT Contact")
-            SelectAllAttributes(Main)
+            SelectAttributes(Main)
             Rows = TableRows(Main.Form.IZTop)
             Assert.Contains("|Hobby|", Rows(0))
             Assert.Contains("|Record Manager|", Rows(0))
@@ -241,7 +145,7 @@ Public Class ACTContainerTests
         Using Main As New MainWindow, Boxes As New MessageBoxes
             AddACTDataSource(Main)
             ShowInTopTable(Main, "ACT Contact")
-            SelectAllAttributes(Main)
+            SelectAttributes(Main)
             Main.Form.MenuItemSaveProject.PerformClick()
             Folder = Main.Folder
             Using Reopened As New MainWindow

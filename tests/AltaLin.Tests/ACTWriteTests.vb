@@ -1,5 +1,4 @@
 Imports System.Data.SqlClient
-Imports System.Reflection
 Imports AltaLin.Datacontainer
 Imports AltaLin.Datacontainer.ACT7
 
@@ -10,56 +9,9 @@ Imports AltaLin.Datacontainer.ACT7
 ''' </summary>
 Public Class ACTWriteTests
 
-    Private Shared ReadOnly PadFile As String = Path.GetFullPath(Path.Combine(Path.GetDirectoryName(GetType(ACTWriteTests).Assembly.Location), _
-        "../../../../../stubs/ACTDatabaseServer/Demo/ACTDemo.pad"))
-
-    ''' <summary>The licence state that a successful check of a licence named Name leaves.</summary>
-    Private Shared Sub LicensedAs(Name As String)
-        Dim Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
-        Dim Apps As License.ApplicationVersionList = CType(GetType(License.Manager).GetField("m_oApps", Flags).GetValue(g_Registrierung), License.ApplicationVersionList)
-        GetType(License.Manager).GetField("m_oCurrentLicense", Flags).SetValue(g_Registrierung, Apps.Item(Name))
-    End Sub
-
-    ''' <summary>A new project, then the ACT! data source of the demo database (FormAddDataContainer, FormDataSource).</summary>
-    Private Shared Sub AddACTDataSource(Main As MainWindow)
-        MainWindow.WhenOpens(Of FormNewProject)(Sub(f)
-                                                    f.txbProjectName.Text = "ACTProject"
-                                                    f.txbProjectFolder.Text = Main.Folder
-                                                    f.cmdCreate.PerformClick()
-                                                End Sub)
-        Click(Main.Form.ToolStripMain.Items(AltaLinCommandName.NewProject))
-        MainWindow.WhenOpens(Of FormAddDataContainer)(Sub(f)
-                                                         f.lvMainDataTypes.Items(0).Selected = True
-                                                         f.cmdAdd.PerformClick()
-                                                     End Sub)
-        MainWindow.WhenOpens(Of FormDataSource)(Sub(f)
-                                                    f.txbACTPadFile.Text = PadFile
-                                                    f.txbUserName.Text = "Demo"
-                                                    f.txbUserPassword.Text = "demo"
-                                                    f.cmdOK.PerformClick()
-                                                End Sub)
-        Click(Main.Form.ToolStripMain.Items(AltaLinCommandName.AddDataContainer))
-    End Sub
-
-    ''' <summary>A click on a toolbar button: its tool strip's ItemClicked, as a mouse click raises it.</summary>
-    Private Shared Sub Click(Item As ToolStripItem)
-        GetType(ToolStrip).GetMethod("OnItemClicked", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Item.Owner, {New ToolStripItemClickedEventArgs(Item)})
-    End Sub
-
     ''' <summary>Runs Answer on the next form of type T shown modally (WhenOpens would also catch a form shown modeless).</summary>
     Private Shared Sub WhenModal(Of T As Form)(Answer As Action(Of T))
-        Dim OnIdle As EventHandler = Nothing
-        OnIdle = Sub(sender, e)
-                     For Each Open As Form In Application.OpenForms.Cast(Of Form).ToList
-                         If TypeOf Open Is T AndAlso Open.Visible AndAlso Open.Modal Then
-                             RemoveHandler Application.Idle, OnIdle
-                             Answer(DirectCast(Open, T))
-                             If Open.Visible AndAlso Open.DialogResult = DialogResult.None Then Open.DialogResult = DialogResult.Cancel
-                             Return
-                         End If
-                     Next
-                 End Sub
-        AddHandler Application.Idle, OnIdle
+        MainWindow.WhenOpens(Function(f) TypeOf f Is T AndAlso f.Modal, Sub(f) Answer(DirectCast(f, T)))
     End Sub
 
     ''' <summary>The ACT! login form with the user and password, then the protocol of the status window.</summary>
@@ -73,7 +25,7 @@ Public Class ACTWriteTests
                                                   WhenModal(Of FormACTFrameworkerStatus)(Sub(s)
                                                                                              Protocol = s.txbProtocol.Text
                                                                                              If ProtocolFile IsNot Nothing Then
-                                                                                                 WhenFileDialog(s.SaveFileDialog, ProtocolFile)
+                                                                                                 WhenFileDialog(ProtocolFile)
                                                                                                  s.mnuSave.PerformClick()
                                                                                              End If
                                                                                              s.DialogResult = DialogResult.OK
@@ -81,30 +33,6 @@ Public Class ACTWriteTests
                                               End Sub)
         Return Function() Protocol
     End Function
-
-    ''' <summary>Answers every message box with Answer until disposed, and keeps their texts.</summary>
-    Private Class MessageBoxes
-        Implements IDisposable
-        Public ReadOnly Texts As New List(Of String)
-        Private ReadOnly OnIdle As EventHandler
-
-        Public Sub New(Answer As DialogResult)
-            Dim Kind As Type = GetType(Form).Assembly.GetType("System.Windows.Forms.MessageBox+MessageBoxForm")
-            OnIdle = Sub(sender, e)
-                         For Each Open As Form In Application.OpenForms.Cast(Of Form).ToList
-                             If Kind.IsInstanceOfType(Open) AndAlso Open.Visible AndAlso Open.DialogResult = DialogResult.None Then
-                                 Texts.Add(CStr(Kind.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Open)))
-                                 Open.DialogResult = Answer
-                             End If
-                         Next
-                     End Sub
-            AddHandler Application.Idle, OnIdle
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            RemoveHandler Application.Idle, OnIdle
-        End Sub
-    End Class
 
     ''' <summary>Copies the tables a test writes and puts them back when disposed.</summary>
     Private Class DemoTables
@@ -128,46 +56,19 @@ Public Class ACTWriteTests
         End Sub
     End Class
 
-    ''' <summary>Selects the container's tree node and shows it in the top table; returns the table's rows.</summary>
-    Private Shared Function ShowInTopTable(Main As MainWindow, Category As String, Optional DataName As String = "ACT") As List(Of String)
-        Main.Form.tvProject.SelectedNode = Main.Form.tvProject.Nodes(0).Nodes(1).Nodes.Cast(Of TreeNode).First(Function(n) n.Text = Category) _
-            .Nodes.Cast(Of TreeNode).First(Function(n) n.Text = DataName)
-        Main.Form.MenuItemShowDataAtTop.PerformClick()
-        Return TableRows(Main.Form.IZTop)
-    End Function
-
-    ''' <summary>The names of the table's attributes, then its records, each joined by "|".</summary>
-    Private Shared Function TableRows(IZ As AxAxTable.AxCtrl) As List(Of String)
-        Dim Rows As New List(Of String)
-        With IZ.Table
-            Dim Attributes As New List(Of AxTable.IAttributeBase)
-            For i As Integer = 0 To .GetAllAttributes.Count - 1
-                Attributes.Add(.GetAttributeAtIndex(i))
-            Next
-            Rows.Add(String.Join("|", Attributes.Select(Function(a) a.Name)))
-            Dim Records As AxTable.IRecordIterator = .GetQualifiedRecords
-            Records.Start()
-            For i As Integer = 0 To Records.Count - 1
-                Dim r As AxTable.IRecord = Records.MoveNext
-                Rows.Add(String.Join("|", Attributes.Select(Function(a) If(a.BaseType = AxTable.AttributeBaseType.btAttribute, Convert.ToString(r(a)), ""))))
-            Next
-        End With
-        Return Rows
-    End Function
-
     <Fact>
     Public Sub TheLoginFormRefusesAWrongPasswordAndLogsOnWithTheRightOne()
         Using Main As New MainWindow, Boxes As New MessageBoxes(DialogResult.No)
             AddACTDataSource(Main)
             ShowInTopTable(Main, "ACT Contact", "ACT Accessor")
             Dim Protocol As Func(Of String) = LogOnAndReadProtocol("Demo", "wrong")
-            Click(Main.Form.ToolStripIZTop.Items(ResACTCmdName.EditAccessors))
+            Click(Main.Form.ToolStripIZTop, ResACTCmdName.EditAccessors)
             Assert.Contains(String.Format(ResACTFrameworker.CantLogOnACTDatabase, "ACTDemo"), Protocol())
             Assert.DoesNotContain(String.Format(ResACTFrameworker.ProtocolConnected, "ACTDemo", "LOCALHOST", "Demo"), Protocol())
 
             ' Logged on, the access dialog opens; cancelling it changes nothing.
             Protocol = LogOnAndReadProtocol("Demo", "demo", Sub() WhenModal(Of FormACTFrameworkerAccessSettings)(Sub(f) f.DialogResult = DialogResult.Cancel))
-            Click(Main.Form.ToolStripIZTop.Items(ResACTCmdName.EditAccessors))
+            Click(Main.Form.ToolStripIZTop, ResACTCmdName.EditAccessors)
             Assert.Contains(String.Format(ResACTFrameworker.ProtocolConnected, "ACTDemo", "LOCALHOST", "Demo"), Protocol())
         End Using
     End Sub
@@ -185,7 +86,7 @@ Public Class ACTWriteTests
                     f.ButtonAddAccess.PerformClick()
                     f.DialogResult = DialogResult.OK
                 End Sub))
-            Click(Main.Form.ToolStripIZTop.Items(ResACTCmdName.EditAccessors))
+            Click(Main.Form.ToolStripIZTop, ResACTCmdName.EditAccessors)
             Assert.Contains(String.Format(ResACTFrameworker.ProtocolCountChanged, ResACTFrameworker.Contacts, 1), Protocol())
             ' Eva Klein was seen by Demo User and the Sales Team, now (the reload shows it) only by Chris Miller.
             Dim Eva As Func(Of List(Of String), String) = Function(Rows) String.Join(",", Rows.Where(Function(r) r.EndsWith("|10000000-0000-0000-0000-000000000004")).Select(Function(r) r.Substring(0, 36)))
@@ -203,13 +104,13 @@ Public Class ACTWriteTests
             AddACTDataSource(Main)
             Assert.Equal(4, ShowInTopTable(Main, "ACT Contact", "ACT Activity").Count)
             Dim Protocol As Func(Of String) = LogOnAndReadProtocol("Chris", "chris")
-            Click(Main.Form.ToolStripIZTop.Items(ResACTCmdName.DeleteContactActivities))
+            Click(Main.Form.ToolStripIZTop, ResACTCmdName.DeleteContactActivities)
             Assert.Contains(ResACTContainer.ProtocolOnlyACTAdminsCanDeleteHistories, Protocol())
             Assert.Equal(4, TableRows(Main.Form.IZTop).Count)
 
             ' The administrator deletes their own two activities (one of them cleared); Chris's activity has no grantor for Demo.
             Protocol = LogOnAndReadProtocol("Demo", "demo")
-            Click(Main.Form.ToolStripIZTop.Items(ResACTCmdName.DeleteContactActivities))
+            Click(Main.Form.ToolStripIZTop, ResACTCmdName.DeleteContactActivities)
             Assert.Contains(String.Format(ResACTFrameworker.ProtocolCountDeleted, ResACTFrameworker.Activities, 2), Protocol())
             Assert.Contains(String.Format(ResACTFrameworker.ProtocolCountNotDeleted, ResACTFrameworker.Activities, 1), Protocol())
             Dim Rows As List(Of String) = TableRows(Main.Form.IZTop)
@@ -226,7 +127,7 @@ Public Class ACTWriteTests
             AddACTDataSource(Main)
             Assert.Equal(5, ShowInTopTable(Main, "ACT Contact", "ACT History").Count)
             Dim Protocol As Func(Of String) = LogOnAndReadProtocol("Demo", "demo")
-            Click(Main.Form.ToolStripIZTop.Items(ResACTCmdName.DeleteContactHistories))
+            Click(Main.Form.ToolStripIZTop, ResACTCmdName.DeleteContactHistories)
             Assert.Contains(String.Format(ResACTFrameworker.ProtocolCountDeleted, ResACTFrameworker.Histories, 4), Protocol())
             Assert.Equal(1, TableRows(Main.Form.IZTop).Count)
             Assert.Equal(1, ShowInTopTable(Main, "ACT Company", "ACT History").Count)
@@ -235,18 +136,12 @@ Public Class ACTWriteTests
 
     ''' <summary>Runs the import into the ACT! contacts at the top from the table at the bottom; returns the protocol.</summary>
     Private Shared Function ImportContacts(Main As MainWindow) As String
-        WhenModal(Of Import.FormSetting)(Sub(f)
-                                             Click(f.ToolStripMapping.Items(Import.ResImportCmdName.AutoMapping))
-                                             f.ListBoxSource.SelectedItem = f.ListBoxSource.Items.Cast(Of Object).First(Function(a) a.ToString = "CompanyID")
-                                             f.ListBoxDestination.SelectedItem = f.ListBoxDestination.Items.Cast(Of Object).First(Function(a) a.ToString = AltaLin.My.Resources.ResACTDomain.fdnCOMPANYID)
-                                             Click(f.ToolStripMapping.Items(Import.ResImportCmdName.AddMap))
-                                             f.CheckBoxDataOverwrites.Checked = True
-                                             f.CheckBoxCreateNewRecords.Checked = True
-                                             f.ButtonOK.PerformClick()
-                                         End Sub)
-        Dim Protocol As Func(Of String) = LogOnAndReadProtocol("Demo", "demo")
-        Click(Main.Form.ToolStripIZTop.Items(ResACTCmdName.ImportContact))
-        Return Protocol()
+        Return ImportInto(Main, ResACTCmdName.ImportContact, Sub(f)
+                                                                 Click(f.ToolStripMapping, Import.ResImportCmdName.AutoMapping)
+                                                                 Map(f, "CompanyID", AltaLin.My.Resources.ResACTDomain.fdnCOMPANYID)
+                                                                 f.CheckBoxDataOverwrites.Checked = True
+                                                                 f.CheckBoxCreateNewRecords.Checked = True
+                                                             End Sub)
     End Function
 
     <Fact>
@@ -254,26 +149,10 @@ Public Class ACTWriteTests
         Using Tables As New DemoTables("TBL_CONTACT", "TBL_COMPANY_CONTACT"), Main As New MainWindow, Boxes As New MessageBoxes(DialogResult.Yes)
             AddACTDataSource(Main)
             ShowInTopTable(Main, "ACT Contact")
-            MainWindow.WhenOpens(Of FormAttributes)(Sub(f)
-                                                       For Each Item As ListViewItem In f.lvAttributes.Items
-                                                           Item.Checked = True
-                                                       Next
-                                                       f.cmdOK.PerformClick()
-                                                   End Sub)
-            Click(Main.Form.ToolStripIZTop.Items(AltaLinCommandName.SelectAttributes))
+            SelectAttributes(Main)
             ' The source: a text file with the contact name to link on and the values to import, linked on the name.
-            Dim sFile As String = Path.Combine(Main.Folder, "Import.txt")
-            File.WriteAllLines(sFile, {"Anna Berger;Hamburg;Head of Purchasing;20000000-0000-0000-0000-000000000003", "Nina Neu;Berlin;CEO;20000000-0000-0000-0000-000000000002"})
-            g_CurrentProject.DataContainer.Add(New RegExpText.ContainerRegExpText("Import", sFile, "^(?<Contact>[^;]*);(?<City>[^;]*);(?<Title>[^;]*);(?<CompanyID>.*)$"))
-            g_CurrentProject.ShowInTreeView(Main.Form.tvProject)
-            Main.Form.tvProject.SelectedNode = Main.Form.tvProject.Nodes(0).Nodes.Cast(Of TreeNode).First(Function(n) n.Text.Contains("[Import]"))
-            Main.Form.MenuItemShowDataAtBottom.PerformClick()
-            MainWindow.WhenOpens(Of FormAddContainerLink)(Sub(f)
-                                                              f.cbxTopAttribute.SelectedItem = "Contact"
-                                                              f.cbxBottomAttribute.SelectedItem = "Contact"
-                                                              f.cmdAdd.PerformClick()
-                                                          End Sub)
-            Click(Main.Form.ToolStripMain.Items(AltaLinCommandName.AddAttributeLink))
+            SourceAtBottom(Main, {"Anna Berger;Hamburg;Head of Purchasing;20000000-0000-0000-0000-000000000003", "Nina Neu;Berlin;CEO;20000000-0000-0000-0000-000000000002"},
+                           "^(?<Contact>[^;]*);(?<City>[^;]*);(?<Title>[^;]*);(?<CompanyID>.*)$", "Contact")
             Dim Anna As Func(Of String) = Function() TableRows(Main.Form.IZTop).Single(Function(r) r.Contains("|Anna Berger|"))
 
             ' The demo licence imports in test mode: the protocol and the log columns tell, the database stays as it was.
@@ -300,18 +179,8 @@ Public Class ACTWriteTests
         End Using
     End Sub
 
-    ''' <summary>Shows only the named attributes in the top table (FormAttributes).</summary>
-    Private Shared Sub SelectAttributes(Main As MainWindow, ParamArray Names As String())
-        MainWindow.WhenOpens(Of FormAttributes)(Sub(f)
-                                                   For Each Item As ListViewItem In f.lvAttributes.Items
-                                                       Item.Checked = Names.Contains(Item.Text)
-                                                   Next
-                                                   f.cmdOK.PerformClick()
-                                               End Sub)
-        Click(Main.Form.ToolStripIZTop.Items(AltaLinCommandName.SelectAttributes))
-    End Sub
-
-    ''' <summary>A text file of Lines, read by Pattern, in the bottom table; linked on the column Link with the top table's column of that name.</summary>
+    ''' <summary>A text file of Lines, read by Pattern, in the bottom table (made in code: the Professional licence offers no text
+    ''' containers in FormAddDataContainer); linked on the column Link with the top table's column of that name.</summary>
     Private Shared Sub SourceAtBottom(Main As MainWindow, Lines As String(), Pattern As String, Optional Link As String = Nothing)
         Dim sFile As String = Path.Combine(Main.Folder, "Import.txt")
         File.WriteAllLines(sFile, Lines)
@@ -325,14 +194,14 @@ Public Class ACTWriteTests
                                                           f.cbxBottomAttribute.SelectedItem = Link
                                                           f.cmdAdd.PerformClick()
                                                       End Sub)
-        Click(Main.Form.ToolStripMain.Items(AltaLinCommandName.AddAttributeLink))
+        Click(Main.Form.ToolStripMain, AltaLinCommandName.AddAttributeLink)
     End Sub
 
     ''' <summary>Maps the source attribute with the destination attribute in the import settings.</summary>
     Private Shared Sub Map(f As Import.FormSetting, Source As String, Destination As String)
         f.ListBoxSource.SelectedItem = f.ListBoxSource.Items.Cast(Of Object).First(Function(a) a.ToString = Source)
         f.ListBoxDestination.SelectedItem = f.ListBoxDestination.Items.Cast(Of Object).First(Function(a) a.ToString = Destination)
-        Click(f.ToolStripMapping.Items(Import.ResImportCmdName.AddMap))
+        Click(f.ToolStripMapping, Import.ResImportCmdName.AddMap)
     End Sub
 
     ''' <summary>Runs the top table's import Command with the settings Setting makes (then OK) as Demo; returns the protocol.</summary>
@@ -342,23 +211,9 @@ Public Class ACTWriteTests
                                              f.ButtonOK.PerformClick()
                                          End Sub)
         Dim Protocol As Func(Of String) = LogOnAndReadProtocol("Demo", "demo", ProtocolFile:=ProtocolFile)
-        Click(Main.Form.ToolStripIZTop.Items(Command))
+        Click(Main.Form.ToolStripIZTop, Command)
         Return Protocol()
     End Function
-
-    ''' <summary>Types FileName into the file dialog when it shows (Mono's own dialog form) and clicks its Open/Save button.</summary>
-    Private Shared Sub WhenFileDialog(Dialog As FileDialog, FileName As String)
-        Dim Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
-        Dim OnIdle As EventHandler = Nothing
-        OnIdle = Sub(sender, e)
-                     Dim Shown As Form = CType(GetType(CommonDialog).GetField("form", Flags).GetValue(Dialog), Form)
-                     If Shown Is Nothing OrElse Not Shown.Visible Then Return
-                     RemoveHandler Application.Idle, OnIdle
-                     CType(GetType(FileDialog).GetField("fileNameComboBox", Flags).GetValue(Dialog), ComboBox).Text = FileName
-                     CType(GetType(FileDialog).GetField("openSaveButton", Flags).GetValue(Dialog), Button).PerformClick()
-                 End Sub
-        AddHandler Application.Idle, OnIdle
-    End Sub
 
     <Fact>
     Public Sub ImportOpportunitiesWithStageStatusAndTotalSavingMappingAndProtocol()
@@ -371,10 +226,10 @@ Public Class ACTWriteTests
                            "^(?<Opportunity>[^;]*);(?<StageID>[^;]*);(?<Status>[^;]*);(?<Total>.*)$", "Opportunity")
             Dim sMapping As String = Path.Combine(Main.Folder, "Opportunity.map"), sProtocol As String = Path.Combine(Main.Folder, "Protocol.txt")
             Dim Protocol As String = ImportInto(Main, ResACTCmdName.ImportOpportunity, Sub(f)
-                                                                                          Click(f.ToolStripMapping.Items(Import.ResImportCmdName.AutoMapping))
+                                                                                          Click(f.ToolStripMapping, Import.ResImportCmdName.AutoMapping)
                                                                                           Map(f, "StageID", "Stage ID")
-                                                                                          WhenFileDialog(f.SaveFileDialog, sMapping)
-                                                                                          Click(f.ToolStripMapping.Items(Import.ResImportCmdName.SaveMappingFile))
+                                                                                          WhenFileDialog(sMapping)
+                                                                                          Click(f.ToolStripMapping, Import.ResImportCmdName.SaveMappingFile)
                                                                                           f.CheckBoxDataOverwrites.Checked = True
                                                                                           f.CheckBoxCreateNewRecords.Checked = True
                                                                                       End Sub, sProtocol)
@@ -405,7 +260,7 @@ Public Class ACTWriteTests
             SourceAtBottom(Main, {Changed, Created}, String.Format("^(?<{0}>[^|]*)\|(?<{1}>.*)$", Name, Other), Name)
             Dim Protocol As String = ImportInto(Main, If(Table = "TBL_COMPANY", ResACTCmdName.ImportCompany, ResACTCmdName.ImportGroup),
                                                 Sub(f)
-                                                    Click(f.ToolStripMapping.Items(Import.ResImportCmdName.AutoMapping))
+                                                    Click(f.ToolStripMapping, Import.ResImportCmdName.AutoMapping)
                                                     f.CheckBoxDataOverwrites.Checked = True
                                                     f.CheckBoxCreateNewRecords.Checked = True
                                                 End Sub)
@@ -439,8 +294,8 @@ Public Class ACTWriteTests
             Dim Command As String = If(DataName = "ACT History", ResACTCmdName.ImportContactHistory, ResACTCmdName.ImportContactActivity)
             Dim Protocol As String = ImportInto(Main, Command, Sub(f)
                                                                    f.ComboBoxDataContainerLink.SelectedItem = f.ComboBoxDataContainerLink.Items.Cast(Of Import.Map).First(Function(m) m.Source.ID = "E-mail")
-                                                                   WhenFileDialog(f.OpenFileDialog, sMapping)
-                                                                   Click(f.ToolStripMapping.Items(Import.ResImportCmdName.OpenMappingFile))
+                                                                   WhenFileDialog(sMapping)
+                                                                   Click(f.ToolStripMapping, Import.ResImportCmdName.OpenMappingFile)
                                                                End Sub)
             Dim Contacts As String() = ExpectedContacts.Split("|"c)
             Assert.Contains(String.Format(Import.ResImport.ProtocolCountOfCreatedRecords, Contacts.Count(Function(c) c <> "")), Protocol)

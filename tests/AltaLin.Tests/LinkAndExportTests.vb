@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports Excel = Microsoft.Office.Interop.Excel
 
 Public Class LinkAndExportTests
@@ -31,12 +30,7 @@ Public Class LinkAndExportTests
 
     ''' <summary>A new project with the customers at the top and their orders at the bottom.</summary>
     Private Shared Sub ShowCustomersAndOrders(ByVal Main As MainWindow)
-        MainWindow.WhenOpens(Of FormNewProject)(Sub(f)
-                                                    f.txbProjectName.Text = "Links"
-                                                    f.txbProjectFolder.Text = Main.Folder
-                                                    f.cmdCreate.PerformClick()
-                                                End Sub)
-        Main.Form.MenuItemNewProject.PerformClick()
+        NewProject(Main, "Links")
         AddTextContainer(Main, "Customers", {"1;Meier;Bonn;2020-01-15", "2;Schulz;Köln;2021-06-30", "3;Weber;Bonn;2019-12-31"}, "^(?<Nr>\d+);(?<Name>[^;]*);(?<City>[^;]*);(?<Since>.*)$")
         AddTextContainer(Main, "Orders", {"A1;1;Tea;2020-02-01;;", "A2;1;Coffee;;|gift|urgent;", "A3;3;Tea;2020-03-01;;", "A4;7;Milk;;;"}, "^(?<Order>\w+);(?<Customer>\d+);(?<Item>[^;]*);(?<Shipped>[^;]*);(?<Note>[^;]*);(?<Extra>.*)$")
         Show(Main, "Customers", Main.Form.MenuItemShowDataAtTop)
@@ -50,12 +44,6 @@ Public Class LinkAndExportTests
                                                           f.cmdAdd.PerformClick()
                                                       End Sub)
         Click(Main.Form.ToolStripMain, AltaLinCommandName.AddAttributeLink)
-    End Sub
-
-    ''' <summary>Clicks a toolbar button as Windows Forms does: the strip reports the click, then the button runs it.</summary>
-    Private Shared Sub Click(ByVal Strip As ToolStrip, ByVal Name As String)
-        GetType(ToolStrip).GetMethod("OnItemClicked", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Strip, {New ToolStripItemClickedEventArgs(Strip.Items(Name))})
-        Strip.Items(Name).PerformClick()
     End Sub
 
     ''' <summary>The message the table shows in its status line.</summary>
@@ -208,12 +196,6 @@ Public Class LinkAndExportTests
             Assert.Equal("A3,A4", Values(Bottom, "Order", True))
             Assert.Empty(Answers.Texts)
         End Using
-    End Sub
-
-    ''' <summary>The licence a successful check leaves for this edition.</summary>
-    Private Shared Sub LicensedAs(ByVal Edition As String)
-        Dim Field = Function(Name As String) GetType(License.Manager).GetField(Name, BindingFlags.NonPublic Or BindingFlags.Instance)
-        Field("m_oCurrentLicense").SetValue(g_Registrierung, DirectCast(Field("m_oApps").GetValue(g_Registrierung), License.ApplicationVersionList)(Edition))
     End Sub
 
     ''' <summary>Exports the marked columns of the bottom table in a format to the target typed into FormEdit.</summary>

@@ -28,12 +28,17 @@ Friend Class MainWindow
     ''' the result Answer sets, or Cancel.
     ''' </summary>
     Public Shared Sub WhenOpens(Of T As Form)(ByVal Answer As Action(Of T))
+        WhenOpens(Function(f) TypeOf f Is T, Sub(f) Answer(DirectCast(f, T)))
+    End Sub
+
+    ''' <summary>The same for the next form that Fits (e.g. a dialog without a type of its own, known by its title).</summary>
+    Public Shared Sub WhenOpens(ByVal Fits As Func(Of Form, Boolean), ByVal Answer As Action(Of Form))
         Dim OnIdle As EventHandler = Nothing
         OnIdle = Sub(sender, e)
                      For Each Open As Form In Application.OpenForms
-                         If TypeOf Open Is T AndAlso Open.Visible Then
+                         If Open.Visible AndAlso Fits(Open) Then
                              RemoveHandler Application.Idle, OnIdle
-                             Answer(DirectCast(Open, T))
+                             Answer(Open)
                              If Open.Visible Then
                                  If Open.DialogResult = DialogResult.None Then Open.DialogResult = DialogResult.Cancel
                                  Open.Close()

@@ -45,12 +45,7 @@ Public Class MainWindowTests
     Public Sub CopyPropertyValuePutsTheSelectedValueOnTheClipboard()
         Using Main As New MainWindow
             With Main.Form
-                MainWindow.WhenOpens(Of FormNewProject)(Sub(f)
-                                                            f.txbProjectName.Text = "Clip"
-                                                            f.txbProjectFolder.Text = Main.Folder
-                                                            f.cmdCreate.PerformClick()
-                                                        End Sub)
-                .MenuItemNewProject.PerformClick()
+                NewProject(Main, "Clip")
                 .tvProject.SelectedNode = Nothing
                 .tvProject.SelectedNode = .tvProject.Nodes(0)
                 Dim Folder As ListViewItem = .lvProperties.Items.Cast(Of ListViewItem).First(Function(i) i.Text = ResAltaLin.PropertyNameFolder)
@@ -89,13 +84,11 @@ Public Class MainWindowTests
                 Next
                 ' A command of the table's own bar lets FormMain update its toolbar for the records.
                 DirectCast(DirectCast(Table, Control).Controls.Find("Query", True)(0), ToolStrip).Items("ShowAll").PerformClick()
-                ' A click on a toolbar button reaches FormMain through its toolbar's ItemClicked.
-                Dim Click = Sub(Command As String) GetType(ToolStrip).GetMethod("OnItemClicked", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(.ToolStripIZTop, {New ToolStripItemClickedEventArgs(.ToolStripIZTop.Items(Command))})
 
                 Directory.CreateDirectory(PrintedFolder)
                 Dim Before As String() = Directory.GetFiles(PrintedFolder, "*.pdf")
-                WhenOpens(Function(f) f.Text = "Print", Sub(f) f.AcceptButton.PerformClick())
-                Click(AltaLinCommandName.PrintTable)
+                MainWindow.WhenOpens(Function(f) f.Text = "Print", Sub(f) f.AcceptButton.PerformClick())
+                Click(.ToolStripIZTop, AltaLinCommandName.PrintTable)
                 Dim Printed As String() = {}
                 For i As Integer = 1 To 60
                     Printed = Directory.GetFiles(PrintedFolder, "*.pdf").Except(Before).ToArray
@@ -108,11 +101,11 @@ Public Class MainWindowTests
                 End Using
 
                 Dim Setup As Boolean
-                WhenOpens(Function(f) f.Text = "Page Setup", Sub(f)
+                MainWindow.WhenOpens(Function(f) f.Text = "Page Setup", Sub(f)
                                                                  Setup = True
                                                                  f.AcceptButton.PerformClick()
                                                              End Sub)
-                Click(AltaLinCommandName.EditPrintPreferences)
+                Click(.ToolStripIZTop, AltaLinCommandName.EditPrintPreferences)
                 Assert.True(Setup)
 
                 Dim Pages As Integer
@@ -120,7 +113,7 @@ Public Class MainWindowTests
                                                                 AddHandler Preview.Document.PrintPage, Sub(s, e) Pages += 1
                                                                 Preview.PrintPreviewControl.Refresh()
                                                             End Sub)
-                Click(AltaLinCommandName.PrintPreview)
+                Click(.ToolStripIZTop, AltaLinCommandName.PrintPreview)
                 Assert.Equal(1, Pages)
             End With
         End Using
@@ -216,46 +209,5 @@ Public Class MainWindowTests
             Assert.NotEqual(ResAltaLin.VerisonInfoNoNewerVersionFound, Answers.Texts(0))
             Assert.NotEmpty(Answers.Texts(0))
         End Using
-    End Sub
-
-    ''' <summary>Runs Answer on the next open form that Match picks (e.g. a common dialog's form, known by its title).</summary>
-    Private Shared Sub WhenOpens(ByVal Match As Func(Of Form, Boolean), ByVal Answer As Action(Of Form))
-        Dim OnIdle As EventHandler = Nothing
-        OnIdle = Sub(sender, e)
-                     For Each Open As Form In Application.OpenForms.Cast(Of Form).ToArray
-                         If Open.Visible AndAlso Match(Open) Then
-                             RemoveHandler Application.Idle, OnIdle
-                             Answer(Open)
-                             Return
-                         End If
-                     Next
-                 End Sub
-        AddHandler Application.Idle, OnIdle
-    End Sub
-End Class
-
-''' <summary>
-''' Answers every message box that Mono shows (its form MessageBox.MessageBoxForm) while in use, and keeps their texts.
-''' </summary>
-Friend Class MessageBoxes
-    Implements IDisposable
-
-    Public ReadOnly Texts As New List(Of String)
-    Private ReadOnly OnIdle As EventHandler
-
-    Public Sub New(ByVal Answer As DialogResult)
-        OnIdle = Sub(sender, e)
-                     For Each Open As Form In Application.OpenForms.Cast(Of Form).ToArray
-                         If Open.GetType.Name = "MessageBoxForm" AndAlso Open.Visible AndAlso Open.DialogResult = DialogResult.None Then
-                             Texts.Add(CStr(Open.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Open)))
-                             Open.DialogResult = Answer
-                         End If
-                     Next
-                 End Sub
-        AddHandler Application.Idle, OnIdle
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        RemoveHandler Application.Idle, OnIdle
     End Sub
 End Class

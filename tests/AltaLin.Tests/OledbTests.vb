@@ -22,57 +22,19 @@ Public Class OledbTests
         Return "Provider=MSDASQL;" & Extra & "Extended Properties=""Driver=SQLite3;Database=" & sFile & """"
     End Function
 
-    ''' <summary>Runs Answer on the next shown form that Fits (a modal dialog without a type of its own), then closes it.</summary>
-    Friend Shared Sub WhenShown(ByVal Fits As Func(Of Form, Boolean), ByVal Answer As Action(Of Form))
-        Dim OnIdle As EventHandler = Nothing
-        OnIdle = Sub(sender, e)
-                     For Each Open As Form In Application.OpenForms
-                         If Open.Visible AndAlso Fits(Open) Then
-                             RemoveHandler Application.Idle, OnIdle
-                             Answer(Open)
-                             If Open.Visible Then
-                                 If Open.DialogResult = DialogResult.None Then Open.DialogResult = DialogResult.Cancel
-                                 Open.Close()
-                             End If
-                             Return
-                         End If
-                     Next
-                 End Sub
-        AddHandler Application.Idle, OnIdle
-    End Sub
-
     ''' <summary>Types a connection string into the Data Link dialog (stand-in) and confirms it; keeps the string it showed.</summary>
     Friend Shared Sub WhenDataLink(ByVal ConnectionString As String, Optional ByVal Shown As List(Of String) = Nothing)
-        WhenShown(Function(f) f.Text = "Data Link Properties",
-                  Sub(f)
-                      Dim box As TextBox = f.Controls.OfType(Of TextBox).Single
-                      If Shown IsNot Nothing Then Shown.Add(box.Text)
-                      box.Text = ConnectionString
-                      f.AcceptButton.PerformClick()
-                  End Sub)
+        MainWindow.WhenOpens(Function(f) f.Text = "Data Link Properties",
+                             Sub(f)
+                                 Dim box As TextBox = f.Controls.OfType(Of TextBox).Single
+                                 If Shown IsNot Nothing Then Shown.Add(box.Text)
+                                 box.Text = ConnectionString
+                                 f.AcceptButton.PerformClick()
+                             End Sub)
     End Sub
 
     Friend Shared Sub ClickToolBar(ByVal Bar As ToolBar, ByVal Button As ToolBarButton)
         GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Bar, {New ToolBarButtonClickEventArgs(Button)})
-    End Sub
-
-    Friend Shared Sub NewProject(ByVal Main As MainWindow, ByVal Name As String)
-        MainWindow.WhenOpens(Of FormNewProject)(Sub(f)
-                                                    f.txbProjectName.Text = Name
-                                                    f.txbProjectFolder.Text = Main.Folder
-                                                    f.cmdCreate.PerformClick()
-                                                End Sub)
-        Main.Form.MenuItemNewProject.PerformClick()
-    End Sub
-
-    ''' <summary>Chooses the container type with this image index in the add dialog, then runs Fill on its data-source form.</summary>
-    Friend Shared Sub AddContainer(Of T As Form)(ByVal Main As MainWindow, ByVal TypeIndex As Integer, ByVal Fill As Action(Of T))
-        MainWindow.WhenOpens(Of FormAddDataContainer)(Sub(f)
-                                                          f.lvMainDataTypes.Items.Cast(Of ListViewItem).Single(Function(i) i.ImageIndex = TypeIndex).Selected = True
-                                                          MainWindow.WhenOpens(Of T)(Fill)
-                                                          f.cmdAdd.PerformClick()
-                                                      End Sub)
-        Main.Form.MenuItemAddDataContainer.PerformClick()
     End Sub
 
     ''' <summary>The values of the table's column Name, record by record.</summary>
@@ -87,7 +49,7 @@ Public Class OledbTests
 
     ''' <summary>Adds an OLEDB container with a connection string typed into the Data Link dialog.</summary>
     Friend Shared Sub AddOledb(ByVal Main As MainWindow, ByVal Name As String, ByVal Connection As String, ByVal SQL As String, Optional ByVal Work As Action(Of OLEDB.FormDataSource) = Nothing)
-        AddContainer(Of OLEDB.FormDataSource)(Main, 1, Sub(f)
+        AddContainer(Of OLEDB.FormDataSource)(Main, MainType.OLEDB, Sub(f)
                                                              f.txbDataName.Text = Name
                                                              MainWindow.WhenOpens(Of OLEDB.FormOLEDBConnection)(Sub(c) c.ButtonContinue.PerformClick())
                                                              WhenDataLink(Connection)
@@ -196,7 +158,7 @@ Public Class OledbTests
                     Strings.Add(f.txbConnectionString.Text)
                 End Sub
             ' Opening these strings needs the Jet/ACE OLE DB providers (Windows), so the form is cancelled.
-            AddContainer(Of OLEDB.FormDataSource)(Main, 1, Sub(f)
+            AddContainer(Of OLEDB.FormDataSource)(Main, MainType.OLEDB, Sub(f)
                                                                 Choose(f, Sub(c)
                                                                               c.TextBoxExcelFile.Text = "C:\Daten\Kunden.xls"
                                                                               c.RadioButtonExcel.Checked = True
@@ -239,7 +201,7 @@ Public Class OledbTests
             Assert.Equal({"Meier", "Schulz", "Weber"}, Column(Main.Form.IZBottom.Table, "Name"))
 
             ' AdressPLUS's copy, on the ADL tab of its data-source form: "new" starts from the SQL Server provider.
-            AddContainer(Of AdressPLUS.FormDataSource)(Main, 2, Sub(f)
+            AddContainer(Of AdressPLUS.FormDataSource)(Main, MainType.AdressPLUS, Sub(f)
                                                                      f.TabControl.SelectedTab = f.tpADLDatabase
                                                                      WhenDataLink("Provider=SQLOLEDB.1;Data Source=srv;Initial Catalog=adl;User ID=sa;Password=geheim", Shown)
                                                                      f.cmdNewConnectionString.PerformClick()
@@ -258,7 +220,7 @@ Public Class OledbTests
             NewProject(Main, "Adressen")
             ' Its form checks each tab before it connects; connecting and reading the tables need OLE DB (Windows).
             Dim Errors As New List(Of String)
-            AddContainer(Of AdressPLUS.FormDataSource)(Main, 2, Sub(f)
+            AddContainer(Of AdressPLUS.FormDataSource)(Main, MainType.AdressPLUS, Sub(f)
                                                                      f.TabControl.SelectedTab = f.tpADRDatabase
                                                                      f.txbADRFile.Text = Path.Combine(Main.Folder, "fehlt.adr")
                                                                      f.cmdOK.PerformClick()
