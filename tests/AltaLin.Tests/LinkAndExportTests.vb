@@ -2,14 +2,6 @@ Imports Excel = Microsoft.Office.Interop.Excel
 
 Public Class LinkAndExportTests
 
-    Private Shared Sub AddTextContainer(ByVal Main As MainWindow, ByVal Name As String, ByVal Lines As String(), ByVal Pattern As String)
-        Dim sFile As String = Path.Combine(Main.Folder, Name & ".txt")
-        File.WriteAllLines(sFile, Lines)
-        ' Until the RegExpText dialog opens under Mono: the container as its manager makes it.
-        g_CurrentProject.DataContainer.Add(New Datacontainer.RegExpText.ContainerRegExpText(Name, sFile, Pattern))
-        g_CurrentProject.ShowInTreeView(Main.Form.tvProject)
-    End Sub
-
     Private Shared Sub Show(ByVal Main As MainWindow, ByVal Name As String, ByVal Item As ToolStripMenuItem)
         With Main.Form.tvProject
             For Each Node As TreeNode In All(.Nodes)
