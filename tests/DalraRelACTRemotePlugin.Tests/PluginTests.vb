@@ -23,6 +23,11 @@ Public Class PluginTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        ' The About dialog that the plug-in leaves to the finalizer is disposed while the display
+        ' is still there (under Mono a form finalized at process exit ends the process with an error).
+        For Each Dialog As Form In m_App.OwnedForms
+            Dialog.Dispose()
+        Next
         m_App.Close()
         Directory.Delete(m_sPlugins, True)
     End Sub
