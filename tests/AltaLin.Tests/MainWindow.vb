@@ -38,6 +38,7 @@ Friend Class MainWindow
                      For Each Open As Form In Application.OpenForms
                          If Open.Visible AndAlso Fits(Open) Then
                              RemoveHandler Application.Idle, OnIdle
+                             Dialogs.Add(Open)
                              Answer(Open)
                              If Open.Visible Then
                                  If Open.DialogResult = DialogResult.None Then Open.DialogResult = DialogResult.Cancel
@@ -50,12 +51,16 @@ Friend Class MainWindow
         AddHandler Application.Idle, OnIdle
     End Sub
 
+    ''' <summary>The dialogs answered through WhenOpens.</summary>
+    Private Shared ReadOnly Dialogs As New List(Of Form)
+
     Public Sub Dispose() Implements IDisposable.Dispose
         ' The dialogs the program leaves to the finalizer are disposed now, while the display is
         ' still there (under Mono a form finalized at process exit ends the process with an error).
-        For Each Dialog As Form In Form.OwnedForms
+        For Each Dialog As Form In Form.OwnedForms.Concat(Dialogs).ToArray
             Dialog.Dispose()
         Next
+        Dialogs.Clear()
         Form.Dispose()
         Application.DoEvents()
         Directory.Delete(Folder, True)
