@@ -168,6 +168,10 @@ namespace AxTable
 
         internal void Changed() { Version++; Modified = true; ViewChanged(); }
 
+        /// <summary>The control's own ID attribute "Kennung" (INTEGER), added with the first record; AddNew numbers the records in it.</summary>
+        internal Attr Kennung() => AllAttributes.FirstOrDefault(a => a.ImportName == "Kennung")
+            ?? attributes.Add(new Attr(this, "Kennung", "####", AttributeLeafType.ltAttribute) { ImportName = "Kennung" });
+
         internal Attr Find(string name) => GetAttributeAtName(name, 1) as Attr ?? throw new ArgumentException("Unknown attribute [" + name + "]");
 
         /// <summary>The text a value is compared and selected by (a date without time as its short date).</summary>

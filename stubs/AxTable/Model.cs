@@ -229,7 +229,7 @@ namespace AxTable
             var r = new Record(table);
             table.Records.Add(r);
             items.Add(r);
-            table.Changed();
+            r[table.Kennung()] = table.Records.Count;
             return r;
         }
     }

@@ -103,7 +103,7 @@ Public Class ACTContainerTests
             ShowInTopTable(Main, "ACT Company")
             SelectAttributes(Main)
             Dim Rows As List(Of String) = TableRows(Main.Form.IZTop)
-            Assert.Equal("Company ID|Company|CONTACTID|Access Level|City|Company ID/Status|Contact ID|Create Date|Parent Company|Parent Company ID|Phone|Root Company|Web Site", Rows(0))
+            Assert.Equal("COMPANYID|Company|CONTACTID|Access Level|City|Company ID/Status|Contact ID|Create Date|Parent Company|Parent Company ID|Phone|Root Company|Web Site", Rows(0))
             ' Every company, with or without a parent company, once per contact of each of the two contact links.
             Assert.Equal(7, Rows.Count)
             Assert.Equal("20000000-0000-0000-0000-000000000002|Alpha Service GmbH|10000000-0000-0000-0000-000000000003|Public|Augsburg|Customer|10000000-0000-0000-0000-000000000003|" & _
@@ -136,6 +136,29 @@ Public Class ACTContainerTests
             Assert.Equal("[ACTDemo]  127.0.0.1_ACT7", DatabaseNode(Main).Text)
             Assert.All(g_CurrentProject.DataContainer.Cast(Of IDataContainer), Sub(dc) Assert.Equal("127.0.0.1\ACT7", dc.SourceName))
             Assert.Equal(6, ShowInTopTable(Main, "ACT Contact").Count)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CreateTheUniqueAttributeGroupZoomsToItsYesRecordsAndRunsOnce()
+        Using Main As New MainWindow, Boxes As New MessageBoxes
+            AddACTDataSource(Main)
+            ShowInTopTable(Main, "ACT Company")
+            Click(Main.Form.ToolStripIZTop, ResACTCmdName.CreateUniqueAttributeGroup)
+            Dim Table As AxTable.ITable = Main.Form.IZTop.Table
+            ' The group follows the control's record number Kennung at the end: the expression, then the count per COMPANYID.
+            Dim Group As AxTable.IAttributeGroup = CType(Table.GetAttributeAtIndex(Table.GetAllAttributes.Count - 3), AxTable.IAttributeGroup)
+            Assert.Equal(ResACTContainer.AttributeNameUnique, Group.Name)
+            Assert.False(Group.Opened)
+            Assert.Equal(2, Group.Attributes.Count)
+            Dim IsUnique As AxTable.IAttribute = Table.GetAttributeAtName(ResACTContainer.AttributeNameIsUnique, 1)
+            Dim Values As AxTable.IAttrValueIterator = IsUnique.GetQualifiedValues
+            Assert.True(Values.Start)
+            Assert.Equal({"yes"}, Enumerable.Range(1, Values.Count).Select(Function(i) Values.MoveNext.Value.ToString))
+            Assert.Empty(Boxes.Texts)
+
+            Click(Main.Form.ToolStripIZTop, ResACTCmdName.CreateUniqueAttributeGroup)
+            Assert.Equal({String.Format(ResACTContainer.MessageAttributeGroupAlreadyExist, ResACTContainer.AttributeNameUnique)}, Boxes.Texts)
         End Using
     End Sub
 

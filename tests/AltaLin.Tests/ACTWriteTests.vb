@@ -138,7 +138,6 @@ Public Class ACTWriteTests
     Private Shared Function ImportContacts(Main As MainWindow) As String
         Return ImportInto(Main, ResACTCmdName.ImportContact, Sub(f)
                                                                  Click(f.ToolStripMapping, Import.ResImportCmdName.AutoMapping)
-                                                                 Map(f, "CompanyID", AltaLin.My.Resources.ResACTDomain.fdnCOMPANYID)
                                                                  f.CheckBoxDataOverwrites.Checked = True
                                                                  f.CheckBoxCreateNewRecords.Checked = True
                                                              End Sub)
@@ -221,7 +220,7 @@ Public Class ACTWriteTests
             LicensedAs("AltaLin4 Professional")
             AddACTDataSource(Main)
             ShowInTopTable(Main, "ACT Opportunity All")
-            SelectAttributes(Main, "Opportunity ID", "Opportunity", "Stage", "Stage ID", "Status", "Total")
+            SelectAttributes(Main, "OPPORTUNITYID", "Opportunity", "Stage", "Stage ID", "Status", "Total")
             SourceAtBottom(Main, {"Beta first order;B0000000-0000-0000-0000-000000000003;Won;1500", "Gamma pilot plant;B0000000-0000-0000-0000-000000000002;Open;900"},
                            "^(?<Opportunity>[^;]*);(?<StageID>[^;]*);(?<Status>[^;]*);(?<Total>.*)$", "Opportunity")
             Dim sMapping As String = Path.Combine(Main.Folder, "Opportunity.map"), sProtocol As String = Path.Combine(Main.Folder, "Protocol.txt")
@@ -249,8 +248,8 @@ Public Class ACTWriteTests
         End Using
     End Sub
     <Theory>
-    <InlineData("ACT Company", "TBL_COMPANY", "Company ID", "Company", "City", "Beta Handel AG|Graz", "Gamma Werke KG|Linz")>
-    <InlineData("ACT Group", "TBL_GROUP", "Group ID", "Group", "Description", "Trade Fair 2024|Visitors 2024", "Newsletter|Readers")>
+    <InlineData("ACT Company", "TBL_COMPANY", "COMPANYID", "Company", "City", "Beta Handel AG|Graz", "Gamma Werke KG|Linz")>
+    <InlineData("ACT Group", "TBL_GROUP", "GROUPID", "Group", "Description", "Trade Fair 2024|Visitors 2024", "Newsletter|Readers")>
     Public Sub ImportCompaniesAndGroups(Category As String, Table As String, ID As String, Name As String, Other As String, Changed As String, Created As String)
         Using Tables As New DemoTables(Table), Main As New MainWindow, Boxes As New MessageBoxes(DialogResult.Yes)
             LicensedAs("AltaLin4 Professional")

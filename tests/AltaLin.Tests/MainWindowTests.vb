@@ -97,7 +97,7 @@ Public Class MainWindowTests
                 Next
                 Assert.Single(Printed)
                 Using PdfToText As Process = Process.Start(New ProcessStartInfo("pdftotext", """" & Printed(0) & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
-                    Assert.Equal({"Name", "Anna", "Bert", "Carla"}, PdfToText.StandardOutput.ReadToEnd.Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Take(4))
+                    Assert.Equal({"Name", "Kennung", "Anna", "1", "Bert", "2", "Carla", "3"}, PdfToText.StandardOutput.ReadToEnd.Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Take(8))
                 End Using
 
                 Dim Setup As Boolean

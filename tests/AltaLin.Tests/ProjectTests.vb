@@ -12,10 +12,7 @@ Public Class ProjectTests
 
     ''' <summary>Columns and rows of a table as text: "Name,Vorname,Alter" and "Meier;Hans;42".</summary>
     Private Shared Function Table(IZ As AxAxTable.AxCtrl) As String()
-        Dim Attributes As New List(Of AxTable.IAttributeBase)
-        For i As Integer = 0 To IZ.Table.GetAllAttributes.Count - 1
-            Attributes.Add(IZ.Table.GetAttributeAtIndex(i))
-        Next
+        Dim Attributes As List(Of AxTable.IAttributeBase) = DataAttributes(IZ.Table)
         Dim Rows As New List(Of String) From {String.Join(",", Attributes.Select(Function(a) a.Name))}
         Dim Records = IZ.Table.GetAllRecords
         Records.Start()

@@ -95,14 +95,20 @@ Friend Module UserSteps
         Return TableRows(Main.Form.IZTop)
     End Function
 
-    ''' <summary>The names of the table's attributes, then its records, each joined by "|".</summary>
+    ''' <summary>The attributes of the table, without the control's own record number "Kennung".</summary>
+    Public Function DataAttributes(Table As AxTable.ITable) As List(Of AxTable.IAttributeBase)
+        Dim Attributes As New List(Of AxTable.IAttributeBase)
+        For i As Integer = 0 To Table.GetAllAttributes.Count - 1
+            If Table.GetAttributeAtIndex(i).Name <> ResAltaLin.IZAttributeNameKennung Then Attributes.Add(Table.GetAttributeAtIndex(i))
+        Next
+        Return Attributes
+    End Function
+
+    ''' <summary>The names of the table's attributes (DataAttributes), then its records, each joined by "|".</summary>
     Public Function TableRows(IZ As AxAxTable.AxCtrl) As List(Of String)
         Dim Rows As New List(Of String)
         With IZ.Table
-            Dim Attributes As New List(Of AxTable.IAttributeBase)
-            For i As Integer = 0 To .GetAllAttributes.Count - 1
-                Attributes.Add(.GetAttributeAtIndex(i))
-            Next
+            Dim Attributes As List(Of AxTable.IAttributeBase) = DataAttributes(IZ.Table)
             Rows.Add(String.Join("|", Attributes.Select(Function(a) a.Name)))
             Dim Records As AxTable.IRecordIterator = .GetQualifiedRecords
             Records.Start()

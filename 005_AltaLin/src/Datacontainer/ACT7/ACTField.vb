@@ -160,7 +160,6 @@ Namespace Datacontainer.ACT7
                "")
          End Select
 
-         m_bIsCustom = False
          m_bIsPrimeField = False
       End Sub
 #End Region

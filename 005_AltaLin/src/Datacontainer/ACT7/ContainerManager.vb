@@ -347,7 +347,7 @@ Public Class ContainerManager
         Dim l_sPUN As String
 
         'if contact is not already created, make us of it instead of adding a new container
-        If m_DC_CompanyData Is Nothing Then
+        If m_DC_ContactData Is Nothing Then
             l_sPUN = String.Format(ResACTContainer.NodeTextMaskACT, m_sDatabaseName, m_sHostName) & ModMain.g_Separator & ResACTContainer.CategoryACTContact & ModMain.g_Separator & ResACTContainer.DataNameACTRootData
             m_DC_ContactData = m_DataContainers.Item(l_sPUN)
         End If
