@@ -307,7 +307,12 @@ Module Module1
         ' session.
         If Directory.Exists(ResourcenOrdner) = True Then
             DumpMsg(String.Format("Der Resourcen-Ordner '{0}' wird deaktiviert...", ResourcenOrdner))
-            Directory.Move(ResourcenOrdner, DeaktResourcenOrdner)
+            Try
+                Directory.Move(ResourcenOrdner, DeaktResourcenOrdner)
+            Catch ex As Exception
+                DumpError("Fehler: " & ex.Message)
+                Return 1
+            End Try
         End If
 
         DumpMsg("Unnötige Preference-Dateien werden entfernt...")
@@ -340,6 +345,7 @@ Module Module1
 
         If m_ACTApp.IsRunning() = False Then
             DumpError("Es konnte ACT! nicht gestartet werden.")
+            If Directory.Exists(DeaktResourcenOrdner) Then Directory.Move(DeaktResourcenOrdner, ResourcenOrdner)
             Return 1
         End If
 
@@ -361,6 +367,7 @@ Module Module1
             Application.DoEvents()
             If m_ACTApp.IsRunning Then
                 DumpError("Es konnte Act! nicht beendet werden.")
+                If Directory.Exists(DeaktResourcenOrdner) Then Directory.Move(DeaktResourcenOrdner, ResourcenOrdner)
                 Return 1
             End If
         End If
@@ -369,14 +376,15 @@ Module Module1
 
         ' Die Navigationsleisten-Preference-Dateien werden erneut gelöscht.
         aImages = Directory.GetFiles(PreferencesFolder)
-        ' The same deletion runs again after the session. Here a failure ends the run with 1.
+        ' The same deletion runs again after the session. Here a failure makes the run return 1.
+        Dim nResult As Integer = 0
         For Each Image In aImages
             If Image.ToLower.IndexOf("Preferences_EXPLORER_NAVBAR_".ToLower) >= 0 Then
                 Try
                     File.Delete(Image)
                 Catch ex As Exception
                     DumpError("Fehler: " & ex.Message)
-                    Return 1
+                    nResult = 1
                 End Try
 
             End If
@@ -389,9 +397,9 @@ Module Module1
 
         ' Act! wird nun wieder in deutscher Sprache gestartet.
         DumpMsg("Act! wird mit deutschen Resourcen gestartet...")
-        ' This start is not checked, and 0 is returned right away.
+        ' This start is not checked, and the result is returned right away.
         m_ACTApp.Start()
-        Return 0
+        Return nResult
     End Function
 
     ''' <summary>

@@ -105,5 +105,15 @@ Public Class InstallerWithHostTests
         End Using
         Assert.True(Directory.Exists(Path.Combine(m_sInstall, "de-DE")))
         WaitFor(Function() NavBarSays("Kontakte"))
+
+        ' When the host does not come up again, the German resources are switched on again and the run fails.
+        File.Delete(Path.Combine(m_sInstall, "ActSage.exe"))
+        File.Copy("/bin/true", Path.Combine(m_sInstall, "ActSage.exe"))
+        Using English As Process = Installer("/StartEnglish")
+            Assert.Contains("Es konnte ACT! nicht gestartet werden.", English.StandardOutput.ReadToEnd())
+            Assert.True(English.WaitForExit(60000))
+            Assert.Equal(1, English.ExitCode)
+        End Using
+        Assert.True(Directory.Exists(Path.Combine(m_sInstall, "de-DE")))
     End Sub
 End Class
