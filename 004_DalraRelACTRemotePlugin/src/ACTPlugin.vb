@@ -60,6 +60,7 @@ Public Class ACTPlugin
     Public Sub OnLoad(ByVal actApp As ActApplication) Implements IPlugin.OnLoad
         Me.m_ACTApp = actApp
         Me.m_ACTFramework = Me.m_ACTApp.ActFramework
+        If Me.m_MainDomain Is Nothing Then Me.m_MainDomain = AppDomain.CurrentDomain
 
     End Sub
 
@@ -76,6 +77,7 @@ Public Class ACTPlugin
         If Not Me.m_ACTApp Is Nothing Then
             Me.m_ACTApp = Nothing
         End If
+        Me.m_MainDomain = Nothing
     End Sub
 
 #End Region
@@ -173,7 +175,7 @@ Public Class ACTPlugin
         Do
             Try
 
-                Dim oInfo As New frmInfo()
+                Using oInfo As New frmInfo()
 
                 With oInfo
 
@@ -188,6 +190,7 @@ Public Class ACTPlugin
                     CType(m_ACTApp, System.Windows.Forms.Form).AddOwnedForm(oInfo)
                     ' m_ACTApp is the owner, so the dialog is modal to the main window.
                     .ShowDialog(m_ACTApp)
+                    CType(m_ACTApp, System.Windows.Forms.Form).RemoveOwnedForm(oInfo)
 
                     Select Case .DialogResult
                         Case Windows.Forms.DialogResult.Retry
@@ -197,6 +200,7 @@ Public Class ACTPlugin
                             ExecuteACTCommand()
                     End Select
                 End With
+                End Using
 
             Catch ex As Exception
                 MsgBox(ResPlugin.MsgKeinInfoFenster & vbNewLine & ex.Message, MsgBoxStyle.Exclamation)
@@ -283,7 +287,9 @@ Public Class ACTPlugin
             ' A missing key makes OpenSubKey return Nothing, so GetValue throws and
             ' String.Empty comes back through the Catch.
             oRegKey = Microsoft.Win32.Registry.ClassesRoot.OpenSubKey(sRegPath, False)
-            sInstallPath = CType(oRegKey.GetValue(sRegKey, String.Empty), String)
+            Using oRegKey
+                sInstallPath = CType(oRegKey.GetValue(sRegKey, String.Empty), String)
+            End Using
 
         Catch ex As Exception
             Return sReturn
