@@ -63,7 +63,7 @@ Public Class RemotingHost
       'ServerChannel erstellen
       Dim iPort As Integer = 0 ' Systemzugewiesener freier Port
       Dim oServerChannelSinkProvider As New BinaryServerFormatterSinkProvider
-      oServerChannelSinkProvider.TypeFilterLevel = TypeFilterLevel.Full
+      oServerChannelSinkProvider.TypeFilterLevel = TypeFilterLevel.Low
 
       ' Versuch, einen Server Channel anzulegen
       Try
@@ -221,7 +221,9 @@ Abbauen:
 
     Try
       oACTRemoteKey = Registry.CurrentUser.CreateSubKey(sSubKeyPath)
-      oACTRemoteKey.SetValue(sRegValueRemotingURL, m_sRemotingURL)
+      Using oACTRemoteKey
+        oACTRemoteKey.SetValue(sRegValueRemotingURL, m_sRemotingURL)
+      End Using
     Catch ex As Exception
       MsgBox(String.Format("Es konnte nicht der Wert '{0}' in der Registry unter 'HKCU\{1}\{2}' gesetzt werden.", m_sRemotingURL, sSubKeyPath, sRegValueRemotingURL) & vbCrLf & ex.Message, MsgBoxStyle.Information)
     End Try
@@ -252,12 +254,14 @@ Abbauen:
   ''' </summary>
   Public Function GetRemotingURL() As String
     Dim oACTRemoteKey As RegistryKey
-    Dim sSubKeyPath As String = "SOFTWARE\DalraRel\ACTRemote"
+    Dim sSubKeyPath As String = sRegKeyBasis & "\" & m_sRemotingName
     Dim sKeyValue As String = sRegValueRemotingURL
 
     oACTRemoteKey = Registry.CurrentUser.OpenSubKey(sSubKeyPath)
     If Not oACTRemoteKey Is Nothing Then
-      Return CStr(oACTRemoteKey.GetValue(sKeyValue, ""))
+      Using oACTRemoteKey
+        Return CStr(oACTRemoteKey.GetValue(sKeyValue, ""))
+      End Using
     End If
 
     Return ""
