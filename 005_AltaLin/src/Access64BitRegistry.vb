@@ -25,8 +25,8 @@ Module Access64BitRegistry
         If parentKey Is Nothing OrElse _getRegistryKeyHandle(parentKey) = IntPtr.Zero Then Return Nothing
         Dim winErrorCode As Integer
         Dim rights As Integer = RegistryRights.ReadKey
-        ' Write rights replace read rights rather than adding to them.
-        If writable Then rights = RegistryRights.WriteKey
+        ' Write rights are added to read rights.
+        If writable Then rights = RegistryRights.ReadKey Or RegistryRights.WriteKey
         Dim result As Integer
         ' The access mask and view flag share one integer, so a 64-bit view read passes 131097 Or
         ' 256 = 131353. Any nonzero return yields Nothing, so a missing key and a denied one look
@@ -34,8 +34,8 @@ Module Access64BitRegistry
         winErrorCode = RegOpenKeyEx(_getRegistryKeyHandle(parentKey), subKeyName, 0, rights Or options, result)
         If winErrorCode <> 0 Then Return Nothing
         Dim myIntPtr = New IntPtr(result)
-        ' With ownsHandle False, disposing the returned key does not close the native handle.
-        Dim subKey As RegistryKey = _pointerToRegistryKey(myIntPtr, writable, False)
+        ' With ownsHandle True, disposing the returned key closes the native handle.
+        Dim subKey As RegistryKey = _pointerToRegistryKey(myIntPtr, writable, True)
         _openSubKey = subKey
     End Function
 
