@@ -138,9 +138,9 @@ Public Class AltaLinProject
             Dim sMetaFileFullPath As String = GetMetaFileFullPathFromPUN(dc.PUN)
             Try
                 Dim s As New System.Xml.Serialization.XmlSerializer(Type.GetType(dc.GetType.FullName))
-                Dim w As New System.IO.StreamWriter(sMetaFileFullPath)
-                s.Serialize(w, dc)
-                w.Close()
+                Using w As New System.IO.StreamWriter(sMetaFileFullPath)
+                    s.Serialize(w, dc)
+                End Using
                 ' Only the type's full name is stored. Load passes it to Type.GetType, which
                 ' resolves a name without an assembly only from the calling assembly or mscorlib.
                 Me.m_MetaFiles.Add(sMetaFile, dc.GetType.FullName)
@@ -164,10 +164,10 @@ Public Class AltaLinProject
 
     Public Function SaveProjectFileOnly() As Boolean
         Try
-            Dim aw As New System.IO.StreamWriter(FullFileName)
-            Dim s As New System.Xml.Serialization.XmlSerializer(Me.GetType)
-            s.Serialize(aw, Me)
-            aw.Close()
+            Using aw As New System.IO.StreamWriter(FullFileName)
+                Dim s As New System.Xml.Serialization.XmlSerializer(Me.GetType)
+                s.Serialize(aw, Me)
+            End Using
         Catch ex As Exception
             SetError(String.Format(String.Format(ResAltaLin.MessageErrorWhileSavingProjectFile, FullFileName), New Object() {}) & vbCrLf & ex.Message)
             Return False
@@ -177,7 +177,7 @@ Public Class AltaLinProject
     End Function
 
     Public Shared Function Load(ByVal Folder As String, ByVal ProjectFile As String) As AltaLinProject
-        Dim ar As System.IO.StreamReader
+        Dim ar As System.IO.StreamReader = Nothing
 
         Dim sProjectFileFullPath As String = Folder & System.IO.Path.DirectorySeparatorChar & ProjectFile
 
@@ -192,6 +192,7 @@ Public Class AltaLinProject
             ' its new location.
             aAltaLinProject.Folder = Folder
         Catch ex As Exception
+            If ar IsNot Nothing Then ar.Close()
             MsgBox(String.Format(ResAltaLin.MessageErrorWhileLoadingProjectFile, sProjectFileFullPath) & vbCrLf & ex.Message)
             Return Nothing
         End Try
@@ -223,6 +224,7 @@ Public Class AltaLinProject
                         Exit For
                     End If
                 Catch ex As Exception
+                    If ar IsNot Nothing Then ar.Close()
                     MsgBox(String.Format(String.Format(ResAltaLin.MessageErrorWhileLoadingMetaFile, m.Name), New Object() {}) & vbCrLf & ex.Message)
                 End Try
             Next
@@ -294,6 +296,7 @@ Public Class AltaLinProject
         ' Only the project file is rewritten here, because the meta and table files were copied
         ' above under their new names.
         If aProject.SaveProjectFileOnly() = False Then
+            SetError(aProject.ErrorMessage)
             Exit Sub
         End If
 
@@ -428,7 +431,7 @@ Public Class AltaLinProject
                 Exit For
             End If
         Next
-        If dc Is Nothing Then Exit Sub
+        If dc Is Nothing OrElse dc.PUN.Split(ModMain.g_Separator)(0) <> PUN Then Exit Sub
 
         ' Only these two source types can be edited. Every other type sets an error.
         Select Case dc.DataMainType
@@ -722,7 +725,7 @@ Public Class AltaLinProject
                 ' Before the first button pair, each strip gets a separator unless its last item
                 ' already is one.
                 If i = 0 Then
-                    If ToolStrip2.Items(ToolStrip2.Items.Count - 1).GetType IsNot Type.GetType("System.Windows.Forms.ToolStripSeparator") Then
+                    If ToolStrip2.Items(ToolStrip2.Items.Count - 1).GetType IsNot GetType(System.Windows.Forms.ToolStripSeparator) Then
                         aToolBarSeparator = New System.Windows.Forms.ToolStripSeparator
                         With aToolBarSeparator
                             .Text = String.Empty
@@ -730,7 +733,7 @@ Public Class AltaLinProject
                         End With
                         ToolStrip2.Items.Add(aToolBarSeparator)
                     End If
-                    If ToolStrip1.Items(ToolStrip1.Items.Count - 1).GetType IsNot Type.GetType("System.Windows.Forms.ToolStripSeparator") Then
+                    If ToolStrip1.Items(ToolStrip1.Items.Count - 1).GetType IsNot GetType(System.Windows.Forms.ToolStripSeparator) Then
                         aToolBarSeparator = New System.Windows.Forms.ToolStripSeparator
                         With aToolBarSeparator
                             .Text = String.Empty
@@ -941,6 +944,7 @@ Public Class AltaLinProject
             For Each nd In ndStart.Nodes
                 If nd.Text = sNode Then
                     AddPathToTreeView(nd, PUN.Remove(0, i + 1), Icon)
+                    Exit Sub
                 End If
             Next
             nd = ndStart.Nodes.Add(sNode)
