@@ -106,7 +106,7 @@ Public ReadOnly Property ShortErrorMessage() As String
 
     Public Sub WriteErrorToEventLog(ByVal appName As String, ByVal eltType As EventLogEntryType)
         Dim sEventLogText As String = appName & vbNewLine & m_sErrorMessage
-        Dim m_EventLog As EventLog
+        Dim m_EventLog As EventLog = Nothing
         Try
             m_EventLog = New EventLog(String.Empty)
             m_EventLog.Source = appName
@@ -115,6 +115,10 @@ Public ReadOnly Property ShortErrorMessage() As String
             m_EventLog.WriteEntry(sEventLogText, eltType)
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            If m_EventLog IsNot Nothing Then
+                m_EventLog.Dispose()
+            End If
         End Try
     End Sub
 
