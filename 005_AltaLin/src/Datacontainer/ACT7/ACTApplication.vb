@@ -102,9 +102,12 @@ Namespace Datacontainer.ACT7
             Try
                 ' FileStream opened with only a FileMode asks for read and write access. While the
                 ' plugin is loaded, that open fails with an IOException, and this is taken as
-                ' proof that the plugin is in use. Other exception types are not caught here.
+                ' proof that the plugin is in use. When write access to the folder is denied,
+                ' use cannot be tested here and the remoting connection decides.
                 st = New IO.FileStream(sInstallFolder & IO.Path.DirectorySeparatorChar & m_sACTPluginFolder & IO.Path.DirectorySeparatorChar & m_sACTRemotePluginName, IO.FileMode.Open)
             Catch ex As IO.IOException
+                Return True
+            Catch ex As UnauthorizedAccessException
                 Return True
             Finally
                 ' This runs on every path. It closes the stream only when the open succeeded, so
@@ -310,6 +313,7 @@ Namespace Datacontainer.ACT7
         ''' <param name="GuidList">Liste von Guid</param>
         ''' <remarks></remarks>
         Public Sub CreateContactList(ByVal GuidList() As Guid)
+            ClearError()
 
             If Not IsConnected() Then Exit Sub
             Try
@@ -350,6 +354,7 @@ Namespace Datacontainer.ACT7
         ''' <param name="GuidList">Liste von Guid</param>
         ''' <remarks></remarks>
         Public Sub CreateOpportunityList(ByVal GuidList() As Guid)
+            ClearError()
             If Not IsConnected() Then Exit Sub
             Try
                 If Not m_ACTRemote.DatabaseIsOpen Then
