@@ -265,6 +265,7 @@ Namespace Datacontainer.ACT7
             End If
 
             If (Not ResultReader.HasRows) Then
+                ResultReader.Close()
                 Return False
             End If
 
@@ -404,6 +405,7 @@ Namespace Datacontainer.ACT7
                 Exit Sub
             End Try
 
+            Try
             While objXmlReader.Read
                 Select Case objXmlReader.NodeType
                     Case XmlNodeType.Element
@@ -422,6 +424,7 @@ Namespace Datacontainer.ACT7
                                     m_sDatabase = ""
                                     m_sHost = ""
 
+                                    objXmlReader.Close()
                                     Exit Sub
                                 End If
 
@@ -434,6 +437,11 @@ Namespace Datacontainer.ACT7
                         End Select
                 End Select
             End While
+            Catch comErr As Exception
+                MsgBox(ResACTDatabase.ErrorOpenPADFile + vbNewLine + comErr.ToString, MsgBoxStyle.Exclamation)
+                m_sDatabase = ""
+                m_sHost = ""
+            End Try
 
             If (objXmlReader IsNot Nothing) Then
                 objXmlReader.Close()
