@@ -214,6 +214,15 @@ Namespace Datacontainer.ACT7
             ' TBL_LINK1 and TBL_LINK2 for the first, and TBL_LINK3 and TBL_LINK4 for the second.
             iLinkNumber = 0
 
+            ' Numbers left on the references by an earlier call are cleared, so only fields
+            ' handled in this call can be reused.
+            For Each Field As AltaLin.Datacontainer.ACT7.ACTField In SelectedFields
+                If Not Field.Reference Is Nothing Then
+                    Field.Reference.LinkNumber = 0
+                    Field.Reference.SubLinkNumber = 0
+                End If
+            Next
+
             ' List order sets the column order of the result. It also decides which field opens a
             ' shared join and which fields reuse it. An ON clause can only name aliases that
             ' appear earlier in FROM, so a reused alias must have been joined by a field handled
