@@ -897,8 +897,8 @@ ReadRecordValues:
 
                     Else
                         ' Lookup table.
-                        ValueKey = CStr(Source.Item(Attribute.Name))
                         Try
+                            ValueKey = CStr(Source.Item(Attribute.Name))
                             Record.Value(IZAttribute) = Attribute.ValueLookupTable(ValueKey)
 
                         Catch exLookup As Exception
@@ -1246,7 +1246,7 @@ ReadRecordValues:
         Private Function SelectFieldFromFieldList(ByVal AttributeName As String, ByVal AttributeFormat As String, _
         ByVal Fields As ACTFieldList, ByVal BlackList As Hashtable) As ACTField
 
-            Dim FormSelectField As New FormSelectFieldForAttribute(Fields, AttributeName, AttributeFormat, BlackList)
+            Using FormSelectField As New FormSelectFieldForAttribute(Fields, AttributeName, AttributeFormat, BlackList)
 
             FormSelectField.ShowDialog()
 
@@ -1258,6 +1258,7 @@ ReadRecordValues:
             Else
                 Return Nothing
             End If
+            End Using
         End Function
 
         ''' <summary>
@@ -1355,7 +1356,7 @@ ReadRecordValues:
         Private Function DecodeBase64(ByVal strID As String) As String
             Dim bytTemp() As Byte
             Dim bytValue() As Byte
-            Dim byteLenght As Byte
+            Dim byteLenght As Integer
             Dim i As Integer
 
             ' Input shorter than 4 characters cannot hold a complete base-64 group and yields an
@@ -1364,11 +1365,11 @@ ReadRecordValues:
 
             bytTemp = System.Convert.FromBase64String(strID)
             ' The buffer is one byte longer than the decoded data. The extra byte stays zero, and
-            ' the whole buffer is read as UTF-16 (little endian) text, then trimmed.
+            ' the buffer, cut to an even length, is read as UTF-16 (little endian) text, then trimmed.
             ReDim bytValue(bytTemp.Length)
 
             i = 0
-            byteLenght = CByte(bytTemp.Length)
+            byteLenght = bytTemp.Length
             While i < byteLenght
                 bytValue(i) = bytTemp(i)
                 i += 1
@@ -1380,7 +1381,7 @@ ReadRecordValues:
             Dim StrValue As String
 
             enc = New System.Text.UnicodeEncoding
-            StrValue = enc.GetString(bytValue)
+            StrValue = enc.GetString(bytValue, 0, bytValue.Length - (bytValue.Length Mod 2))
 
             Return StrValue.Trim
 
