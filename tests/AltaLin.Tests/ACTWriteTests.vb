@@ -84,6 +84,9 @@ Public Class ACTWriteTests
                     f.RadioButtonSetCustomAccess.Checked = True
                     f.ListBoxUser.SelectedItem = f.ListBoxUser.Items.Cast(Of Object).First(Function(a) a.ToString = "Chris Miller")
                     f.ButtonAddAccess.PerformClick()
+                    ' Remove with no accessor selected (a click beside the items) removes none.
+                    f.ListViewAccessor.SelectedItems.Clear()
+                    f.ButtonRemoveAccess.PerformClick()
                     f.DialogResult = DialogResult.OK
                 End Sub))
             Click(Main.Form.ToolStripIZTop, ResACTCmdName.EditAccessors)

@@ -80,6 +80,7 @@ Public Class FormACTFrameworkerAccessSettings
     Private Sub ButtonRemoveAccess_Click(ByVal sender As Object, _
                                          ByVal e As System.EventArgs) Handles ButtonRemoveAccess.Click
         Dim iIndex As Integer
+        If ListViewAccessor.SelectedItems.Count = 0 Then Exit Sub
         ' The item's image index decides which source list the accessor goes back to, so it has to
         ' stay 0 for users and 1 for teams.
         Select Case ListViewAccessor.SelectedItems(0).ImageIndex
@@ -117,6 +118,7 @@ Public Class FormACTFrameworkerAccessSettings
     Private Sub RadioButtonSetPublicAccess_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles RadioButtonSetPublicAccess.CheckedChanged
         TableLayoutPanelMain.Enabled = Not RadioButtonSetPublicAccess.Checked
         TabControlSource.Enabled = Not RadioButtonSetPublicAccess.Checked
+        Me.ValidateButtons()
     End Sub
 
     Private Sub ValidateButtons()
