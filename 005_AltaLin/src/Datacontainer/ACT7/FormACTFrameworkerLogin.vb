@@ -35,7 +35,7 @@ Public Class FormACTFrameworkerLogin
 
         ' Re-runs the name check when closing with OK or Enter; a blank name sets e.Cancel, which
         ' keeps the dialog open.
-        Me.txbUserName_Validating(Me, e)
+        Me.txbUserName_Validating(Me.txbUserName, e)
         If e.Cancel Then Exit Sub
 
     End Sub
