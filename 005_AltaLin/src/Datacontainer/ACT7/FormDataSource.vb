@@ -138,6 +138,7 @@ Public Class FormDataSource
                     m_ACT.Disconnect()
                     Me.ErrorProvider.SetError(Me.txbUserName, String.Empty)
                 Else
+                    m_ACT.Disconnect()
                     Me.ErrorProvider.SetError(Me.txbUserName, ResACTDatabase.ErrorProviderPleaseEnterAValidUserName)
                     e.Cancel = True
                 End If
