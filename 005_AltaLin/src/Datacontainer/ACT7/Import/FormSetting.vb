@@ -237,7 +237,7 @@ Public Class FormSetting
         Dim Filestream As System.IO.FileStream
 
         Try
-            Filestream = New System.IO.FileStream(OpenFileDialog.FileName, System.IO.FileMode.Open)
+            Filestream = New System.IO.FileStream(OpenFileDialog.FileName, System.IO.FileMode.Open, System.IO.FileAccess.Read)
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Exclamation)
             Exit Sub
@@ -318,17 +318,21 @@ Public Class FormSetting
     Private Sub DoCmdAddMap()
 
         Dim Index As Integer
+        Dim SourceIndex As Integer
+        Dim DestinationIndex As Integer
 
         If ListBoxSource.SelectedItem Is Nothing Then Exit Sub
         If ListBoxDestination.SelectedItem Is Nothing Then Exit Sub
         'mapping
 
+        SourceIndex = ListBoxSource.SelectedIndex
+        DestinationIndex = ListBoxDestination.SelectedIndex
         If CreateMapFromAttributes(CurrentSourceAttribute, CurrentDestinationAttribute) = True Then
             'delete from source
             With Me.ListBoxSource
                 ' The caret stays at the same position, clamped to the new last item. For example,
                 ' removing index 4 of 5 items selects index 3.
-                Index = .SelectedIndex
+                Index = SourceIndex
                 .Items.Remove(CurrentSourceAttribute)
                 If .Items.Count > 0 Then
                     If Index > Me.ListBoxSource.Items.Count - 1 Then Index = Me.ListBoxSource.Items.Count - 1
@@ -337,7 +341,7 @@ Public Class FormSetting
             End With
             'delete from destination
             With Me.ListBoxDestination
-                Index = .SelectedIndex
+                Index = DestinationIndex
                 .Items.Remove(CurrentDestinationAttribute)
                 If .Items.Count > 0 Then
                     If Index > Me.ListBoxDestination.Items.Count - 1 Then Index = Me.ListBoxDestination.Items.Count - 1
