@@ -206,8 +206,9 @@ Namespace Datacontainer.ACT7.Import
 			' UpdateImportSettings uncalled.
 			If dlg.ShowDialog() = DialogResult.OK Then
 				dlg.UpdateImportSettings()
-				dlg = Nothing
 			End If
+			dlg.Dispose()
+			dlg = Nothing
 
 		End Sub
 
