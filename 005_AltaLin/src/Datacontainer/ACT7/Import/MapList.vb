@@ -174,6 +174,7 @@ Public Class MapList
         With oComboBox
             For Index As Integer = 0 To (.Items.Count - 1)
                 n = Add(.Items(Index))
+                If n = -1 Then n = IndexOf(DirectCast(.Items(Index), Map).ID)
                 If .SelectedIndex = Index Then Me.SelectedItem = Me(n)
             Next
         End With
