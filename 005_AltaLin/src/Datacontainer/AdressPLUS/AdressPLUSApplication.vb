@@ -80,7 +80,9 @@ Public Class AdressPLUSApplication
         RegKey = Registry.LocalMachine.OpenSubKey(RegPath)
 
         If RegKey IsNot Nothing Then
-            Return CStr(RegKey.GetValue(RegValue, ""))
+            Using RegKey
+                Return CStr(RegKey.GetValue(RegValue, ""))
+            End Using
         End If
 
         Return ""
@@ -191,6 +193,9 @@ Public Class AdressPLUSApplication
         m_UserName = UserName
         m_UserPassord = UserPassword
         m_DatabasePassword = DatabasePassword
+        If IsConnected Then
+            Disconnect()
+        End If
 
         Try
             ' The module is fetched without a module manager, because no running application
@@ -202,7 +207,12 @@ Public Class AdressPLUSApplication
         End Try
         ' The login string is built from the mask, e.g. user "abc" and password "x" give "/N=abc
         ' /P=x".
-        m_APSec.Login(String.Format(c_AdressPlus11LoginMask, m_UserName, m_UserPassord))
+        Try
+            m_APSec.Login(String.Format(c_AdressPlus11LoginMask, m_UserName, m_UserPassord))
+        Catch ex As Exception
+            MsgBox(ResAdressPLUS.MessageCantConnectSecurityManager & ControlChars.NewLine & ex.Message, MsgBoxStyle.Exclamation)
+            GoTo ErrHandler
+        End Try
 
         m_APDBEng = New APDatabaseLib.APDatabaseEngineClass
         Try
@@ -343,7 +353,7 @@ ErrHandler:
 
         If Not IsConnected Then Return ""
 
-        TableDefs = m_APDBMan.GetDatabaseEngine().TableDefinitions
+        TableDefs = m_APDBEng.TableDefinitions
         Count = TableDefs.Count
         For Counter = 0 To Count - 1
             TableDef = TableDefs.GetTableDefByIndex(Counter)
@@ -378,6 +388,11 @@ ErrHandler:
 
         m_CurrentFields = CurrentFieldList
         m_CurrentFieldCount = m_CurrentFields.Count
+
+        If m_CurrentAPRecordset IsNot Nothing Then
+            Marshal.ReleaseComObject(m_CurrentAPRecordset)
+            m_CurrentAPRecordset = Nothing
+        End If
 
         Try
             m_CurrentAPRecordset = m_APDBEng.CreateRecordset(GetAPTableIDFromTableName(sTableName))
@@ -427,7 +442,7 @@ ErrHandler:
             If Not Long.TryParse(Trim(ID), Number) Then IDsAreNumeric = False
         Next
 
-        If IsConnected Then
+        If IsConnected AndAlso m_APDBMan IsNot Nothing Then
             TableIndex = m_APDBMan.GetTableIndex("," & TableName)
             If TableIndex >= 0 AndAlso IDsAreNumeric Then
                 APRecordset = m_APDBMan.GetRecordSet(TableIndex)
