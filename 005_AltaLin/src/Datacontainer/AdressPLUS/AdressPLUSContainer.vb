@@ -305,7 +305,7 @@ Namespace Datacontainer.AdressPLUS
             'Folgendes dauert unglaublich lange, vor allem mit property promise Abfragen!
             If m_SelectedAttributes Is Nothing Then Return
             Dim CurrentDataSource As DataSource
-            Dim DataReader As System.Data.OleDb.OleDbDataReader
+            Dim DataReader As System.Data.OleDb.OleDbDataReader = Nothing
             Dim i As Integer
             Dim CurrentFieldList As FieldList
             Dim CurrentValue As String
@@ -320,6 +320,7 @@ Namespace Datacontainer.AdressPLUS
             Application.DoEvents()
 
             CurrentDataSource = New DataSource(m_sSourceName, m_sSourceString, True)
+            Try
             CurrentDataSource.Connect()
 
             CurrentFieldList = New FieldList
@@ -402,11 +403,11 @@ SkipCurrentdataItem:
 
                                     Else
                                         ' Special handling for AttributeMenu.
-                                        CurrentValue = CType(DataReader(CurrentAttribute.Name), String)
                                         ' The raw database value is mapped through the attribute's
-                                        ' lookup table. Any exception raised by the lookup takes
-                                        ' the same error path as a direct read.
+                                        ' lookup table. Any exception raised by the read or the
+                                        ' lookup takes the same error path as a direct read.
                                         Try
+                                            CurrentValue = CType(DataReader(CurrentAttribute.Name), String)
                                             CurrentIRecord.Value(CurrentIAttribute) = CurrentAttribute.ValueLookupTable.Item(CurrentValue)
                                         Catch ex As Exception
                                             MsgBox(String.Format(ResAdressPLUS.MessageErrorWhileVerifyingAttribute, CurrentAttribute.Name) & vbCrLf & _
@@ -440,6 +441,9 @@ SkipCurrentdataItem:
                 End If
             End If
 
+            Finally
+            If DataReader IsNot Nothing AndAlso Not DataReader.IsClosed Then DataReader.Close()
+
             ' Runs on every path that got past the selection check, including no fields, a failed
             ' query and an empty result.
             If CurrentDataSource.IsConnected Then CurrentDataSource.Disconnect()
@@ -451,6 +455,7 @@ SkipCurrentdataItem:
                 'Don t show this Error, because it is most likely produced by the Custom-Widget!
             End Try
             g_Job.End()
+            End Try
 
             CurrentITable = Nothing
         End Sub
