@@ -41,7 +41,10 @@ Namespace Datacontainer.AdressPLUS
       ' is not yet listed. Cancelling leaves both lists unchanged.
       Do
         FDS.ShowDialog()
-        If FDS.DialogResult = DialogResult.Cancel Then Exit Sub
+        If FDS.DialogResult = DialogResult.Cancel Then
+          FDS.Dispose()
+          Exit Sub
+        End If
 
         ' Gewählte Daten übernehmen
         m_sSourceName = FDS.DataSource.Name
@@ -100,6 +103,7 @@ Namespace Datacontainer.AdressPLUS
         End If
       Next
 
+      FDS.Dispose()
       FDS = Nothing
 
     End Sub
