@@ -147,9 +147,9 @@ Namespace Datacontainer.AdressPLUS
     ' Gibt das Ergebnis aber auch die Fehler zurück
     ' Stellt automatisch eine aktive Verbindung her
     Public Function ExecuteSQLQuery(ByVal SQLQuery As String) As System.Data.OleDb.OleDbDataReader
-      ' Connects only when there is no connection object. An existing but closed one is used as it
-      ' is.
-      If m_cnCurrent Is Nothing Then
+      ' Connects when there is no open connection. An existing but closed one is replaced by a new
+      ' one.
+      If IsConnected() = False Then
         Connect()
         If IsConnected() = False Then Return Nothing
       End If
@@ -229,7 +229,7 @@ Namespace Datacontainer.AdressPLUS
         Case "System.Double", "System.Decimal", "System.Single"
           Return "#.###,00"
 
-        Case "System.Int32", "System.Int16", "System.Int8"
+        Case "System.Int32", "System.Int16", "System.Int64", "System.Byte", "System.SByte"
           Return "####"
 
         Case "System.Boolean"
