@@ -214,6 +214,9 @@ Namespace Datacontainer.AdressPLUS
         sRealTable = MainTableName
 
         iLink = 0
+        For Each ResetField As Field In SelectedFields
+          If ResetField.Reference IsNot Nothing Then ResetField.Reference.LinkNumber = 0
+        Next
         For Each CurrentField As Field In SelectedFields
           ' Select-Teil zusammenbauen
           Select Case CurrentField.RefType
