@@ -111,9 +111,10 @@ Public Class FormDataSource
             oAdressPLUS.Disconnect()
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Exclamation)
+        Finally
+            Me.Cursor = Cursors.Default
+            plStatus.Text = String.Empty
         End Try
-        Me.Cursor = Cursors.Default
-        plStatus.Text = String.Empty
     End Sub
 
     Private Sub FormDataSource_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
