@@ -171,13 +171,15 @@ Namespace Datacontainer
             If IndexOf(ColorSchemeItem) = -1 Then
                 Return List.Add(ColorSchemeItem)
             End If
+            Return -1
         End Function
 
         Public Overloads Sub Remove(ByVal Index As Integer)
             If Index > Count - 1 Or Index < 0 Then
                 MsgBox(String.Format(ResAltaLin.ErrorWrongIndexNumber, MethodInfo.GetCurrentMethod.DeclaringType.Name, MethodInfo.GetCurrentMethod.Name, Index.ToString), MsgBoxStyle.Exclamation)
+            Else
+                List.RemoveAt(Index)
             End If
-            List.RemoveAt(Index)
         End Sub
 
         Public Overloads Sub Remove(ByVal ColorScheme As ColorScheme)
