@@ -132,8 +132,9 @@ Namespace Datacontainer
         Public Sub Remove(ByVal Index As Integer)
             If Index > Count - 1 Or Index < 0 Then
                 MsgBox(String.Format(ResAltaLin.ErrorWrongIndexNumber, MethodInfo.GetCurrentMethod.DeclaringType.Name, MethodInfo.GetCurrentMethod.Name, Index.ToString), MsgBoxStyle.Exclamation)
+            Else
+                List.RemoveAt(Index)
             End If
-            List.RemoveAt(Index)
         End Sub
         Public Sub Remove(ByVal ContainerLink As ContainerLink)
             Dim Index As Integer
