@@ -33,7 +33,8 @@ Public Class ContainerManager
 
         m_DataContainers = DataContainer
         m_LinkList = LinkList
-        With New FormDataSource
+        Using frmNew As New FormDataSource
+        With frmNew
             ' The dialog starts from the last saved connection string and query, so a new
             ' container repeats the previous settings.
             .DataSource.CryptedConnectionString = g_Configuration.OLEDB.ConnectionString
@@ -64,6 +65,7 @@ Public Class ContainerManager
             g_Configuration.OLEDB.ConnectionString = m_sConnectionString
             g_Configuration.OLEDB.SQLQuery = m_sSQLQuery
         End With
+        End Using
     End Sub
     <CLSCompliant(False)> _
     Public Sub EditDataSource(ByVal Containers As DataContainerList, ByVal Container As Datacontainer.IDataContainer, ByRef NewSourceName As String, ByRef NewSourceString As String, ByRef NewDataName As String, ByRef NewDataString As String, ByRef PUNChanged As Boolean) Implements Datacontainer.IDataContainerManager.EditDataSource
@@ -82,6 +84,7 @@ Public Class ContainerManager
         Dim boContainerExist As Boolean
 
         frmDataset = New FormDataSource
+        Try
         With frmDataset
             ' The stored string is given to the DataSource as the crypted connection string and
             ' shown in the text box the same way.
@@ -107,6 +110,9 @@ Public Class ContainerManager
                 If boContainerExist Then MsgBox(String.Format(ResOLEDB.MessageContainerAlreadyExist, m_sDataname))
             Loop While boContainerExist
         End With
+        Finally
+            frmDataset.Dispose()
+        End Try
 
         ' This compares source names, not PUNs.
         PUNChanged = (Container.SourceName <> m_sDataname)
