@@ -322,6 +322,7 @@ Ende:       ' disconnect from the datasource
             DataReader = DataSource.ExecuteSQLQuery(m_SQLQuery)
             If DataReader Is Nothing Then
                 IZ.Table.ShowStatusMessage(ResOLEDB.StatusErrorCantQueryData)
+                DataSource.Disconnect()
                 Exit Sub
             End If
 
@@ -422,6 +423,8 @@ Ende:       ' disconnect from the datasource
             ' variable counting the found values to long
             m_lCountValueToLong = 0
 
+            Try
+
             ' read in all values 
             While DataReader.Read
                 ' A record is added for each row before any value is set. A row whose attributes
@@ -477,8 +480,8 @@ Ende:       ' disconnect from the datasource
                         RecordDataValue = DataReader.Item(Attribute.Name)
                         ' The lookup table is indexed by the text form of the raw field value, not
                         ' by the value itself.
-                        RecordTextValue = CStr(RecordDataValue)
                         Try
+                            RecordTextValue = CStr(RecordDataValue)
                             RecordIZ.Value(IZAttribute) = Attribute.ValueLookupTable.Item(RecordTextValue)
                         Catch VerificationException As Exception
                             MsgBox(String.Format(ResOLEDB.MessageErrorWhileVerifingAttribute, Attribute.Name) + vbCrLf + VerificationException.Message)
@@ -516,8 +519,12 @@ Ende:       ' disconnect from the datasource
 
             End While
 
+            Finally
             ' close the datareader
             DataReader.Close()
+            ' disconnect from the datasource
+            DataSource.Disconnect()
+            End Try
 
             ' inform the user if some values where not read because thex where to long
             If m_lCountValueToLong > 0 Then
@@ -706,7 +713,7 @@ Ende:       ' disconnect from the datasource
                                                 ByVal AttributeFormat As String, _
                                                 ByVal drData As IDataReader, _
                                                 ByVal BlackList As Hashtable) As String
-            Dim f As New FormSelectFieldForAttribute(drData, AttributeName, AttributeFormat, BlackList)
+            Using f As New FormSelectFieldForAttribute(drData, AttributeName, AttributeFormat, BlackList)
 
             ' check if some field are available
             If f.lstFields.Items.Count = 0 Then
@@ -723,6 +730,7 @@ Ende:       ' disconnect from the datasource
             End If
 
             Return f.SelectedField
+            End Using
         End Function
 
         ''' <summary>
