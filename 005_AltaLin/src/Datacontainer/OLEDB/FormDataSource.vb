@@ -181,6 +181,7 @@ Public Class FormDataSource
                        MsgBoxStyle.Information)
 
                 ReturnValue = sSQLQuery
+                FormQueryBuilder.Dispose()
                 Return ReturnValue
             End Try
         End With
@@ -201,6 +202,7 @@ Public Class FormDataSource
             ReturnValue = sSQLQuery
         End If
 
+        FormQueryBuilder.Dispose()
         FormQueryBuilder = Nothing
 
         Return ReturnValue
@@ -279,6 +281,8 @@ Public Class FormDataSource
             If .Text.Length = 0 Then
                 ErrorProvider.SetError(txbSQLQuery, ResOLEDB.ErrorProviderSQLQueryMissing)
                 e.Cancel = True
+            Else
+                ErrorProvider.SetError(txbSQLQuery, String.Empty)
             End If
 
             If e.Cancel Then .Focus()
@@ -398,6 +402,9 @@ Terminate:
         ReturnValue = True
 
 Terminate:
+        If m_DataSource.IsConnected Then
+            m_DataSource.Disconnect()
+        End If
         Me.Cursor = Cursors.Default
         plStatus.Text = ""
         Return ReturnValue
