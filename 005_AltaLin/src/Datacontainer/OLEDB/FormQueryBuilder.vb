@@ -190,7 +190,15 @@ Public Class FormQueryBuilder
     Private Sub txbSQLString_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txbSQLString.LostFocus
         txbSQLString.BackColor = SystemColors.Control
         If String.Compare(m_LastSQLCommand, txbSQLString.Text, False) <> 0 Then
-            SetSQLString(txbSQLString.Text.Trim)
+            If QueryBuilder.FilterSQLByActiveQueryPart() = TaqbxQueryPart.qpActiveSubquery Then
+                Try
+                    QueryBuilder.ActiveQueryPartSQL = txbSQLString.Text.Trim
+                Catch ex As Exception
+                    MsgBox(ResOLEDB.MessageErrorWhileAnalyzingSQLQuery & vbNewLine & ex.Message, MsgBoxStyle.Information)
+                End Try
+            Else
+                SetSQLString(txbSQLString.Text.Trim)
+            End If
         End If
     End Sub
     Private Sub txbSQLString_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txbSQLString.KeyUp
@@ -261,7 +269,10 @@ Public Class FormQueryBuilder
         If QueryBuilder.Created = False Then Exit Sub
         ' The rows are cleared on every tab change, even when leaving the data tab, so the grid
         ' never shows rows from an earlier query.
-        If dsData.Tables.Count > 0 Then dsData.Clear()
+        If dsData.Tables.Count > 0 Then
+            dsData.Clear()
+            dsData.Tables.Clear()
+        End If
 
         If tabData.Visible = False Or TabControl.SelectedTab IsNot tabData Then
             GoTo CloseConnection
