@@ -120,6 +120,7 @@ Public Class PUNList
     Public Overloads Sub Remove(ByVal Index As Integer)
         If Index > Count - 1 Or Index < 0 Then
             MsgBox(String.Format(ResAltaLin.ErrorWrongIndexNumber, System.Reflection.MethodBase.GetCurrentMethod.DeclaringType.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, Index.ToString), MsgBoxStyle.Exclamation)
+            Exit Sub
         End If
         List.RemoveAt(Index)
     End Sub
