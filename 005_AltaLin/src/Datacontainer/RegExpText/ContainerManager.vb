@@ -30,6 +30,7 @@ Namespace Datacontainer.RegExpText
             m_LinkList = LinkList
 
             Dim DataSourceForm As New FormDataSource
+            Try
             With DataSourceForm
                 .txbFileName.Text = ModMain.g_Configuration.RegExpText.FileName
                 .txbRegExp.Text = ModMain.g_Configuration.RegExpText.RegExpString
@@ -62,6 +63,9 @@ Namespace Datacontainer.RegExpText
                 ModMain.g_Configuration.RegExpText.FileName = m_sFileName
                 ModMain.g_Configuration.RegExpText.RegExpString = m_sRegExpString
             End With
+            Finally
+                DataSourceForm.Dispose()
+            End Try
             DataSourceForm = Nothing
         End Sub
 
