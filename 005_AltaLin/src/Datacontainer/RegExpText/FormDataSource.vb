@@ -13,6 +13,8 @@ Partial Public Class FormDataSource
     End Sub
 
     Private m_DataSource As DataSource
+    ' True while rows are being read and messages are pumped.
+    Private m_Reading As Boolean
     Public ReadOnly Property DataSource() As DataSource
         Get
             Return m_DataSource
@@ -23,6 +25,10 @@ Partial Public Class FormDataSource
         ' OK does not cause validation, so the checks are run again here, in order. The first
         ' failure cancels the close and focuses its box.
         If Me.DialogResult = Windows.Forms.DialogResult.Cancel Then Return
+        If m_Reading Then
+            e.Cancel = True
+            Return
+        End If
 
         ' The closing event args are passed on, so a validator that sets Cancel also stops the
         ' close.
@@ -118,6 +124,7 @@ Partial Public Class FormDataSource
         Dim lvi As ListViewItem
         Dim RowsTotal, RowsRead, RowsError As Integer
 
+        If m_Reading Then Return False
         Cursor = Cursors.WaitCursor
         plStatus.Text = ResRegExpText.StatusConnecting
         ' Lets the wait cursor and status text paint before the connect blocks.
@@ -182,7 +189,9 @@ Partial Public Class FormDataSource
                                     RowsTotal.ToString, _
                                     RowsRead.ToString, _
                                     RowsError.ToString)
+                            m_Reading = True
                             Windows.Forms.Application.DoEvents()
+                            m_Reading = False
                         End If
                     Loop
                     TestSucessful = True
