@@ -42,6 +42,7 @@ Public Class CSVManager
 
         ' Matches CRLF, LF or CR, so a line break of any style forces the value to be quoted.
         m_oRegExpCRAndLF = New Text.RegularExpressions.Regex("(?:\r\n|\n|\r)")
+        m_oSchemaIni = New IniFile(Path.Combine(m_sOutputFolder, CSVManagerRes.txtSchemaini))
     End Sub
 
     ''' <summary>Set's the properties to a default state</summary>
@@ -66,6 +67,7 @@ Public Class CSVManager
         End Get
         Set(ByVal value As String)
             m_sOutputFolder = value
+            m_oSchemaIni = New IniFile(Path.Combine(m_sOutputFolder, CSVManagerRes.txtSchemaini))
         End Set
     End Property
 
@@ -198,7 +200,7 @@ Public Class CSVManager
             'loop through each column of this record
             For Index = 0 To oDataArray.GetLength(0) - 1
                 'insert current record into the output table
-                If oDataArray(Index, 1).GetType Is GetType(Decimal) Then
+                If TypeOf oDataArray(Index, lCounter) Is Decimal Then
                     oCommand.Parameters.AddWithValue("?", CDbl(oDataArray(Index, lCounter)))
                 Else
                     'NOTE: could also work if null is provided as paramater 
@@ -350,13 +352,14 @@ CleanUp:
         lStop = oDataTable.Rows.Count - 1
 
         m_bCancel = False
+        Try
         For lCounter = 0 To lStop
             oCommand.Parameters.Clear()
 
             'loop through each column of this record
             For lIndex = 0 To oDataTable.Columns.Count - 1
                 'insert current record into the output table
-                If oDataTable.Columns(lIndex).DataType Is GetType(Decimal) Then
+                If oDataTable.Columns(lIndex).DataType Is GetType(Decimal) AndAlso Not IsDBNull(oDataTable.Rows.Item(lCounter).Item(lIndex)) Then
                     oCommand.Parameters.AddWithValue("?", CDbl(oDataTable.Rows.Item(lCounter).Item(lIndex)))
                 Else
                     'NOTE: could also work if null is provided as paramater 
@@ -378,7 +381,7 @@ CleanUp:
 
             'Print progress
             If lCounter Mod 3 = 0 Then
-                PrintStatus(Status, String.Format(CSVManagerRes.msgExporting, lCounter, lStop, Now.Subtract(StartTime).TotalSeconds / lCounter * (lStop - lCounter)))
+                PrintStatus(Status, String.Format(CSVManagerRes.msgExporting, lCounter, lStop, Now.Subtract(StartTime).TotalSeconds / (lCounter + 1) * (lStop - lCounter)))
 
                 'check if the user want's to cancel export
                 If m_bCancel Then
@@ -397,6 +400,9 @@ CleanUp:
 
         'return success
         TryExportToCSVFileWithOleDB = True
+        Finally
+            If oConnection IsNot Nothing AndAlso oConnection.State <> ConnectionState.Closed Then oConnection.Close()
+        End Try
 
 CleanUp:
         If oConnection IsNot Nothing AndAlso oConnection.State <> ConnectionState.Closed Then
@@ -496,7 +502,7 @@ CleanUp:
 
             'Print progress
             If lCounter Mod 3 = 0 Then
-                PrintStatus(Status, String.Format(CSVManagerRes.msgExporting, lCounter, lStop, Now.Subtract(StartTime).TotalSeconds / lCounter * (lStop - lCounter)))
+                PrintStatus(Status, String.Format(CSVManagerRes.msgExporting, lCounter, lStop, Now.Subtract(StartTime).TotalSeconds / (lCounter + 1) * (lStop - lCounter)))
                 'check if the user want's to cancel export
                 If m_bCancel Then
                     If MsgBox(CSVManagerRes.msgShouldAbbort, MsgBoxStyle.Question + MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
