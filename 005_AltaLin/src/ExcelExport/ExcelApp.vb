@@ -289,6 +289,7 @@ EXIT_CLEANUP:
         Public Function GetCurrentWorksheetName() As String
             Dim sWorksheetName As String = String.Empty
 
+            ClearError()
             If IsConnected = False Then Return sWorksheetName
 
             'work aktiviert workbook, auf das verwiesen wird
@@ -326,7 +327,7 @@ EXIT_CLEANUP:
 
             '::find all worksheets
             For Each oWorksheet In m_oWorkbook.Worksheets
-                ' Name comparison is case-sensitive here and in GetCurrentCell, but not in
+                ' Name comparison is case-sensitive here, but not in GetCurrentCell,
                 ' SetCurrentCell or WorksheetExists.
                 If oWorksheet.Name = WorksheetName Then
                     'work aktiviere gewünschtes worksheet
@@ -405,23 +406,23 @@ EXIT_CLEANUP:
 
             'get the current cell from the activated worksheet
             oStartCell = GetCurrentCell(WorksheetName)
-            ' GetCurrentCell returns Nothing without an error when no sheet name matches exactly.
+            ' GetCurrentCell returns Nothing without an error when no sheet name matches.
             If (oStartCell Is Nothing) Then Exit Sub
 
             'is the range big enough???
 
             '   too many rows
-            If (oStartCell.Row + lLastRow) > lLastPossibleRow Then
+            If (oStartCell.Row + lLastRow - 1) > lLastPossibleRow Then
                 SetError(String.Format(ResExcelExport.StartCellIsInRow, oStartCell.Row) & vbCrLf & _
                               String.Format(ResExcelExport.RowsShouldBeTransfered, lLastRow) & vbCrLf & _
-                              String.Format(ResExcelExport.ToMuchRowsForExcelMaxRows, oStartCell.Row + lLastRow - lLastPossibleRow, lLastPossibleRow) & vbCrLf & _
+                              String.Format(ResExcelExport.ToMuchRowsForExcelMaxRows, oStartCell.Row + lLastRow - 1 - lLastPossibleRow, lLastPossibleRow) & vbCrLf & _
                               ResExcelExport.CantTransferDataToExcel)
                 GoTo EXIT_UPDATE
-            ElseIf (oStartCell.Column + lLastCol) > lLastPossibleCol Then
-                MsgBox(String.Format(ResExcelExport.StartCellIsInColumn, oStartCell.Column) & vbCrLf & _
+            ElseIf (oStartCell.Column + lLastCol - 1) > lLastPossibleCol Then
+                SetError(String.Format(ResExcelExport.StartCellIsInColumn, oStartCell.Column) & vbCrLf & _
                               String.Format(ResExcelExport.ColumnsShouldBeTransfered, lLastCol) & vbCrLf & _
-                              String.Format(ResExcelExport.ToMuchColumnsForExcelMaxColumns, oStartCell.Column + lLastCol - lLastPossibleCol, lLastPossibleCol) & vbCrLf & _
-                              ResExcelExport.CantTransferDataToExcel, CType(MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, MsgBoxStyle))
+                              String.Format(ResExcelExport.ToMuchColumnsForExcelMaxColumns, oStartCell.Column + lLastCol - 1 - lLastPossibleCol, lLastPossibleCol) & vbCrLf & _
+                              ResExcelExport.CantTransferDataToExcel)
                 GoTo EXIT_UPDATE
             End If
 
@@ -643,7 +644,7 @@ EXIT_SET_CELL:
 
             '::find correct worksheet
             For Each oWorksheet In m_oWorkbook.Worksheets
-                If oWorksheet.Name = WorksheetName Then
+                If oWorksheet.Name.ToLower = WorksheetName.ToLower Then
                     ActivateWorkSheet(oWorksheet)
                     If HasAnError Then GoTo EXIT_GET_CELL
 
