@@ -18,8 +18,7 @@ Public Class FormEdit
 
         If Me.txbExcelFile.Text <> String.Empty Then
 
-            strInitialPath = Path.GetPathRoot(Me.txbExcelFile.Text) & _
-                            Path.GetDirectoryName(Me.txbExcelFile.Text)
+            strInitialPath = Path.GetDirectoryName(Me.txbExcelFile.Text)
 
             strOldFileName = Path.GetFileName(Me.txbExcelFile.Text)
 
