@@ -96,6 +96,10 @@ Public Class FormFormat
 
         End If
 
+        If OtherCbx Is Nothing Then
+            Exit Sub
+        End If
+
         ' The clashing box gets the lowest index from 0 to 2 that no box holds. Example: column 1,
         ' row 1, value 0 moves row to 2.
         For Index As Integer = 0 To 2
