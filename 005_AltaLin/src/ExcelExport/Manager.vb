@@ -346,7 +346,7 @@ Namespace ExcelExport
             End If
 
             'Tabelle einrichten
-            iCountDataRow = CType(RecordData.GetLength(0) - 1, Integer)
+            If Not RecordData Is Nothing Then iCountDataRow = CType(RecordData.GetLength(0) - 1, Integer)
             ' iCountDataRow excludes the header row of RecordData, hence the +1 offset when
             ' reading records.
             For intRow = 0 To iCountDataRow - 1
@@ -500,6 +500,7 @@ Namespace ExcelExport
                     bResult = True
                 End If
             End With
+            FormEditData.Dispose()
             Return bResult
         End Function
 
