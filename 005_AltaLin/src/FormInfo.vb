@@ -369,7 +369,8 @@ Partial Public Class FormInfo
                     If HTTPBrowser.HasAnError Then
                         MsgBox(HTTPBrowser.ErrorMessage, MsgBoxStyle.Exclamation)
                     Else
-                        If strVersionBrimeTia = Reflection.Assembly.GetExecutingAssembly.GetName.Version.ToString Then
+                        Dim verPage As System.Version = Nothing
+                        If strVersionBrimeTia = Reflection.Assembly.GetExecutingAssembly.GetName.Version.ToString OrElse (System.Version.TryParse(strVersionBrimeTia, verPage) AndAlso verPage <= Reflection.Assembly.GetExecutingAssembly.GetName.Version) Then
                             MsgBox(ResAltaLin.VersionInfoIsUpToDate, MsgBoxStyle.Information)
                         Else
                             If MsgBox(String.Format(ResAltaLin.VersionInfoThereIsANewerVersion, strVersionBrimeTia) & Environment.NewLine & ResAltaLin.VersionInfoShowHompageOfNewVersion, MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
