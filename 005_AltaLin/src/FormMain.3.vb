@@ -120,17 +120,19 @@ Partial Public Class FormMain
         Me.Cursor = Cursors.WaitCursor
         Application.DoEvents()
 
+        Dim bSaveFailed As Boolean = False
         If g_CurrentProject.IsChanged Then
             g_CurrentProject.Save()
             If g_CurrentProject.HasAnError Then
                 MsgBox(g_CurrentProject.ErrorMessage, , Nothing)
+                bSaveFailed = True
             End If
         End If
 
         ' Tables in the viewers are saved even when the project itself had no changes.
         SaveIZTables()
 
-        g_CurrentProject.IsChanged = False
+        If Not bSaveFailed Then g_CurrentProject.IsChanged = False
         Me.Cursor = Cursors.Default
         g_Status.Text = String.Empty
         UpdateCommandToolbarAndMenu()

@@ -230,6 +230,16 @@ Public Class ProjectTests
             Assert.True(File.Exists(g_CurrentProject.GetMetaFileFullPathFromPUN(Kunden)))
             Assert.True(Main.Form.IsDisposed)
         End Using
+        ' A save that fails keeps the changes unsaved, so exit still asks (a folder stands where the meta file goes).
+        Using Box As New MessageBoxes(DialogResult.OK, DialogResult.No), Main As New MainWindow
+            NewProject(Main, "Demo")
+            Dim Kunden As String = AddTextContainer(Main, "Kunden", Lines, Pattern)
+            Directory.CreateDirectory(g_CurrentProject.GetMetaFileFullPathFromPUN(Kunden))
+            Main.Form.MenuItemSaveProject.PerformClick()
+            Main.Form.MenuItemExitProgramm.PerformClick()
+            Assert.Equal(2, Box.Texts.Count)
+            Assert.Equal(String.Format(ResAltaLin.MessageShouldSaveProjectChangesFirst, "Demo"), Box.Texts(1))
+        End Using
         ' Unchanged, it closes without asking.
         Using Box As New MessageBoxes, Main As New MainWindow
             NewProject(Main, "Demo")
