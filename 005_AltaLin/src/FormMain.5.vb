@@ -435,7 +435,7 @@ Partial Public Class FormMain
         Dim sValue As String = GetAttributesFirstValue(oIAttribute)
         ' Only the first value is checked. A first value of "0" counts as empty just like a
         ' missing value.
-        If sValue = String.Empty Or sValue = "0" Then
+        If sValue IsNot Nothing AndAlso (sValue = String.Empty Or sValue = "0") Then
             bReturn = True
         End If
         Return bReturn
@@ -450,8 +450,8 @@ Partial Public Class FormMain
     Private Function GetAttributesFirstValue(ByVal oIAttribute As AxTable.IAttribute) As String
         Dim oIAttributeValueItterator As AxTable.IAttrValueIterator, oIAttrValue As AxTable.IAttrValue
         Try
-            ' Any failure while reading returns String.Empty after the message box. The caller
-            ' then treats the attribute as empty, so it can be deleted.
+            ' Any failure while reading returns Nothing after the message box. The caller
+            ' then does not treat the attribute as empty, so it is kept.
             oIAttributeValueItterator = oIAttribute.GetValues
             If oIAttributeValueItterator Is Nothing Then
                 Return String.Empty
@@ -474,6 +474,7 @@ Partial Public Class FormMain
         Catch ex As Exception
             MsgBox(ex.Message)
             plStatus.Text = ResAltaLin.StatusErrorCantRemoveKennung
+            Return Nothing
         End Try
         Return String.Empty
     End Function
