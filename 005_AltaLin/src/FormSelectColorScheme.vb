@@ -1,5 +1,7 @@
 Public Class FormSelectColorScheme
 
+    Private mbUncheckingOthers As Boolean
+
     Public Sub New()
         MyBase.New()
 
@@ -17,15 +19,17 @@ Public Class FormSelectColorScheme
         If e.NewValue = CheckState.Checked Then
             ' Es wird ein Eintrag selektiert
             Dim oLvItem As ListViewItem
+            mbUncheckingOthers = True
             For Each oLvItem In lvColorSchemes.Items
                 If oLvItem.Checked And oLvItem.Index <> e.Index Then
                     ' This raises ItemCheck again with Unchecked for that item.
                     oLvItem.Checked = False
                 End If
             Next
+            mbUncheckingOthers = False
         Else
             ' Es wird versucht, einen Eintrag zu deselektieren
-            If lvColorSchemes.CheckedItems.Count = 0 Then e.NewValue = CheckState.Checked
+            If Not mbUncheckingOthers AndAlso e.CurrentValue = CheckState.Checked AndAlso lvColorSchemes.CheckedItems.Count = 1 Then e.NewValue = CheckState.Checked
         End If
     End Sub
 
