@@ -85,7 +85,7 @@ Public Class HTTPBrowser
 
         oStream = oWebResponse.GetResponseStream()
         iRunCount = 0
-        oEncoding = System.Text.Encoding.UTF7
+        oEncoding = System.Text.Encoding.UTF8
         oHTMLBuffer = New StringBuilder
         ' Reads in 8192-byte chunks until Read returns 0. DoEvents keeps the form responsive
         ' between chunks.
@@ -100,6 +100,8 @@ Public Class HTTPBrowser
         Loop While iReadCount <> 0
 
         m_sHTMLCode = oHTMLBuffer.ToString()
+        oStream.Close()
+        oWebResponse.Close()
 
     End Sub
 
