@@ -78,7 +78,7 @@ Public Class ContainerManager
         m_DataContainers = DataContainers
         m_LinkList = LinkList
 
-        Dim l_Form As FormDataSource = New FormDataSource()
+        Using l_Form As FormDataSource = New FormDataSource()
         With l_Form
             'default UserName
             .txbUserName.Text = g_Configuration.ACT.DefaultUserName
@@ -104,7 +104,7 @@ Public Class ContainerManager
             Application.DoEvents()
             Threading.Thread.Sleep(500)
         End With
-        l_Form = Nothing
+        End Using
 
         'Add the datacontainers
         m_DC_ContactData = New ContainerContact(m_sHostName, m_sDatabaseName, ACTDomainTypes.Contact, m_ACTDatabase)
@@ -246,7 +246,7 @@ Public Class ContainerManager
         ' The error is cleared first, so HasAnError reflects only this call.
         ClearError()
 
-        Dim l_Form As FormDataSource = New FormDataSource()
+        Using l_Form As FormDataSource = New FormDataSource()
         With l_Form
             'default UserName
             .txbUserName.Text = g_Configuration.ACT.DefaultUserName
@@ -263,7 +263,7 @@ Public Class ContainerManager
             End If
 
         End With
-        l_Form = Nothing
+        End Using
 
         ' The host name is compared without regard to case, but the database name is compared with
         ' case.
