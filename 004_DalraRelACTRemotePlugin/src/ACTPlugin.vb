@@ -177,29 +177,29 @@ Public Class ACTPlugin
 
                 Using oInfo As New frmInfo()
 
-                With oInfo
+                    With oInfo
 
-                    .txbRemotingHost.Text = ResPlugin.MsgRemoteDeaktiv
-                    If Not Me.m_oACTRemoteHost Is Nothing Then
-                        If Me.m_oACTRemoteHost.IsActive Then
-                            .txbRemotingHost.Text = ResPlugin.MsgRemoteAktiv & vbNewLine & String.Format(ResPlugin.MsgChannelURI, Me.m_oACTRemoteHost.URL)
+                        .txbRemotingHost.Text = ResPlugin.MsgRemoteDeaktiv
+                        If Not Me.m_oACTRemoteHost Is Nothing Then
+                            If Me.m_oACTRemoteHost.IsActive Then
+                                .txbRemotingHost.Text = ResPlugin.MsgRemoteAktiv & vbNewLine & String.Format(ResPlugin.MsgChannelURI, Me.m_oACTRemoteHost.URL)
+                            End If
                         End If
-                    End If
 
-                    'Modal machen
-                    CType(m_ACTApp, System.Windows.Forms.Form).AddOwnedForm(oInfo)
-                    ' m_ACTApp is the owner, so the dialog is modal to the main window.
-                    .ShowDialog(m_ACTApp)
-                    CType(m_ACTApp, System.Windows.Forms.Form).RemoveOwnedForm(oInfo)
+                        'Modal machen
+                        CType(m_ACTApp, System.Windows.Forms.Form).AddOwnedForm(oInfo)
+                        ' m_ACTApp is the owner, so the dialog is modal to the main window.
+                        .ShowDialog(m_ACTApp)
+                        CType(m_ACTApp, System.Windows.Forms.Form).RemoveOwnedForm(oInfo)
 
-                    Select Case .DialogResult
-                        Case Windows.Forms.DialogResult.Retry
-                            InitRemoteHost()
-                            Continue Do
-                        Case Windows.Forms.DialogResult.Ignore
-                            ExecuteACTCommand()
-                    End Select
-                End With
+                        Select Case .DialogResult
+                            Case Windows.Forms.DialogResult.Retry
+                                InitRemoteHost()
+                                Continue Do
+                            Case Windows.Forms.DialogResult.Ignore
+                                ExecuteACTCommand()
+                        End Select
+                    End With
                 End Using
 
             Catch ex As Exception

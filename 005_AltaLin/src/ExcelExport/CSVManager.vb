@@ -353,53 +353,53 @@ CleanUp:
 
         m_bCancel = False
         Try
-        For lCounter = 0 To lStop
-            oCommand.Parameters.Clear()
+            For lCounter = 0 To lStop
+                oCommand.Parameters.Clear()
 
-            'loop through each column of this record
-            For lIndex = 0 To oDataTable.Columns.Count - 1
-                'insert current record into the output table
-                If oDataTable.Columns(lIndex).DataType Is GetType(Decimal) AndAlso Not IsDBNull(oDataTable.Rows.Item(lCounter).Item(lIndex)) Then
-                    oCommand.Parameters.AddWithValue("?", CDbl(oDataTable.Rows.Item(lCounter).Item(lIndex)))
-                Else
-                    'NOTE: could also work if null is provided as paramater 
-                    oCommand.Parameters.AddWithValue("?", oDataTable.Rows.Item(lCounter).Item(lIndex))
+                'loop through each column of this record
+                For lIndex = 0 To oDataTable.Columns.Count - 1
+                    'insert current record into the output table
+                    If oDataTable.Columns(lIndex).DataType Is GetType(Decimal) AndAlso Not IsDBNull(oDataTable.Rows.Item(lCounter).Item(lIndex)) Then
+                        oCommand.Parameters.AddWithValue("?", CDbl(oDataTable.Rows.Item(lCounter).Item(lIndex)))
+                    Else
+                        'NOTE: could also work if null is provided as paramater 
+                        oCommand.Parameters.AddWithValue("?", oDataTable.Rows.Item(lCounter).Item(lIndex))
+                    End If
+                Next
+
+                Try
+                    lRecordsAffected = oCommand.ExecuteNonQuery()
+
+                Catch ex As Exception
+                    If MsgBox(CSVManagerRes.errWhileExecutingSQLCommand & vbNewLine & ex.Message & vbNewLine & _
+                              "SQL: " & sSQL & vbNewLine & vbNewLine & _
+                              String.Format(CSVManagerRes.msgDataFromCurrentRecord, lCounter + 1) & vbNewLine & GetStringFromDataRow(oDataTable.Rows.Item(lCounter)) & vbNewLine & vbNewLine & _
+                              CSVManagerRes.msgShouldAbbort, MsgBoxStyle.Question + MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
+                        Exit For
+                    End If
+                End Try
+
+                'Print progress
+                If lCounter Mod 3 = 0 Then
+                    PrintStatus(Status, String.Format(CSVManagerRes.msgExporting, lCounter, lStop, Now.Subtract(StartTime).TotalSeconds / (lCounter + 1) * (lStop - lCounter)))
+
+                    'check if the user want's to cancel export
+                    If m_bCancel Then
+                        If MsgBox(CSVManagerRes.msgShouldAbbort, MsgBoxStyle.Question + MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
+                            Exit For
+                        Else
+                            'don't cancel
+                            m_bCancel = False
+                        End If
+                    End If
                 End If
             Next
 
-            Try
-                lRecordsAffected = oCommand.ExecuteNonQuery()
+            'remove status
+            PrintStatus(Status, String.Empty)
 
-            Catch ex As Exception
-                If MsgBox(CSVManagerRes.errWhileExecutingSQLCommand & vbNewLine & ex.Message & vbNewLine & _
-                          "SQL: " & sSQL & vbNewLine & vbNewLine & _
-                          String.Format(CSVManagerRes.msgDataFromCurrentRecord, lCounter + 1) & vbNewLine & GetStringFromDataRow(oDataTable.Rows.Item(lCounter)) & vbNewLine & vbNewLine & _
-                          CSVManagerRes.msgShouldAbbort, MsgBoxStyle.Question + MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
-                    Exit For
-                End If
-            End Try
-
-            'Print progress
-            If lCounter Mod 3 = 0 Then
-                PrintStatus(Status, String.Format(CSVManagerRes.msgExporting, lCounter, lStop, Now.Subtract(StartTime).TotalSeconds / (lCounter + 1) * (lStop - lCounter)))
-
-                'check if the user want's to cancel export
-                If m_bCancel Then
-                    If MsgBox(CSVManagerRes.msgShouldAbbort, MsgBoxStyle.Question + MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
-                        Exit For
-                    Else
-                        'don't cancel
-                        m_bCancel = False
-                    End If
-                End If
-            End If
-        Next
-
-        'remove status
-        PrintStatus(Status, String.Empty)
-
-        'return success
-        TryExportToCSVFileWithOleDB = True
+            'return success
+            TryExportToCSVFileWithOleDB = True
         Finally
             If oConnection IsNot Nothing AndAlso oConnection.State <> ConnectionState.Closed Then oConnection.Close()
         End Try

@@ -406,37 +406,37 @@ Namespace Datacontainer.ACT7
             End Try
 
             Try
-            While objXmlReader.Read
-                Select Case objXmlReader.NodeType
-                    Case XmlNodeType.Element
-                        Select Case objXmlReader.Name
-                            ' Any of these three element names carries the connection. If several
-                            ' occur, the last one read wins.
-                            Case "MercuryDatabase", "ACT2005Database", "ACTDatabase"
-                                ' Parsing of PAD-file successful -> read connection settings
-                                m_sDatabase = objXmlReader.GetAttribute("name")
-                                m_sHost = objXmlReader.GetAttribute("host")
+                While objXmlReader.Read
+                    Select Case objXmlReader.NodeType
+                        Case XmlNodeType.Element
+                            Select Case objXmlReader.Name
+                                ' Any of these three element names carries the connection. If several
+                                ' occur, the last one read wins.
+                                Case "MercuryDatabase", "ACT2005Database", "ACTDatabase"
+                                    ' Parsing of PAD-file successful -> read connection settings
+                                    m_sDatabase = objXmlReader.GetAttribute("name")
+                                    m_sHost = objXmlReader.GetAttribute("host")
 
-                                ' A missing name or host attribute clears both values, so no
-                                ' half-filled target remains.
-                                If ((m_sDatabase Is Nothing) Or (m_sHost Is Nothing)) Then
-                                    MsgBox(ResACTDatabase.ErrorNoInformationsInPADFile, MsgBoxStyle.Exclamation)
-                                    m_sDatabase = ""
-                                    m_sHost = ""
+                                    ' A missing name or host attribute clears both values, so no
+                                    ' half-filled target remains.
+                                    If ((m_sDatabase Is Nothing) Or (m_sHost Is Nothing)) Then
+                                        MsgBox(ResACTDatabase.ErrorNoInformationsInPADFile, MsgBoxStyle.Exclamation)
+                                        m_sDatabase = ""
+                                        m_sHost = ""
 
-                                    objXmlReader.Close()
-                                    Exit Sub
-                                End If
+                                        objXmlReader.Close()
+                                        Exit Sub
+                                    End If
 
-                                ' "." is turned into "localhost", which SQLServer later extends to
-                                ' "localhost\ACT7".
-                                If (m_sHost = ".") Then
-                                    m_sHost = "localhost"
-                                End If
+                                    ' "." is turned into "localhost", which SQLServer later extends to
+                                    ' "localhost\ACT7".
+                                    If (m_sHost = ".") Then
+                                        m_sHost = "localhost"
+                                    End If
 
-                        End Select
-                End Select
-            End While
+                            End Select
+                    End Select
+                End While
             Catch comErr As Exception
                 MsgBox(ResACTDatabase.ErrorOpenPADFile + vbNewLine + comErr.ToString, MsgBoxStyle.Exclamation)
                 m_sDatabase = ""

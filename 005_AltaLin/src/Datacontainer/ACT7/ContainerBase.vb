@@ -1248,16 +1248,16 @@ ReadRecordValues:
 
             Using FormSelectField As New FormSelectFieldForAttribute(Fields, AttributeName, AttributeFormat, BlackList)
 
-            FormSelectField.ShowDialog()
+                FormSelectField.ShowDialog()
 
-            ' Cancel gives Nothing. Otherwise the index refers to the full field list passed in.
-            If FormSelectField.DialogResult = DialogResult.Cancel Then
-                SelectFieldFromFieldList = Nothing
-            ElseIf FormSelectField.SelectedIndex >= 0 Then
-                Return Fields(FormSelectField.SelectedIndex)
-            Else
-                Return Nothing
-            End If
+                ' Cancel gives Nothing. Otherwise the index refers to the full field list passed in.
+                If FormSelectField.DialogResult = DialogResult.Cancel Then
+                    SelectFieldFromFieldList = Nothing
+                ElseIf FormSelectField.SelectedIndex >= 0 Then
+                    Return Fields(FormSelectField.SelectedIndex)
+                Else
+                    Return Nothing
+                End If
             End Using
         End Function
 

@@ -79,31 +79,31 @@ Public Class ContainerManager
         m_LinkList = LinkList
 
         Using l_Form As FormDataSource = New FormDataSource()
-        With l_Form
-            'default UserName
-            .txbUserName.Text = g_Configuration.ACT.DefaultUserName
-            .ShowDialog()
-            ' On Cancel nothing is added, but the list fields still point to the caller's lists.
-            If .DialogResult = DialogResult.Cancel Then
-                Exit Sub
-            Else
-                'Save the default user
-                g_Configuration.ACT.DefaultUserName = .txbUserName.Text
+            With l_Form
+                'default UserName
+                .txbUserName.Text = g_Configuration.ACT.DefaultUserName
+                .ShowDialog()
+                ' On Cancel nothing is added, but the list fields still point to the caller's lists.
+                If .DialogResult = DialogResult.Cancel Then
+                    Exit Sub
+                Else
+                    'Save the default user
+                    g_Configuration.ACT.DefaultUserName = .txbUserName.Text
 
-                'set datasourcename
-                m_sHostName = .txbHostName.Text
-                m_sDatabaseName = .txbDatabaseName.Text
-                m_sDatabaseVersion = .txbDatabaseVersion.Text
-            End If
+                    'set datasourcename
+                    m_sHostName = .txbHostName.Text
+                    m_sDatabaseName = .txbDatabaseName.Text
+                    m_sDatabaseVersion = .txbDatabaseVersion.Text
+                End If
 
-            ' This one ACTDatabase instance is passed to every container created in this call.
-            m_ACTDatabase = New ACTDatabase(m_sHostName, m_sDatabaseName)
+                ' This one ACTDatabase instance is passed to every container created in this call.
+                m_ACTDatabase = New ACTDatabase(m_sHostName, m_sDatabaseName)
 
-            ' This runs pending window messages after the dialog closes, so it is redrawn before
-            ' the slow container creation starts. Then it waits another half second.
-            Application.DoEvents()
-            Threading.Thread.Sleep(500)
-        End With
+                ' This runs pending window messages after the dialog closes, so it is redrawn before
+                ' the slow container creation starts. Then it waits another half second.
+                Application.DoEvents()
+                Threading.Thread.Sleep(500)
+            End With
         End Using
 
         'Add the datacontainers
@@ -247,22 +247,22 @@ Public Class ContainerManager
         ClearError()
 
         Using l_Form As FormDataSource = New FormDataSource()
-        With l_Form
-            'default UserName
-            .txbUserName.Text = g_Configuration.ACT.DefaultUserName
+            With l_Form
+                'default UserName
+                .txbUserName.Text = g_Configuration.ACT.DefaultUserName
 
-            .ShowDialog()
-            If .DialogResult = DialogResult.Cancel Then
-                Exit Sub
-            Else
-                'Save the default user
-                g_Configuration.ACT.DefaultUserName = .txbUserName.Text
+                .ShowDialog()
+                If .DialogResult = DialogResult.Cancel Then
+                    Exit Sub
+                Else
+                    'Save the default user
+                    g_Configuration.ACT.DefaultUserName = .txbUserName.Text
 
-                m_sDatabaseName = .txbDatabaseName.Text
-                m_sHostName = .txbHostName.Text
-            End If
+                    m_sDatabaseName = .txbDatabaseName.Text
+                    m_sHostName = .txbHostName.Text
+                End If
 
-        End With
+            End With
         End Using
 
         ' The host name is compared without regard to case, but the database name is compared with

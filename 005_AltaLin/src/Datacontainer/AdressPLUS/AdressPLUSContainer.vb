@@ -321,140 +321,140 @@ Namespace Datacontainer.AdressPLUS
 
             CurrentDataSource = New DataSource(m_sSourceName, m_sSourceString, True)
             Try
-            CurrentDataSource.Connect()
+                CurrentDataSource.Connect()
 
-            CurrentFieldList = New FieldList
-            For Each CurrentAttribute In m_SelectedAttributes
-                If CurrentAttribute.Selected Then
-                    ' Fields are looked up by the attribute ID. A field that is missing is
-                    ' reported and left out of the query, but its attribute stays selected.
-                    CurrentField = CurrentDataSource.Domains(Me.m_Domain).Fields(CurrentAttribute.ID)
-                    If CurrentField Is Nothing Then
-                        MsgBox(String.Format(ResAdressPLUS.MessageCantFindFIeldInDatabase, CurrentAttribute.Name))
-                    Else
-                        CurrentFieldList.Add(CurrentField)
+                CurrentFieldList = New FieldList
+                For Each CurrentAttribute In m_SelectedAttributes
+                    If CurrentAttribute.Selected Then
+                        ' Fields are looked up by the attribute ID. A field that is missing is
+                        ' reported and left out of the query, but its attribute stays selected.
+                        CurrentField = CurrentDataSource.Domains(Me.m_Domain).Fields(CurrentAttribute.ID)
+                        If CurrentField Is Nothing Then
+                            MsgBox(String.Format(ResAdressPLUS.MessageCantFindFIeldInDatabase, CurrentAttribute.Name))
+                        Else
+                            CurrentFieldList.Add(CurrentField)
+                        End If
                     End If
-                End If
-            Next
+                Next
 
-            ' Nothing is queried when no selected attribute resolved to a field.
-            If CurrentFieldList.Count = 0 Then
-                MsgBox(ResAdressPLUS.MessageNoAttributesSelected)
-            Else
-
-                DataReader = CurrentDataSource.Domains(m_Domain).QueryFields(CurrentFieldList)
-
-                ' Nothing means the query failed. HasRows = False means the query ran but returned
-                ' nothing. Either way no records are added.
-                If DataReader Is Nothing Then
-                    IZ.Table.ShowStatusMessage(ResAdressPLUS.StatusErrorCantQueryData)
-                ElseIf Not DataReader.HasRows Then
-                    IZ.Table.ShowStatusMessage(ResAdressPLUS.StatusErrorNoData)
+                ' Nothing is queried when no selected attribute resolved to a field.
+                If CurrentFieldList.Count = 0 Then
+                    MsgBox(ResAdressPLUS.MessageNoAttributesSelected)
                 Else
-                    IZ.Table.ShowStatusMessage(ResAdressPLUS.StatusReadingData)
-                    Application.DoEvents()
-                    i = 0
 
-                    With g_Job
-                        .Begin()
+                    DataReader = CurrentDataSource.Domains(m_Domain).QueryFields(CurrentFieldList)
 
-                        While DataReader.Read
-                            ' The record is added before its values are written, so it stays in
-                            ' the table even if some values fail.
-                            CurrentIRecord = CurrentITable.GetAllRecords.AddNew()
+                    ' Nothing means the query failed. HasRows = False means the query ran but returned
+                    ' nothing. Either way no records are added.
+                    If DataReader Is Nothing Then
+                        IZ.Table.ShowStatusMessage(ResAdressPLUS.StatusErrorCantQueryData)
+                    ElseIf Not DataReader.HasRows Then
+                        IZ.Table.ShowStatusMessage(ResAdressPLUS.StatusErrorNoData)
+                    Else
+                        IZ.Table.ShowStatusMessage(ResAdressPLUS.StatusReadingData)
+                        Application.DoEvents()
+                        i = 0
+
+                        With g_Job
+                            .Begin()
+
+                            While DataReader.Read
+                                ' The record is added before its values are written, so it stays in
+                                ' the table even if some values fail.
+                                CurrentIRecord = CurrentITable.GetAllRecords.AddNew()
 
 ' The error handlers jump back here. The attribute loop then starts over for the same record, and
 ' the attribute that failed is skipped because it has just been deselected.
 SkipCurrentdataItem:
-                            For Each CurrentAttribute In m_SelectedAttributes
-                                If CurrentAttribute.Selected Then
-                                    ' If the table has no column with this name, the attribute is
-                                    ' skipped for this row without any message.
-                                    Try
-                                        CurrentIAttribute = CType(CurrentITable.GetAttributeAtName( _
-                                        CurrentAttribute.Name, 1), AxTable.IAttribute)
-                                    Catch exa As Exception
-                                        'mainly to avoid the error message issued when the current
-                                        ' attribute has been selected in the meantime!
-                                        Continue For
-                                    End Try
-
-                                    ' Columns are read from the reader by display name, so the
-                                    ' query must return columns under those names, or the read
-                                    ' raises and takes the error path.
-                                    If CurrentAttribute.ValueLookupTable.Count = 0 Then
+                                For Each CurrentAttribute In m_SelectedAttributes
+                                    If CurrentAttribute.Selected Then
+                                        ' If the table has no column with this name, the attribute is
+                                        ' skipped for this row without any message.
                                         Try
-                                            ' This is the usual case.
-                                            CurrentIRecord.Value(CurrentIAttribute) = DataReader(CurrentAttribute.Name).ToString
-                                        Catch ex As Exception
-                                            ' The failed attribute is deselected, unlocked and
-                                            ' made deletable. It stays deselected for every later
-                                            ' row and later load, so a single bad value drops the
-                                            ' whole column.
-                                            MsgBox(String.Format(ResAdressPLUS.MessageErrorWhileVerifyingAttribute, CurrentAttribute.Name) & vbCrLf & _
-                                                   ex.Message)
-                                            CurrentIAttribute.AllowDelete = True
-                                            CurrentAttribute.Locked = False
-                                            CurrentAttribute.Selected = False
-                                            ' Attributes already written for this record are
-                                            ' written again after the jump.
-                                            GoTo SkipCurrentdataItem
+                                            CurrentIAttribute = CType(CurrentITable.GetAttributeAtName( _
+                                            CurrentAttribute.Name, 1), AxTable.IAttribute)
+                                        Catch exa As Exception
+                                            'mainly to avoid the error message issued when the current
+                                            ' attribute has been selected in the meantime!
+                                            Continue For
                                         End Try
 
-                                    Else
-                                        ' Special handling for AttributeMenu.
-                                        ' The raw database value is mapped through the attribute's
-                                        ' lookup table. Any exception raised by the read or the
-                                        ' lookup takes the same error path as a direct read.
-                                        Try
-                                            CurrentValue = CType(DataReader(CurrentAttribute.Name), String)
-                                            CurrentIRecord.Value(CurrentIAttribute) = CurrentAttribute.ValueLookupTable.Item(CurrentValue)
-                                        Catch ex As Exception
-                                            MsgBox(String.Format(ResAdressPLUS.MessageErrorWhileVerifyingAttribute, CurrentAttribute.Name) & vbCrLf & _
-                                                   ex.Message)
-                                            CurrentIAttribute.AllowDelete = True
-                                            CurrentAttribute.Locked = False
-                                            CurrentAttribute.Selected = False
-                                            GoTo SkipCurrentdataItem
-                                        End Try
+                                        ' Columns are read from the reader by display name, so the
+                                        ' query must return columns under those names, or the read
+                                        ' raises and takes the error path.
+                                        If CurrentAttribute.ValueLookupTable.Count = 0 Then
+                                            Try
+                                                ' This is the usual case.
+                                                CurrentIRecord.Value(CurrentIAttribute) = DataReader(CurrentAttribute.Name).ToString
+                                            Catch ex As Exception
+                                                ' The failed attribute is deselected, unlocked and
+                                                ' made deletable. It stays deselected for every later
+                                                ' row and later load, so a single bad value drops the
+                                                ' whole column.
+                                                MsgBox(String.Format(ResAdressPLUS.MessageErrorWhileVerifyingAttribute, CurrentAttribute.Name) & vbCrLf & _
+                                                       ex.Message)
+                                                CurrentIAttribute.AllowDelete = True
+                                                CurrentAttribute.Locked = False
+                                                CurrentAttribute.Selected = False
+                                                ' Attributes already written for this record are
+                                                ' written again after the jump.
+                                                GoTo SkipCurrentdataItem
+                                            End Try
 
+                                        Else
+                                            ' Special handling for AttributeMenu.
+                                            ' The raw database value is mapped through the attribute's
+                                            ' lookup table. Any exception raised by the read or the
+                                            ' lookup takes the same error path as a direct read.
+                                            Try
+                                                CurrentValue = CType(DataReader(CurrentAttribute.Name), String)
+                                                CurrentIRecord.Value(CurrentIAttribute) = CurrentAttribute.ValueLookupTable.Item(CurrentValue)
+                                            Catch ex As Exception
+                                                MsgBox(String.Format(ResAdressPLUS.MessageErrorWhileVerifyingAttribute, CurrentAttribute.Name) & vbCrLf & _
+                                                       ex.Message)
+                                                CurrentIAttribute.AllowDelete = True
+                                                CurrentAttribute.Locked = False
+                                                CurrentAttribute.Selected = False
+                                                GoTo SkipCurrentdataItem
+                                            End Try
+
+                                        End If
                                     End If
+                                Next
+
+                                i += 1
+                                ' Updates the status line and processes UI messages every 500 rows,
+                                ' for example at rows 500 and 1000, rather than on every row.
+                                If i Mod 500 = 0 Then
+                                    IZ.Table.ShowStatusMessage(ResAdressPLUS.StatusReadingData & " " & i.ToString)
+                                    Application.DoEvents()
                                 End If
-                            Next
+                                ' Checked after each complete record, so a cancelled load keeps all
+                                ' rows read so far.
+                                If g_Job.ShouldCancel Then Exit While
+                            End While
+                            DataReader.Close()
 
-                            i += 1
-                            ' Updates the status line and processes UI messages every 500 rows,
-                            ' for example at rows 500 and 1000, rather than on every row.
-                            If i Mod 500 = 0 Then
-                                IZ.Table.ShowStatusMessage(ResAdressPLUS.StatusReadingData & " " & i.ToString)
-                                Application.DoEvents()
-                            End If
-                            ' Checked after each complete record, so a cancelled load keeps all
-                            ' rows read so far.
-                            If g_Job.ShouldCancel Then Exit While
-                        End While
-                        DataReader.Close()
-
-                        IZ.Table.ShowStatusMessage("")
-                        m_CreationDate = Now
-                    End With
+                            IZ.Table.ShowStatusMessage("")
+                            m_CreationDate = Now
+                        End With
+                    End If
                 End If
-            End If
 
             Finally
-            If DataReader IsNot Nothing AndAlso Not DataReader.IsClosed Then DataReader.Close()
+                If DataReader IsNot Nothing AndAlso Not DataReader.IsClosed Then DataReader.Close()
 
-            ' Runs on every path that got past the selection check, including no fields, a failed
-            ' query and an empty result.
-            If CurrentDataSource.IsConnected Then CurrentDataSource.Disconnect()
+                ' Runs on every path that got past the selection check, including no fields, a failed
+                ' query and an empty result.
+                If CurrentDataSource.IsConnected Then CurrentDataSource.Disconnect()
 
-            Try
-                CurrentITable.Refresh()
-                CurrentITable.Overview()
-            Catch ex As Exception
-                'Don t show this Error, because it is most likely produced by the Custom-Widget!
-            End Try
-            g_Job.End()
+                Try
+                    CurrentITable.Refresh()
+                    CurrentITable.Overview()
+                Catch ex As Exception
+                    'Don t show this Error, because it is most likely produced by the Custom-Widget!
+                End Try
+                g_Job.End()
             End Try
 
             CurrentITable = Nothing

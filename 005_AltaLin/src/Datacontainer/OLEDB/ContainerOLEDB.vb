@@ -425,39 +425,64 @@ Ende:       ' disconnect from the datasource
 
             Try
 
-            ' read in all values 
-            While DataReader.Read
-                ' A record is added for each row before any value is set. A row whose attributes
-                ' all fail still leaves an empty record in the table.
-                Dim RecordIZ As AxTable.IRecord = IZTable.GetAllRecords().AddNew
-                Do
-                    For Each Attribute In m_SelectedAttributes
-                        If Attribute.Selected = False Then
-                            Continue For
-                        End If
-                        If htAttributes.ContainsKey(Attribute.Name) = False Then
-                            Continue For
-                        End If
+                ' read in all values 
+                While DataReader.Read
+                    ' A record is added for each row before any value is set. A row whose attributes
+                    ' all fail still leaves an empty record in the table.
+                    Dim RecordIZ As AxTable.IRecord = IZTable.GetAllRecords().AddNew
+                    Do
+                        For Each Attribute In m_SelectedAttributes
+                            If Attribute.Selected = False Then
+                                Continue For
+                            End If
+                            If htAttributes.ContainsKey(Attribute.Name) = False Then
+                                Continue For
+                            End If
 
-                        Try
-
-                            ' If the stored index no longer yields an attribute, only this
-                            ' attribute is skipped for this record.
-                            IZAttribute = CType(IZTable.GetAttributeAtIndex(CType(htAttributes(Attribute.Name), Integer)), AxTable.IAttribute)
-                        Catch exAttribute As Exception
-                            ' the attribute could not be retrieved from the table, skip it
-                            Continue For
-                        End Try
-
-                        ' first check if a value lookuptable was defined for the current attribute
-                        If Attribute.ValueLookupTable.Count = 0 Then
-                            ' no value lookuptable is available, therefore extract all values 
-                            ' from the datacontainer
                             Try
-                                ' A database null becomes an empty string through DBNull.ToString.
-                                ' Rich text conversion and the length limit are applied before the
-                                ' value is stored.
-                                RecordIZ.Value(IZAttribute) = GetFilteredValue(Attribute.Name, DataReader(Attribute.Name).ToString())
+
+                                ' If the stored index no longer yields an attribute, only this
+                                ' attribute is skipped for this record.
+                                IZAttribute = CType(IZTable.GetAttributeAtIndex(CType(htAttributes(Attribute.Name), Integer)), AxTable.IAttribute)
+                            Catch exAttribute As Exception
+                                ' the attribute could not be retrieved from the table, skip it
+                                Continue For
+                            End Try
+
+                            ' first check if a value lookuptable was defined for the current attribute
+                            If Attribute.ValueLookupTable.Count = 0 Then
+                                ' no value lookuptable is available, therefore extract all values 
+                                ' from the datacontainer
+                                Try
+                                    ' A database null becomes an empty string through DBNull.ToString.
+                                    ' Rich text conversion and the length limit are applied before the
+                                    ' value is stored.
+                                    RecordIZ.Value(IZAttribute) = GetFilteredValue(Attribute.Name, DataReader(Attribute.Name).ToString())
+                                Catch VerificationException As Exception
+                                    MsgBox(String.Format(ResOLEDB.MessageErrorWhileVerifingAttribute, Attribute.Name) + vbCrLf + VerificationException.Message)
+                                    With IZAttribute
+                                        .AllowDelete = True
+                                        Attribute.Locked = False
+                                        Attribute.Selected = False
+                                    End With
+                                    ' Continue Do restarts the whole attribute loop for this same
+                                    ' record. The failed attribute is now deselected, so it is
+                                    ' skipped, and the attributes before it are written to RecordIZ
+                                    ' again. Each restart deselects one more attribute, so the Do
+                                    ' always ends.
+                                    Continue Do
+                                End Try
+                                Continue For
+                            End If
+
+                            ' a lookuptable is available, therefore we use the value id of the current 
+                            ' record to extract the value from the lookuptable
+                            RecordDataValue = DataReader.Item(Attribute.Name)
+                            ' The lookup table is indexed by the text form of the raw field value, not
+                            ' by the value itself.
+                            Try
+                                RecordTextValue = CStr(RecordDataValue)
+                                RecordIZ.Value(IZAttribute) = Attribute.ValueLookupTable.Item(RecordTextValue)
                             Catch VerificationException As Exception
                                 MsgBox(String.Format(ResOLEDB.MessageErrorWhileVerifingAttribute, Attribute.Name) + vbCrLf + VerificationException.Message)
                                 With IZAttribute
@@ -465,65 +490,40 @@ Ende:       ' disconnect from the datasource
                                     Attribute.Locked = False
                                     Attribute.Selected = False
                                 End With
-                                ' Continue Do restarts the whole attribute loop for this same
-                                ' record. The failed attribute is now deselected, so it is
-                                ' skipped, and the attributes before it are written to RecordIZ
-                                ' again. Each restart deselects one more attribute, so the Do
-                                ' always ends.
+                                ' Same restart as in the branch without a lookup table: the record is
+                                ' refilled without the attribute that just failed, and that attribute
+                                ' stays deselected for the remaining rows.
                                 Continue Do
                             End Try
-                            Continue For
-                        End If
+                        Next ' cycle to next iz attribute
 
-                        ' a lookuptable is available, therefore we use the value id of the current 
-                        ' record to extract the value from the lookuptable
-                        RecordDataValue = DataReader.Item(Attribute.Name)
-                        ' The lookup table is indexed by the text form of the raw field value, not
-                        ' by the value itself.
-                        Try
-                            RecordTextValue = CStr(RecordDataValue)
-                            RecordIZ.Value(IZAttribute) = Attribute.ValueLookupTable.Item(RecordTextValue)
-                        Catch VerificationException As Exception
-                            MsgBox(String.Format(ResOLEDB.MessageErrorWhileVerifingAttribute, Attribute.Name) + vbCrLf + VerificationException.Message)
-                            With IZAttribute
-                                .AllowDelete = True
-                                Attribute.Locked = False
-                                Attribute.Selected = False
-                            End With
-                            ' Same restart as in the branch without a lookup table: the record is
-                            ' refilled without the attribute that just failed, and that attribute
-                            ' stays deselected for the remaining rows.
-                            Continue Do
-                        End Try
-                    Next ' cycle to next iz attribute
-
-                    ' Reached only when the attribute loop finishes without a failure. It stops
-                    ' the Do from filling the same record again.
-                    Exit Do ' exit the do loop
-                Loop ' the do loop is only used to simulate a GOTO Statement
+                        ' Reached only when the attribute loop finishes without a failure. It stops
+                        ' the Do from filling the same record again.
+                        Exit Do ' exit the do loop
+                    Loop ' the do loop is only used to simulate a GOTO Statement
 
 
-                ' increment the counter
-                RecordTotalCount += 1
+                    ' increment the counter
+                    RecordTotalCount += 1
 
-                ' update the status message
-                If RecordTotalCount Mod 500 = 0 Then
-                    IZ.Table.ShowStatusMessage(ResOLEDB.StatusReadingData + " " + RecordTotalCount.ToString)
-                    Application.DoEvents()
-                End If
+                    ' update the status message
+                    If RecordTotalCount Mod 500 = 0 Then
+                        IZ.Table.ShowStatusMessage(ResOLEDB.StatusReadingData + " " + RecordTotalCount.ToString)
+                        Application.DoEvents()
+                    End If
 
-                ' break out of the loof if the job want cancel
-                If g_Job.ShouldCancel Then
-                    Exit While
-                End If
+                    ' break out of the loof if the job want cancel
+                    If g_Job.ShouldCancel Then
+                        Exit While
+                    End If
 
-            End While
+                End While
 
             Finally
-            ' close the datareader
-            DataReader.Close()
-            ' disconnect from the datasource
-            DataSource.Disconnect()
+                ' close the datareader
+                DataReader.Close()
+                ' disconnect from the datasource
+                DataSource.Disconnect()
             End Try
 
             ' inform the user if some values where not read because thex where to long
@@ -715,21 +715,21 @@ Ende:       ' disconnect from the datasource
                                                 ByVal BlackList As Hashtable) As String
             Using f As New FormSelectFieldForAttribute(drData, AttributeName, AttributeFormat, BlackList)
 
-            ' check if some field are available
-            If f.lstFields.Items.Count = 0 Then
-                Return String.Empty
-            End If
+                ' check if some field are available
+                If f.lstFields.Items.Count = 0 Then
+                    Return String.Empty
+                End If
 
-            ' ask user for new field to be used
-            Call f.ShowDialog()
+                ' ask user for new field to be used
+                Call f.ShowDialog()
 
-            ' Cancel and "no field" both give an empty string, which the caller treats as dropping
-            ' the attribute.
-            If f.DialogResult = DialogResult.Cancel Then
-                Return String.Empty
-            End If
+                ' Cancel and "no field" both give an empty string, which the caller treats as dropping
+                ' the attribute.
+                If f.DialogResult = DialogResult.Cancel Then
+                    Return String.Empty
+                End If
 
-            Return f.SelectedField
+                Return f.SelectedField
             End Using
         End Function
 

@@ -31,38 +31,38 @@ Namespace Datacontainer.RegExpText
 
             Dim DataSourceForm As New FormDataSource
             Try
-            With DataSourceForm
-                .txbFileName.Text = ModMain.g_Configuration.RegExpText.FileName
-                .txbRegExp.Text = ModMain.g_Configuration.RegExpText.RegExpString
+                With DataSourceForm
+                    .txbFileName.Text = ModMain.g_Configuration.RegExpText.FileName
+                    .txbRegExp.Text = ModMain.g_Configuration.RegExpText.RegExpString
 
-                Dim ExistAlready As Boolean
+                    Dim ExistAlready As Boolean
 
-                Do
-                    .ShowDialog()
-                    If .DialogResult = Windows.Forms.DialogResult.Cancel Then
-                        Exit Sub
-                    End If
+                    Do
+                        .ShowDialog()
+                        If .DialogResult = Windows.Forms.DialogResult.Cancel Then
+                            Exit Sub
+                        End If
 
-                    m_sDataName = .txbDataName.Text
-                    m_sFileName = .DataSource.FileName
-                    m_sRegExpString = .DataSource.RegExpString
+                        m_sDataName = .txbDataName.Text
+                        m_sFileName = .DataSource.FileName
+                        m_sRegExpString = .DataSource.RegExpString
 
-                    ' The constructor already opens the file and builds the attribute list, even
-                    ' when the name turns out to be a duplicate.
-                    m_DC_RegExpText = New ContainerRegExpText(m_sDataName, m_sFileName, m_sRegExpString)
-                    ExistAlready = (m_DataContainer.Contains(m_DC_RegExpText.PUN))
+                        ' The constructor already opens the file and builds the attribute list, even
+                        ' when the name turns out to be a duplicate.
+                        m_DC_RegExpText = New ContainerRegExpText(m_sDataName, m_sFileName, m_sRegExpString)
+                        ExistAlready = (m_DataContainer.Contains(m_DC_RegExpText.PUN))
 
-                    If ExistAlready Then
-                        MsgBox(String.Format(ResRegExpText.MessageContainerAlreadyExist, m_sDataName))
-                    End If
-                Loop While ExistAlready
+                        If ExistAlready Then
+                            MsgBox(String.Format(ResRegExpText.MessageContainerAlreadyExist, m_sDataName))
+                        End If
+                    Loop While ExistAlready
 
-                m_DataContainer.Add(m_DC_RegExpText)
+                    m_DataContainer.Add(m_DC_RegExpText)
 
-                'Bearbeitung erfolgreich, Letzte Eingaben merken, als Defaultwert.
-                ModMain.g_Configuration.RegExpText.FileName = m_sFileName
-                ModMain.g_Configuration.RegExpText.RegExpString = m_sRegExpString
-            End With
+                    'Bearbeitung erfolgreich, Letzte Eingaben merken, als Defaultwert.
+                    ModMain.g_Configuration.RegExpText.FileName = m_sFileName
+                    ModMain.g_Configuration.RegExpText.RegExpString = m_sRegExpString
+                End With
             Finally
                 DataSourceForm.Dispose()
             End Try
