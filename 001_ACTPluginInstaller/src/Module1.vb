@@ -198,8 +198,8 @@ Module Module1
         Console.WriteLine("/R : Remove Plugin")
         Console.WriteLine("/I : Install Plugin")
         Console.WriteLine("/ACTRuns : Check for running Act!")
-        Console.WriteLine("/AddProbePath : Adds folders to the node ""configuration/runtime/assmeblyBinding/probing"" in the configuration file of the exe file")
-        Console.WriteLine("/RemoveProbePath : Removes folders from the node ""configuration/runtime/assmeblyBinding/probing"" in the configuration file of the exe file")
+        Console.WriteLine("/AddProbePath : Adds folders to the node ""configuration/runtime/assemblyBinding/probing"" in the configuration file of the exe file")
+        Console.WriteLine("/RemoveProbePath : Removes folders from the node ""configuration/runtime/assemblyBinding/probing"" in the configuration file of the exe file")
     End Sub
     Private Sub DumpEnter()
         Console.WriteLine(Resource.MsgPressEnter)
@@ -228,8 +228,7 @@ Module Module1
                     ' A switch given as the last argument yields String.Empty. The following
                     ' argument is returned even if it is itself a switch.
                     If nArg < Args.Length - 1 Then
-                        Dim StrRetval As String = Args(nArg + 1)
-                        Return StrRetval
+                        Return Args(nArg + 1)
                     End If
                 End If
             End If
@@ -246,8 +245,7 @@ Module Module1
                     ' "/AddProbePath Tool.exe lib;ext" gives "lib;ext". With fewer arguments the
                     ' result is String.Empty.
                     If nArg < Args.Length - 2 Then
-                        Dim StrRetval As String = Args(nArg + 2)
-                        Return StrRetval
+                        Return Args(nArg + 2)
                     End If
                 End If
             End If
@@ -266,7 +264,7 @@ Module Module1
     ''' stopped or started, otherwise 0.
     ''' </summary>
     Private Function DoRunActWithEnglishResources() As Integer
-        Dim aImages As String()
+        Dim aPreferenceFiles As String()
 
         DumpMsg("Option: Act! mit englischen Resourcen starten.")
 
@@ -318,14 +316,14 @@ Module Module1
         DumpMsg("Unnötige Preference-Dateien werden entfernt...")
 
         ' Die Navigationsleisten-Preference-Dateien werden gelöscht.
-        aImages = Directory.GetFiles(PreferencesFolder)
-        Dim Image As String
-        For Each Image In aImages
+        aPreferenceFiles = Directory.GetFiles(PreferencesFolder)
+        Dim sPreferenceFile As String
+        For Each sPreferenceFile In aPreferenceFiles
             ' Case-insensitive substring test on the full path. Any file whose path contains
             ' "preferences_explorer_navbar_" is deleted.
-            If Image.ToLower.IndexOf("Preferences_EXPLORER_NAVBAR_".ToLower) >= 0 Then
+            If sPreferenceFile.ToLower.IndexOf("Preferences_EXPLORER_NAVBAR_".ToLower) >= 0 Then
                 Try
-                    File.Delete(Image)
+                    File.Delete(sPreferenceFile)
                 Catch ex As Exception
                     ' A failed deletion here is only reported, and the run continues.
                     DumpError("Fehler: " & ex.Message)
@@ -375,13 +373,13 @@ Module Module1
         DumpMsg("Unnötige Preference-Dateien werden entfernt...")
 
         ' Die Navigationsleisten-Preference-Dateien werden erneut gelöscht.
-        aImages = Directory.GetFiles(PreferencesFolder)
+        aPreferenceFiles = Directory.GetFiles(PreferencesFolder)
         ' The same deletion runs again after the session. Here a failure makes the run return 1.
         Dim nResult As Integer = 0
-        For Each Image In aImages
-            If Image.ToLower.IndexOf("Preferences_EXPLORER_NAVBAR_".ToLower) >= 0 Then
+        For Each sPreferenceFile In aPreferenceFiles
+            If sPreferenceFile.ToLower.IndexOf("Preferences_EXPLORER_NAVBAR_".ToLower) >= 0 Then
                 Try
-                    File.Delete(Image)
+                    File.Delete(sPreferenceFile)
                 Catch ex As Exception
                     DumpError("Fehler: " & ex.Message)
                     nResult = 1
