@@ -251,7 +251,7 @@ Public Class ACTPlugin
 
         If sCurrentFolderName.Length > 0 AndAlso IO.Directory.Exists(sCurrentFolderName) Then
             sCurrentFolderName = sCurrentFolderName.Replace("\\", "\")
-            If CType(sCurrentFolderName.Chars(sCurrentFolderName.Length - 1), String) = "\" Then
+            If sCurrentFolderName.Chars(sCurrentFolderName.Length - 1) = "\"c Then
                 sCurrentFolderName = sCurrentFolderName.Substring(0, sCurrentFolderName.Length - 1)
             End If
             Dim count As Integer
@@ -340,18 +340,16 @@ Public Class ACTPlugin
 
         If m_aExtraResolveFolders Is Nothing Then Return Nothing
 
-        Dim s As String = args.Name
-
         Dim i As Integer
         Dim sAssemblyFile As String
-        Dim sAssemblyName As String = s.Split(","c)(0)
+        Dim sAssemblyName As String = args.Name.Split(","c)(0)
         Dim sCurrentFolderName As String
 
         Dim FI As IO.FileInfo
 
         For i = 0 To m_aExtraResolveFolders.Length - 1
 
-            sCurrentFolderName = CType(m_aExtraResolveFolders(i), String)
+            sCurrentFolderName = m_aExtraResolveFolders(i)
             ' This ends the whole search, not just this folder; AddExtraResolveFolder never
             ' stores an empty name.
             If sCurrentFolderName.Length = 0 Then Return Nothing
@@ -412,7 +410,7 @@ Public Class ACTPlugin
             'ggf. Shortcut definieren
             If ShortcutKey IsNot Nothing Then objbarMenuItem.ShortcutKeys = ShortcutKey
         Else
-            MsgBox(String.Format("Fehler: Das Menü mit der URN [{0}] wurde nicht gefunden." & Chr(13) & Chr(10) & "Daher kann der Menüeintrag [{1}] nicht eingefügt werden.", URNDestination, MenuText), MsgBoxStyle.Exclamation)
+            MsgBox(String.Format("Fehler: Das Menü mit der URN [{0}] wurde nicht gefunden." & vbCrLf & "Daher kann der Menüeintrag [{1}] nicht eingefügt werden.", URNDestination, MenuText), MsgBoxStyle.Exclamation)
         End If
     End Sub
 
@@ -451,7 +449,7 @@ Public Class ACTPlugin
             End If
 
         Else
-            MsgBox(String.Format("Fehler: Das Menü mit der URN [{0}] wurde nicht gefunden." & Chr(13) & Chr(10) & "Daher kann der Menüeintrag [{1}] nicht eingefügt werden.", URNDestination, MenuText), MsgBoxStyle.Exclamation)
+            MsgBox(String.Format("Fehler: Das Menü mit der URN [{0}] wurde nicht gefunden." & vbCrLf & "Daher kann der Menüeintrag [{1}] nicht eingefügt werden.", URNDestination, MenuText), MsgBoxStyle.Exclamation)
         End If
     End Sub
 
@@ -583,8 +581,7 @@ Public Class ACTPlugin
         Dim mylookup As Act.Framework.Lookups.ContactLookup
         mylookup = m_ACTFramework.Lookups.LookupContactsReplace(criterias, True, True)
 
-        Dim lstreturn As Act.Framework.Contacts.ContactList = mylookup.GetContacts
-        Return lstreturn
+        Return mylookup.GetContacts
     End Function
 
     Private Function CreateRandomGuidArray() As Guid()

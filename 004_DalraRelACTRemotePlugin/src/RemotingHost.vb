@@ -235,13 +235,13 @@ Abbauen:
   ''' <returns>Der Benutzername, der nur noch Buchstaben (a-z, A-Z) und Ziffern enthält
   ''' </returns>
   Private Function FilteredUsername() As String
-    Dim sUsername As String = "abcdefghijklmnopqrstuvwxyzABCDEFGHIJKLMNOPQRSTUVWXYZ0123456789"
+    Dim sAllowedChars As String = "abcdefghijklmnopqrstuvwxyzABCDEFGHIJKLMNOPQRSTUVWXYZ0123456789"
     Dim sFilteredUsername As String = String.Empty
     Dim i As Integer
 
     ' Die einzelnen Zeichen des Benutzernamens überprüfen
     For i = 0 To Environment.UserName.Length - 1
-      If sUsername.IndexOf(Environment.UserName(i)) >= 0 Then
+      If sAllowedChars.IndexOf(Environment.UserName(i)) >= 0 Then
         sFilteredUsername += Environment.UserName(i)
       End If
     Next
@@ -255,12 +255,11 @@ Abbauen:
   Public Function GetRemotingURL() As String
     Dim oACTRemoteKey As RegistryKey
     Dim sSubKeyPath As String = sRegKeyBasis & "\" & m_sRemotingName
-    Dim sKeyValue As String = sRegValueRemotingURL
 
     oACTRemoteKey = Registry.CurrentUser.OpenSubKey(sSubKeyPath)
     If Not oACTRemoteKey Is Nothing Then
       Using oACTRemoteKey
-        Return CStr(oACTRemoteKey.GetValue(sKeyValue, ""))
+        Return CStr(oACTRemoteKey.GetValue(sRegValueRemotingURL, ""))
       End Using
     End If
 

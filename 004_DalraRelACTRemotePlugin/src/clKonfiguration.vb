@@ -20,14 +20,14 @@ Public Class clKonfiguration
   ''' </summary>
   ''' <param name="sPath">Der Pfad zu dem Ort, wo die Konfiguration gespeichert werden soll.</param>
   Public Sub Save(ByVal sPath As String)
-    Dim datei As DirectoryInfo
+    Dim oFolder As DirectoryInfo
     Dim swKonfiguration As StreamWriter = Nothing
 
     Try
       'Ordner anlegen und StreamWriter anlegen
-      datei = Directory.GetParent(sPath)
-      If Not datei.Exists Then
-        datei.Create()
+      oFolder = Directory.GetParent(sPath)
+      If Not oFolder.Exists Then
+        oFolder.Create()
       End If
       Dim serializer As New XmlSerializer(GetType(clKonfiguration))
       'XmlSerializer enthaelt die Angaben, wie was serialisiert wird. Er muss wissen, welche
