@@ -625,7 +625,7 @@ Public Class AltaLinProject
         Do
             b = False
             For i = 0 To IZ.Table.GetAllAttributes.Count - 1
-                If IZ.Table.GetAttributeAtIndex(i).BaseType = AxTable.AttributeBaseType.FMAttribute Then
+                If IZ.Table.GetAttributeAtIndex(i).BaseType = AxTable.AttributeBaseType.btAttribute Then
                     aIZAttribute = CType(IZ.Table.GetAttributeAtIndex(i), AxTable.IAttribute)
                     ' Only table attributes whose import name starts with the prefix are compared
                     ' with the container. Attributes without the prefix are never touched here.
@@ -668,7 +668,7 @@ Public Class AltaLinProject
         For Each a In dc.SelectedAttributes
             b = False
             For i = 0 To IZ.Table.GetAllAttributes.Count - 1
-                If IZ.Table.GetAttributeAtIndex(i).BaseType = AxTable.AttributeBaseType.FMAttribute Then
+                If IZ.Table.GetAttributeAtIndex(i).BaseType = AxTable.AttributeBaseType.btAttribute Then
                     aIZAttribute = CType(IZ.Table.GetAttributeAtIndex(i), AxTable.IAttribute)
                     If aIZAttribute.ImportName = a.IZID Then
                         b = True

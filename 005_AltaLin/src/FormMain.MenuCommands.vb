@@ -469,7 +469,7 @@ Partial Public Class FormMain
         ' attributes are ignored.
         For i = 0 To AttributeNo - 1
             IAttributeBase = oIAttributeIterator.MoveNext()
-            If (IAttributeBase.BaseType = AttributeBaseType.attrBaseTypeAttribute) Then
+            If (IAttributeBase.BaseType = AttributeBaseType.btAttribute) Then
                 If IAttributeBase.Selected Then
                     IDateAttribute = DirectCast(IAttributeBase, IAttribute)
                     If (IDateAttribute.DataType = "DATE") Or (IDateAttribute.DataType = "DATETIME") Then
@@ -561,7 +561,7 @@ Partial Public Class FormMain
             For i = 0 To AttributeNo - 1
                 ' The iterator was started before the dialog opened and is walked only once here.
                 IAttributeBase = oIAttributeIterator.MoveNext()
-                If (IAttributeBase.BaseType = AttributeBaseType.attrBaseTypeAttribute) Then
+                If (IAttributeBase.BaseType = AttributeBaseType.btAttribute) Then
                     oIAttribute = DirectCast(IAttributeBase, IAttribute)
                     IZ.Table.ShowStatusMessage(String.Format(ResAltaLin.StatusAnalyzingAttribute, oIAttribute.Name, 0, 0))
 
@@ -669,7 +669,7 @@ Partial Public Class FormMain
         If oIAttributeIterator.Start() Then
             For i = 0 To AttributeNo - 1
                 IAttributeBase = oIAttributeIterator.MoveNext()
-                If (IAttributeBase.BaseType = AttributeBaseType.attrBaseTypeAttribute) Then
+                If (IAttributeBase.BaseType = AttributeBaseType.btAttribute) Then
                     ' Names are compared case-insensitively. On a clash only this derived
                     ' attribute is skipped, and the other checked ones are still attempted.
                     If String.Compare(IAttributeBase.Name, Name, True) = 0 Then

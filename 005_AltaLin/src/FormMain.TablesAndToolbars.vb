@@ -344,7 +344,7 @@ Partial Public Class FormMain
             KennungAttributeEmpty = False
             With CurrentIZ.Table
                 For i = 0 To .GetAllAttributes.Count - 1
-                    If .GetAttributeAtIndex(i).BaseType = AxTable.AttributeBaseType.attrBase Then
+                    If .GetAttributeAtIndex(i).BaseType = AxTable.AttributeBaseType.btAttribute Then
                         Dim oIAttribute As AxTable.IAttribute = CType(CurrentIZ.Table.GetAttributeAtIndex(i), AxTable.IAttribute)
                         If IsAttributeKennung(oIAttribute) Then
                             plStatus.Text = ResAltaLin.StatusRemovingAttributeKennung
@@ -704,7 +704,7 @@ Partial Public Class FormMain
         Dim i As Integer
         Dim TempArrayList As New ArrayList
         For i = 0 To CurrentIZ.Table.GetAllAttributes.Count - 1
-            If CurrentIZ.Table.GetAttributeAtIndex(i).BaseType = AxTable.AttributeBaseType.attrBase Then
+            If CurrentIZ.Table.GetAttributeAtIndex(i).BaseType = AxTable.AttributeBaseType.btAttribute Then
                 Dim oIAttribute As AxTable.IAttribute
                 oIAttribute = CType(CurrentIZ.Table.GetAttributeAtIndex(i), AxTable.IAttribute)
                 If Not (oIAttribute.LeafType = AxTable.AttributeLeafType.attrLink) Or (oIAttribute.LeafType = AxTable.AttributeLeafType.attrLink And WithLinkAttributes = True) Then

@@ -1,20 +1,19 @@
 // Stand-in for the interop types of the ActiveX table control's type library "AxTable" (the interfaces and
 // enums AltaLin and the generated wrapper AxAxTable.AxCtrl use). The control itself is Ctrl (Ctrl.cs).
-// Enum members that the callers spell in several ways carry each spelling with one value.
 using System.Runtime.CompilerServices;
 
 namespace AxTable
 {
     public enum AttributeBaseType
     {
-        attrBase = 0, attrBaseTypeAttribute = 0, FMAttribute = 0, btAttribute = 0, IAttribute = 0, IZAttributetypeLeaf = 0, E_AttributeType = 0, String = 0,
+        btAttribute = 0,
         btAttributeGroup = 1
     }
 
     /// <summary>Normal: a column filled with values; link: made by a link; cone and derived: computed.</summary>
     public enum AttributeLeafType
     {
-        ltAttribute = 0, IZAttributeLeaftypeNormal = 0, E_FreeFormatField = 0,
+        ltAttribute = 0,
         attrLink = 1,
         IZAttributeLeaftypeCone = 2,
         ltDerived = 3

@@ -38,7 +38,7 @@ Namespace ExcelExport
             For iCount As Integer = 0 To AttributeCount - 1
                 Attrib = AttribIter.MoveNext
                 ' Only selected attributes of string base type are taken over.
-                If Attrib.BaseType = AttributeBaseType.String Then
+                If Attrib.BaseType = AttributeBaseType.btAttribute Then
                     If Attrib.Selected Then
                         Add(New IZAttribute(CType(Attrib, IAttribute)))
                     End If

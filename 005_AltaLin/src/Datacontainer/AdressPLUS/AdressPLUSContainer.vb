@@ -283,7 +283,7 @@ Namespace Datacontainer.AdressPLUS
             Dim CurrentIAttribute As IAttribute
             For i = 0 To CurrentIZ.Table.GetAllAttributes.Count - 1
                 If CurrentIZ.Table.GetAttributeAtIndex(i).BaseType = _
-                AttributeBaseType.IAttribute Then
+                AttributeBaseType.btAttribute Then
                     CurrentIAttribute = CType(CurrentIZ.Table.GetAttributeAtIndex(i), IAttribute)
                     ' IndexOf = 0 means the import name begins with the prefix; a prefix found
                     ' later in the name does not count.

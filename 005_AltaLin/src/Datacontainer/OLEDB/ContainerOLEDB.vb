@@ -656,12 +656,12 @@ Ende:       ' disconnect from the datasource
             ' g_IZAttributeIDPrefix and matches the name case-insensitively wins.
             For i = 0 To IZTable.GetAllAttributes.Count - 1
                 IZAttributeBase = IZTable.GetAttributeAtIndex(i)
-                If IZAttributeBase.BaseType <> AxTable.AttributeBaseType.E_AttributeType Then
+                If IZAttributeBase.BaseType <> AxTable.AttributeBaseType.btAttribute Then
                     Continue For
                 End If
 
                 IZAttribute = CType(IZAttributeBase, AxTable.IAttribute)
-                If IZAttribute.LeafType <> AxTable.AttributeLeafType.E_FreeFormatField Then
+                If IZAttribute.LeafType <> AxTable.AttributeLeafType.ltAttribute Then
                     Continue For
                 End If
 

@@ -714,7 +714,7 @@ qft:
             For i As Integer = 0 To IZTable.GetAllAttributes.Count - 1
 
                 IZAttributeBase = IZTable.GetAttributeAtIndex(i)
-                If IZAttributeBase.BaseType <> AxTable.AttributeBaseType.IZAttributetypeLeaf Then Continue For
+                If IZAttributeBase.BaseType <> AxTable.AttributeBaseType.btAttribute Then Continue For
                 IZAttribute = CType(IZAttributeBase, AxTable.IAttribute)
                 If IZAttribute.LeafType = AxTable.AttributeLeafType.IZAttributeLeaftypeCone Then Continue For
 
@@ -738,9 +738,9 @@ qft:
 
             For i As Integer = 0 To IZTable.GetAllAttributes.Count - 1
                 IZAttributeBase = IZTable.GetAttributeAtIndex(i)
-                If IZAttributeBase.BaseType <> AxTable.AttributeBaseType.IZAttributetypeLeaf Then Continue For
+                If IZAttributeBase.BaseType <> AxTable.AttributeBaseType.btAttribute Then Continue For
                 IZAttribute = CType(IZAttributeBase, AxTable.IAttribute)
-                If IZAttribute.LeafType <> AxTable.AttributeLeafType.IZAttributeLeaftypeNormal Then Continue For
+                If IZAttribute.LeafType <> AxTable.AttributeLeafType.ltAttribute Then Continue For
                 ' Only columns whose ImportName starts with the ID prefix are considered. The rest
                 ' of the ImportName must be a GUID, or the constructor throws.
                 If IZAttribute.ImportName.IndexOf(g_IZAttributeIDPrefix) <> 0 Then Continue For
@@ -891,7 +891,7 @@ qft:
             Dim IZAttributeBase As AxTable.IAttributeBase
             For i As Integer = 0 To IZTable.GetAllAttributes.Count - 1
                 IZAttributeBase = IZTable.GetAttributeAtIndex(i)
-                If IZAttributeBase.BaseType = AxTable.AttributeBaseType.IZAttributetypeLeaf Then
+                If IZAttributeBase.BaseType = AxTable.AttributeBaseType.btAttribute Then
                     If String.Compare(IZAttributeBase.Name, AttributeName, True) = 0 Then
                         Return CType(IZAttributeBase, AxTable.IAttribute)
                     End If
