@@ -316,9 +316,9 @@ Public Class AltaLinProject
         Dim dc As Datacontainer.IDataContainer
         Dim nd As TreeNode = Tree.Nodes.Add(m_sName)
         With nd
-            .ImageIndex = 0
+            .ImageIndex = IconTreeView.Project
             .SelectedImageIndex = .ImageIndex
-            .Nodes.Add(New TreeNode(ResAltaLin.ProjectAddData, 1, 1))
+            .Nodes.Add(New TreeNode(ResAltaLin.ProjectAddData, IconTreeView.ProjectAddData, IconTreeView.ProjectAddData))
             .Expand()
         End With
 

@@ -817,8 +817,8 @@ Partial Public Class FormMain
             .PathSeparator = g_Separator
             .Nodes.Clear()
             Node = .Nodes.Add(ResAltaLin.ProjectNew)
-            ' The root node uses image 2, so ilTreeIcons must hold at least three images.
-            Node.ImageIndex = 2
+            ' The root node uses the ProjectNew image, so ilTreeIcons must hold at least three images.
+            Node.ImageIndex = IconTreeView.ProjectNew
             Node.SelectedImageIndex = Node.ImageIndex
         End With
 

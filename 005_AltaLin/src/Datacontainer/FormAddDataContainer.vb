@@ -36,14 +36,14 @@ Public Class FormAddDataContainer
 
     Private Sub FormAddDataContainer_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.lvMainDataTypes.Items.Clear()
-        Me.lvMainDataTypes.Items.Add(ResAltaLin.DataContainerDescriptionACT, 0)
+        Me.lvMainDataTypes.Items.Add(ResAltaLin.DataContainerDescriptionACT, CInt(MainType.ACT7))
         If ModMain.g_Registrierung.License.Type = License.ApplicationType.AltaLin_Enterprise Or ModMain.g_Registrierung.License.Type = License.ApplicationType.Demo Then
-            Me.lvMainDataTypes.Items.Add(ResAltaLin.DataContainerDescriptionOLEDB, 1)
-            Me.lvMainDataTypes.Items.Add(ResAltaLin.DataContainerDescriptionRegExpText, 4)
+            Me.lvMainDataTypes.Items.Add(ResAltaLin.DataContainerDescriptionOLEDB, CInt(MainType.OLEDB))
+            Me.lvMainDataTypes.Items.Add(ResAltaLin.DataContainerDescriptionRegExpText, CInt(MainType.RegExpText))
             ' Only enterprise and demo licences get a preselected first entry.
             Me.lvMainDataTypes.Items(0).Selected = True
         End If
-        Me.lvMainDataTypes.Items.Add(ResAltaLin.DataContainerDescriptionAP, 2)
+        Me.lvMainDataTypes.Items.Add(ResAltaLin.DataContainerDescriptionAP, CInt(MainType.AdressPLUS))
     End Sub
     Private Sub lvMainDataTypes_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvMainDataTypes.DoubleClick
         ' Clicking cmdAdd returns OK and closes the dialog, so it only runs once a type is chosen.

@@ -188,7 +188,7 @@ Namespace Datacontainer.AdressPLUS
 
         Public Sub ShowInTreeView(ByRef Tree As System.Windows.Forms.TreeView) Implements IDataContainer.ShowInTreeView
             ' Must be set before AddContainerInTreeView, which reads it for the data-level node.
-            m_TreeViewIconLevel1 = 34
+            m_TreeViewIconLevel1 = IconTreeView.AP_Address
             AddContainerInTreeView(Tree, PUN)
         End Sub
 
@@ -472,9 +472,9 @@ SkipCurrentdataItem:
             ' The source icon depends only on the connection string: 32 when it contains
             ' "sqloledb" in any case, 33 otherwise.
             If m_sSourceString.ToLower.IndexOf("sqloledb") >= 0 Then
-                m_TreeViewIconLevel0 = 32
+                m_TreeViewIconLevel0 = IconTreeView.AP_SQL
             Else
-                m_TreeViewIconLevel0 = 33
+                m_TreeViewIconLevel0 = IconTreeView.AP_Access
             End If
 
             'Create NewNodes wenn necessary and expand parents
@@ -785,7 +785,7 @@ CleanUp:
 
         Public Sub ShowInTreeView(ByRef Tree As System.Windows.Forms.TreeView) Implements IDataContainer.ShowInTreeView
             ' Set before AddContainerInTreeView reads it for the data-level icon.
-            m_TreeViewIconLevel1 = 35
+            m_TreeViewIconLevel1 = IconTreeView.AP_Contact
             AddContainerInTreeView(Tree, PUN)
         End Sub
 
@@ -962,7 +962,7 @@ CleanUp:
 
         Public Sub ShowInTreeView(ByRef Tree As System.Windows.Forms.TreeView) Implements IDataContainer.ShowInTreeView
             ' Set before AddContainerInTreeView reads it for the data-level icon.
-            m_TreeViewIconLevel1 = 36
+            m_TreeViewIconLevel1 = IconTreeView.AP_Keyword
             AddContainerInTreeView(Tree, PUN)
         End Sub
 

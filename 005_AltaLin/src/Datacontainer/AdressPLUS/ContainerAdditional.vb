@@ -160,7 +160,7 @@ Public Class ContainerAdditional
     End Property
 
     Public Sub ShowInTreeView(ByRef Tree As System.Windows.Forms.TreeView) Implements IDataContainer.ShowInTreeView
-        m_TreeViewIconLevel1 = 37
+        m_TreeViewIconLevel1 = IconTreeView.AP_Additional
         AddContainerInTreeView(Tree, PUN)
     End Sub
 

@@ -608,9 +608,9 @@ Ende:       ' disconnect from the datasource
                         ' Only the first two levels get image 31. Deeper levels keep the default
                         ' image index.
                         Case 0
-                            TreeNode.ImageIndex = 31
+                            TreeNode.ImageIndex = IconTreeView.OLEDB
                         Case 1
-                            TreeNode.ImageIndex = 31
+                            TreeNode.ImageIndex = IconTreeView.OLEDB
                     End Select
                     ' The node shows the same image when selected.
                     TreeNode.SelectedImageIndex = TreeNode.ImageIndex

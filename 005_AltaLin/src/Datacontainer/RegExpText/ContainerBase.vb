@@ -25,8 +25,8 @@ Namespace Datacontainer.RegExpText
         'Date of the last data refresh (or the creation of the imported data in the infozoom-file)
         Protected m_CreationDate As Date
         Protected m_ExcelExporter As New AltaLin.ExcelExport.Manager
-        Protected m_TreeViewIconLevel0 As Integer = 39
-        Protected m_TreeViewIconLevel1 As Integer = 39
+        Protected m_TreeViewIconLevel0 As Integer = IconTreeView.RegExpText
+        Protected m_TreeViewIconLevel1 As Integer = IconTreeView.RegExpText
         Protected m_DefaultInfoZoomTable As InfoZoomTables
         Protected m_DefaultInfoZoomColorScheme As ColorSchemeTypes
 

@@ -142,7 +142,7 @@ Namespace Datacontainer.RegExpText
 
             'Wird für die Baumanzeige der Masterdata benötigt.
 
-            m_TreeViewIconLevel1 = 39
+            m_TreeViewIconLevel1 = IconTreeView.RegExpText
             MyBase.AddContainerInTreeView(Tree, PUN)
 
         End Sub
