@@ -65,10 +65,8 @@ Namespace Datacontainer
         ''' shown and -1 is returned.
         ''' </summary>
         Public Overloads Function Add(ByVal Item As Attribute) As Integer
-            Dim Ret As Integer
             If Contains(Item) = False Then
-                Ret = List.Add(Item)
-                Return Ret
+                Return List.Add(Item)
             Else
                 MsgBox(String.Format(ResAltaLin.ErrorAlreadyInList, "Attribute", Item.ToString), MsgBoxStyle.Exclamation)
                 Return -1
@@ -132,15 +130,15 @@ Namespace Datacontainer
         ''' the ID duplicate check still applies.
         ''' </summary>
         Public Function GetSelectedAttributes() As AttributeList
-            Dim arrAttributeNameList As AttributeList
+            Dim SelectedAttributes As AttributeList
             Dim i As Integer
-            arrAttributeNameList = New AttributeList
+            SelectedAttributes = New AttributeList
             For i = 0 To Me.Count - 1
                 If Me.Item(i).Selected Then
-                    arrAttributeNameList.Add(Me.Item(i))
+                    SelectedAttributes.Add(Me.Item(i))
                 End If
             Next i
-            Return arrAttributeNameList
+            Return SelectedAttributes
         End Function
 
     End Class

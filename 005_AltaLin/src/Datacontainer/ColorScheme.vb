@@ -49,7 +49,7 @@ Namespace Datacontainer
 
         Public Overrides Function ToString() As String
             ' Returns the enum member name, e.g. ScarletRed.
-            Return CType(SchemeType, System.Enum).ToString
+            Return SchemeType.ToString
         End Function
 
         Public Function IsEqualTo(ByRef Value As ColorScheme) As Boolean

@@ -54,11 +54,9 @@ Namespace Datacontainer
             ' Gibt zurück:
             '   Lookupwert als String
             '-------------------------------------------------------------------
-            Dim strValue As String
             ' For example, ID "1" with Value "Yes" gives "1 (Yes)". LookupTable's duplicate
             ' message uses this text.
-            strValue = String.Format("{0} ({1})", m_sID, m_sValue)
-            Return strValue
+            Return String.Format("{0} ({1})", m_sID, m_sValue)
         End Function
     End Class
 End Namespace

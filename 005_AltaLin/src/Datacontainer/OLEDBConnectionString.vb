@@ -285,8 +285,8 @@ Public Class OLEDBConnectionString
             ' zero and adds nothing.
             nCnt = rSelection.Groups(m_cPropertyName).Captures.Count
             For Cnt = 0 To nCnt - 1
-                sName = rSelection.Groups(m_cPropertyName).Captures.Item(Cnt).Value.ToString
-                sValue = rSelection.Groups(m_cPropertyValue).Captures.Item(Cnt).Value.ToString
+                sName = rSelection.Groups(m_cPropertyName).Captures.Item(Cnt).Value
+                sValue = rSelection.Groups(m_cPropertyValue).Captures.Item(Cnt).Value
                 If sName.Length = 0 Then
                     Exit For
                 Else

@@ -250,21 +250,21 @@ Namespace Datacontainer.AdressPLUS
     Private Sub m_cnCurrent_StateChange(ByVal sender As Object, ByVal e As System.Data.StateChangeEventArgs) Handles m_cnCurrent.StateChange
       ' g_SQLStatus.Text holds the number of open connections. CInt throws if the text is not
       ' numeric. Example: "2" plus an Open event becomes "3".
-      Dim CurrentStatusText As Integer = CInt(ModMain.g_SQLStatus.Text)
+      Dim ConnectionCount As Integer = CInt(ModMain.g_SQLStatus.Text)
       Select Case e.CurrentState
         Case ConnectionState.Closed
-          CurrentStatusText = CurrentStatusText - 1
+          ConnectionCount = ConnectionCount - 1
         Case ConnectionState.Open
-          CurrentStatusText = CurrentStatusText + 1
+          ConnectionCount = ConnectionCount + 1
       End Select
 
       ' The disconnected icon is shown only when the count is exactly 0.
-      If CurrentStatusText = 0 Then
+      If ConnectionCount = 0 Then
         ModMain.g_SQLStatus.Icon = ResAltaLin.IconSQLStateDisconnect
       Else
         ModMain.g_SQLStatus.Icon = ResAltaLin.IconSQLStateConnect
       End If
-      ModMain.g_SQLStatus.Text = CStr(CurrentStatusText)
+      ModMain.g_SQLStatus.Text = CStr(ConnectionCount)
     End Sub
 #End Region
 

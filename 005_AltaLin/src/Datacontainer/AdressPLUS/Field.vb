@@ -263,7 +263,7 @@ Public Class FieldList
     End Sub
     ' Returns if the Value Object is already in the List
     Public Function Contains(ByVal FieldItem As Field) As Boolean
-        Return CBool(List.Contains(FieldItem))
+        Return List.Contains(FieldItem)
     End Function
     ' Function to retrieve the index of an item
     Public Function IndexOf(ByVal FieldItem As Field) As Integer

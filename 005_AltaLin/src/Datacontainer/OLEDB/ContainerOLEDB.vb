@@ -804,17 +804,17 @@ Ende:       ' disconnect from the datasource
         ''' connection string dialog</param>
         ''' <returns>new connectionstring</returns> <remarks></remarks>
         Public Function GetNewConnectionString(ByVal Handle As Integer) As String
-            Dim objWOOPConnection As Object = Nothing
+            Dim objDataLink As Object = Nothing
             Dim objADOConnection As Object = Nothing
 
             Try
                 ' The OLE DB Data Link object shows the system dialog for building connection
                 ' strings.
-                objWOOPConnection = CreateObject("DataLinks")
+                objDataLink = CreateObject("DataLinks")
                 ' Makes the dialog owned by the given window.
-                objWOOPConnection.hWnd = Handle
+                objDataLink.hWnd = Handle
 
-                objADOConnection = objWOOPConnection.PromptNew
+                objADOConnection = objDataLink.PromptNew
                 ' A cancelled dialog gives no connection object and an empty result.
                 If objADOConnection Is Nothing Then
                     Return ""
@@ -834,9 +834,9 @@ Ende:       ' disconnect from the datasource
                     objADOConnection = Nothing
                 End If
 
-                If objWOOPConnection IsNot Nothing AndAlso Runtime.InteropServices.Marshal.IsComObject(objWOOPConnection) Then
-                    Runtime.InteropServices.Marshal.ReleaseComObject(objWOOPConnection)
-                    objWOOPConnection = Nothing
+                If objDataLink IsNot Nothing AndAlso Runtime.InteropServices.Marshal.IsComObject(objDataLink) Then
+                    Runtime.InteropServices.Marshal.ReleaseComObject(objDataLink)
+                    objDataLink = Nothing
                 End If
 
             End Try
@@ -851,12 +851,12 @@ Ende:       ' disconnect from the datasource
         ''' <returns>new connectionstring</returns>
         ''' <remarks></remarks>
         Public Function EditConnectionString(ByVal sConnection As String, ByVal Handle As Integer) As String
-            Dim objWOOPConnection As Object = Nothing
+            Dim objDataLink As Object = Nothing
             Dim objADOConnection As Object = Nothing
 
             Try
-                objWOOPConnection = CreateObject("DataLinks")
-                objWOOPConnection.hWnd = Handle
+                objDataLink = CreateObject("DataLinks")
+                objDataLink.hWnd = Handle
 
                 ' PromptEdit needs an ADO connection preloaded with the existing string. It
                 ' changes that string in place.
@@ -865,7 +865,7 @@ Ende:       ' disconnect from the datasource
 
                 ' True means the user confirmed the dialog. Any other result returns an empty
                 ' string.
-                If objWOOPConnection.PromptEdit(objADOConnection) = True Then
+                If objDataLink.PromptEdit(objADOConnection) = True Then
                     Return CStr(objADOConnection.ConnectionString)
                 Else
                     Return ""
@@ -880,9 +880,9 @@ Ende:       ' disconnect from the datasource
                     objADOConnection = Nothing
                 End If
 
-                If objWOOPConnection IsNot Nothing AndAlso Runtime.InteropServices.Marshal.IsComObject(objWOOPConnection) Then
-                    Runtime.InteropServices.Marshal.ReleaseComObject(objWOOPConnection)
-                    objWOOPConnection = Nothing
+                If objDataLink IsNot Nothing AndAlso Runtime.InteropServices.Marshal.IsComObject(objDataLink) Then
+                    Runtime.InteropServices.Marshal.ReleaseComObject(objDataLink)
+                    objDataLink = Nothing
                 End If
 
             End Try

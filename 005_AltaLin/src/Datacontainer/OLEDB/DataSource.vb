@@ -157,10 +157,9 @@ Namespace Datacontainer.OLEDB
                 Case DotNETProvider.SQLClient, DotNETProvider.OLEDB
                     ' Relies on m_cnOLE from Connect. Errors from the schema call are not caught
                     ' here and reach the caller.
-                    Dim cnConverted As OleDbConnection = m_cnOLE
-                    ' Restrictions are catalog, schema, table name and table type. "TABLE"
+                                        ' Restrictions are catalog, schema, table name and table type. "TABLE"
                     ' excludes views and system tables.
-                    Return cnConverted.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, _
+                    Return m_cnOLE.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, _
                                                           New Object() {Nothing, Nothing, Nothing, "TABLE"})
                 Case DotNETProvider.Unkown
                     Return Nothing
@@ -173,8 +172,7 @@ Namespace Datacontainer.OLEDB
                 Case DotNETProvider.ODBC
                     Return Nothing
                 Case DotNETProvider.SQLClient, DotNETProvider.OLEDB
-                    Dim cnConverted As OleDbConnection = m_cnOLE
-                    Return cnConverted.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, _
+                                        Return m_cnOLE.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, _
                                                           New Object() {Nothing, Nothing, TableName, Nothing})
                 Case DotNETProvider.Unkown
                     Return Nothing

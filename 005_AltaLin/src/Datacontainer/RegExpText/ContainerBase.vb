@@ -128,7 +128,7 @@ Line1:
                                     ' empty Value, so an empty string is written.
                                     Try
                                         'Lookup list should be empty, the values will be included without an assignment in the destination datbase.
-                                        IZRecord.Value(IZAttribute) = Source.Groups(Attribute.Name).Value.ToString
+                                        IZRecord.Value(IZAttribute) = Source.Groups(Attribute.Name).Value
                                     Catch ex As Exception
 
                                         MsgBox(String.Format(ResRegExpText.MessageErrorWhileVerifingAttribute, Attribute.Name) & vbNewLine & ex.Message, MsgBoxStyle.OkOnly)
@@ -148,10 +148,10 @@ Line1:
                                 Else
                                     ' The matched text is the key into the lookup table, and the
                                     ' translated value is what gets written.
-                                    Dim FieldName As String = CStr(Source.Groups.Item(Attribute.Name).Value)
+                                    Dim MatchedValue As String = Source.Groups.Item(Attribute.Name).Value
                                     'If the lookuplist contains the value, replaced by another in the destnation database, it can be found therefore the translated string will be added here.
                                     Try
-                                        IZRecord.Value(IZAttribute) = Attribute.ValueLookupTable.Item(FieldName).Value
+                                        IZRecord.Value(IZAttribute) = Attribute.ValueLookupTable.Item(MatchedValue).Value
                                     Catch ex As Exception
                                         MsgBox(String.Format(ResRegExpText.MessageErrorWhileVerifingAttribute, Attribute.Name) & vbNewLine & ex.Message, MsgBoxStyle.OkOnly)
 
@@ -218,39 +218,39 @@ Line1:
 
             'Wird für die Baumanzeige der Daten benötigt.
 
-            Dim TreeNode0, TreeNode1 As TreeNode
+            Dim CurrentNode, ParentNode As TreeNode
 
-            TreeNode0 = Nothing
+            CurrentNode = Nothing
 
-            TreeNode1 = Tree.Nodes.Item(0)
+            ParentNode = Tree.Nodes.Item(0)
 
             Dim Exist As Boolean
             Dim Level As Integer
 
-            For Level = 0 To CStr(PUN).Split(ModMain.g_Separator).Length - 1
+            For Level = 0 To PUN.Split(ModMain.g_Separator).Length - 1
                 'Baum durchlaufen.
                 Exist = False
-                For Each TreeNode0 In TreeNode1.Nodes
-                    If TreeNode0.Text = CStr(PUN).Split(ModMain.g_Separator)(Level) Then
+                For Each CurrentNode In ParentNode.Nodes
+                    If CurrentNode.Text = PUN.Split(ModMain.g_Separator)(Level) Then
                         Exist = True
                         Exit For
                     End If
                 Next
                 If Exist = False Then
                     'SharedDataKey nicht vorhanden
-                    TreeNode0 = TreeNode1.Nodes.Add(CStr(PUN).Split(ModMain.g_Separator)(Level))
+                    CurrentNode = ParentNode.Nodes.Add(PUN.Split(ModMain.g_Separator)(Level))
                     Select Case Level
                         Case 0
-                            TreeNode0.ImageIndex = m_TreeViewIconLevel0
+                            CurrentNode.ImageIndex = m_TreeViewIconLevel0
                         Case 1
-                            TreeNode0.ImageIndex = m_TreeViewIconLevel1
+                            CurrentNode.ImageIndex = m_TreeViewIconLevel1
                     End Select
-                    TreeNode0.SelectedImageIndex = TreeNode0.ImageIndex
+                    CurrentNode.SelectedImageIndex = CurrentNode.ImageIndex
                 End If
 
                 ' Expands the parent so the node just found or added is visible.
-                TreeNode1.Expand()
-                TreeNode1 = TreeNode0
+                ParentNode.Expand()
+                ParentNode = CurrentNode
             Next
 
         End Sub

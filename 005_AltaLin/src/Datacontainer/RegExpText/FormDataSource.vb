@@ -176,7 +176,7 @@ Partial Public Class FormDataSource
                             ' An empty line is shown with the empty-row text, so the entry is not
                             ' left blank.
                             txbBadData.AppendText(ResRegExpText.TextRow & _
-                                String.Format(" {0}:{1}", RowsTotal.ToString, IIf(m_DataSource.LastRow.Length = 0, ResRegExpText.TextEmpty, m_DataSource.LastRow.ToString)) & _
+                                String.Format(" {0}:{1}", RowsTotal.ToString, IIf(m_DataSource.LastRow.Length = 0, ResRegExpText.TextEmpty, m_DataSource.LastRow)) & _
                                 vbNewLine)
                             RowsError += 1
                         End If
