@@ -137,7 +137,7 @@ Public Class AltaLinProject
             Dim sMetaFile As String = GetMetaFileNameFromPUN(dc.PUN)
             Dim sMetaFileFullPath As String = GetMetaFileFullPathFromPUN(dc.PUN)
             Try
-                Dim s As New System.Xml.Serialization.XmlSerializer(Type.GetType(dc.GetType.FullName))
+                Dim s As New System.Xml.Serialization.XmlSerializer(dc.GetType)
                 Using w As New System.IO.StreamWriter(sMetaFileFullPath)
                     s.Serialize(w, dc)
                 End Using
@@ -197,12 +197,12 @@ Public Class AltaLinProject
             Return Nothing
         End Try
 
-        Dim bAddedMe As Boolean
+        Dim bRemovedMetaFile As Boolean
         ' Removing an entry inside For Each would break the enumeration, so the scan restarts
         ' after each removal. Containers already added on an earlier pass are skipped by the PUN
         ' check below.
         Do
-            bAddedMe = False
+            bRemovedMetaFile = False
             For Each m As MetaFile In aAltaLinProject.MetaFileList
                 Try
                     Dim sMeteFile As String = Folder & Path.DirectorySeparatorChar & m.Name
@@ -220,7 +220,7 @@ Public Class AltaLinProject
                         ' meta file that exists but fails to load stays listed, and the loop moves
                         ' on to the next one.
                         aAltaLinProject.MetaFileList.Remove(m)
-                        bAddedMe = True
+                        bRemovedMetaFile = True
                         Exit For
                     End If
                 Catch ex As Exception
@@ -228,7 +228,7 @@ Public Class AltaLinProject
                     MsgBox(String.Format(String.Format(ResAltaLin.MessageErrorWhileLoadingMetaFile, m.Name), New Object() {}) & vbCrLf & ex.Message)
                 End Try
             Next
-        Loop While bAddedMe = True
+        Loop While bRemovedMetaFile = True
 
         ' DataContainer is not serialized, so the containers come only from meta files. Loading
         ' them does not count as a change.
@@ -636,7 +636,7 @@ Public Class AltaLinProject
                             ' attribute's IZID.
                             If dc.SelectedAttributes.Contains(aIZAttribute.Name, True) = False Then
                                 Try
-                                    IZ.Table.DeleteAttribute(CType(aIZAttribute, AxTable.IAttributeBase), True, True)
+                                    IZ.Table.DeleteAttribute(aIZAttribute, True, True)
                                 Catch ex As Exception
                                     ' When deletion fails, the attribute is marked with "*" and
                                     ' its import name is cleared. This stops the prefix test from
@@ -686,7 +686,7 @@ Public Class AltaLinProject
                 ' add. i > 0 therefore means another attribute exists for a unique attribute to be
                 ' moved in front of.
                 If a.IsUnique And i > 0 Then
-                    IZ.Table.Attributes.MoveBefore(CType(aIZAttribute, AxTable.IAttributeBase), IZ.Table.GetAttributeAtIndex(0))
+                    IZ.Table.Attributes.MoveBefore(aIZAttribute, IZ.Table.GetAttributeAtIndex(0))
                 End If
                 bFlagCreatedAttributes = True
             End If

@@ -346,30 +346,28 @@ Partial Public Class FormMain
         End Select
 
 
-        Dim oIZTo As AxCtrl
         Dim oIZFrom As AxCtrl
+        Dim oIZTo As AxCtrl
         Dim oToPUN As String
         Dim oFromPUN As String
 
-        ' The names cross over: oToPUN is always CurrentPUN and oFromPUN is the other panel's
-        ' title, while oIZTo is the other panel's control and oIZFrom is the current one.
-        ' ImportDataFromIZ and the reload below rely on this exact pairing, so keep it when
-        ' changing either branch.
+        ' The data comes from the other panel (oIZFrom, oFromPUN) into the current one (oIZTo,
+        ' oToPUN).
         If (CurrentPUN = TitleIZTop.Text) Then
-            oIZTo = IZBottom
-            oIZFrom = IZTop
+            oIZFrom = IZBottom
+            oIZTo = IZTop
             oFromPUN = TitleIZBottom.Text
             oToPUN = TitleIZTop.Text
         ElseIf (CurrentPUN = TitleIZBottom.Text) Then
-            oIZTo = IZTop
-            oIZFrom = IZBottom
+            oIZFrom = IZTop
+            oIZTo = IZBottom
             oFromPUN = TitleIZTop.Text
             oToPUN = TitleIZBottom.Text
         Else
             Exit Sub
         End If
 
-        If oIZTo.Table.Attributes.Count = 0 Then
+        If oIZFrom.Table.Attributes.Count = 0 Then
             MsgBox(ResAltaLin.MessageNoDataContainerToImportToACT, MsgBoxStyle.Information)
             Exit Sub
         End If
@@ -393,18 +391,18 @@ Partial Public Class FormMain
                     MsgBox(ResAltaLin.MessageNoAttributeLinkBetweenDataContainers, MsgBoxStyle.Information)
                     Exit Sub
                 Else
-                    If oACTContainer.ImportDataFromIZ(oIZTo, oIZFrom, oFromPUN, oToPUN, g_CurrentProject.LinkList.GetLinkListFromPUN(oFromPUN, oToPUN), Picture) Then
+                    If oACTContainer.ImportDataFromIZ(oIZFrom, oIZTo, oFromPUN, oToPUN, g_CurrentProject.LinkList.GetLinkListFromPUN(oFromPUN, oToPUN), Picture) Then
                         If MsgBox(String.Format(ResAltaLin.MessageShouldReloadData, g_CurrentProject.DataContainer.Item(CurrentPUN).PUN), MsgBoxStyle.Question + MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                             ' Data is reloaded into the current panel's control under oToPUN,
                             ' following the pairing above.
-                            CommandDataReloadInIZ(oToPUN, oIZFrom)
+                            CommandDataReloadInIZ(oToPUN, oIZTo)
                         End If
                     End If
                 End If
             Case Datacontainer.ACT7.ACTDomainTypes.ContactHistory, Datacontainer.ACT7.ACTDomainTypes.ContactActivity
-                If oACTContainer.ImportDataFromIZ(oIZTo, oIZFrom, oFromPUN, oToPUN, Nothing, Picture) Then
+                If oACTContainer.ImportDataFromIZ(oIZFrom, oIZTo, oFromPUN, oToPUN, Nothing, Picture) Then
                     If MsgBox(String.Format(ResAltaLin.MessageShouldReloadData, g_CurrentProject.DataContainer.Item(CurrentPUN).PUN), MsgBoxStyle.Question + MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
-                        CommandDataReloadInIZ(oToPUN, oIZFrom)
+                        CommandDataReloadInIZ(oToPUN, oIZTo)
                     End If
                 End If
         End Select

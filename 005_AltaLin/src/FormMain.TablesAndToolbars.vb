@@ -19,7 +19,7 @@ Partial Public Class FormMain
             Dim ts As System.Windows.Forms.ToolStripButton
             ts = New System.Windows.Forms.ToolStripButton
             With ts
-                .Image = CType(AltaLinCommandImage.NewProject, System.Drawing.Image)
+                .Image = AltaLinCommandImage.NewProject
                 .Text = AltaLinCommandText.NewProject
                 .Name = AltaLinCommandName.NewProject
                 .DisplayStyle = ToolStripItemDisplayStyle.Image
@@ -27,7 +27,7 @@ Partial Public Class FormMain
             .Items.Add(ts)
             ts = New System.Windows.Forms.ToolStripButton
             With ts
-                .Image = CType(AltaLinCommandImage.OpenProject, System.Drawing.Image)
+                .Image = AltaLinCommandImage.OpenProject
                 .Text = AltaLinCommandText.OpenProject
                 .Name = AltaLinCommandName.OpenProject
                 .DisplayStyle = ToolStripItemDisplayStyle.Image
@@ -35,7 +35,7 @@ Partial Public Class FormMain
             .Items.Add(ts)
             ts = New System.Windows.Forms.ToolStripButton
             With ts
-                .Image = CType(AltaLinCommandImage.SaveProject, System.Drawing.Image)
+                .Image = AltaLinCommandImage.SaveProject
                 .Text = AltaLinCommandText.SaveProject
                 .Name = AltaLinCommandName.SaveProject
                 .DisplayStyle = ToolStripItemDisplayStyle.Image
@@ -46,7 +46,7 @@ Partial Public Class FormMain
             .Items.Add(tsSep)
             ts = New System.Windows.Forms.ToolStripButton
             With ts
-                .Image = CType(AltaLinCommandImage.AddDataContainer, System.Drawing.Image)
+                .Image = AltaLinCommandImage.AddDataContainer
                 .Text = AltaLinCommandText.AddDataContainer
                 .Name = AltaLinCommandName.AddDataContainer
                 .DisplayStyle = ToolStripItemDisplayStyle.Image
@@ -54,7 +54,7 @@ Partial Public Class FormMain
             .Items.Add(ts)
             ts = New System.Windows.Forms.ToolStripButton
             With ts
-                .Image = CType(AltaLinCommandImage.RemoveDataContainer, System.Drawing.Image)
+                .Image = AltaLinCommandImage.RemoveDataContainer
                 .Text = AltaLinCommandText.RemoveDataContainer
                 .Name = AltaLinCommandName.RemoveDataContainer
                 .DisplayStyle = ToolStripItemDisplayStyle.Image
@@ -64,7 +64,7 @@ Partial Public Class FormMain
             .Items.Add(tsSep)
             ts = New System.Windows.Forms.ToolStripButton
             With ts
-                .Image = CType(AltaLinCommandImage.AddAttributeLink, System.Drawing.Image)
+                .Image = AltaLinCommandImage.AddAttributeLink
                 .Text = AltaLinCommandText.AddAttributeLink
                 .Name = AltaLinCommandName.AddAttributeLink
                 .DisplayStyle = ToolStripItemDisplayStyle.Image
@@ -72,7 +72,7 @@ Partial Public Class FormMain
             .Items.Add(ts)
             ts = New System.Windows.Forms.ToolStripButton
             With ts
-                .Image = CType(AltaLinCommandImage.RemoveAttributeLink, System.Drawing.Image)
+                .Image = AltaLinCommandImage.RemoveAttributeLink
                 .Text = AltaLinCommandText.RemoveAttributeLink
                 .Name = AltaLinCommandName.RemoveAttributeLink
                 .DisplayStyle = ToolStripItemDisplayStyle.Image
@@ -80,7 +80,7 @@ Partial Public Class FormMain
             .Items.Add(ts)
             ts = New System.Windows.Forms.ToolStripButton
             With ts
-                .Image = CType(AltaLinCommandImage.SetLinkActionToMarkOnly, System.Drawing.Image)
+                .Image = AltaLinCommandImage.SetLinkActionToMarkOnly
                 .Text = AltaLinCommandText.SetLinkActionToMarkOnly
                 .Name = AltaLinCommandName.SetLinkActionToMarkOnly
                 .DisplayStyle = ToolStripItemDisplayStyle.Image
@@ -93,7 +93,7 @@ Partial Public Class FormMain
             .Items.Add(ts)
             ts = New System.Windows.Forms.ToolStripButton
             With ts
-                .Image = CType(AltaLinCommandImage.SetLinkActionToCombine, System.Drawing.Image)
+                .Image = AltaLinCommandImage.SetLinkActionToCombine
                 .Text = AltaLinCommandText.SetLinkActionToCombine
                 .Name = AltaLinCommandName.SetLinkActionToCombine
                 .DisplayStyle = ToolStripItemDisplayStyle.Image
@@ -108,7 +108,7 @@ Partial Public Class FormMain
             Dim ts As System.Windows.Forms.ToolStripButton
             ts = New System.Windows.Forms.ToolStripButton
             With ts
-                .Image = CType(AltaLinCommandImage.PrintTable, System.Drawing.Image)
+                .Image = AltaLinCommandImage.PrintTable
                 .Text = AltaLinCommandText.PrintTable
                 .Name = AltaLinCommandName.PrintTable
                 .DisplayStyle = ToolStripItemDisplayStyle.Image
@@ -116,7 +116,7 @@ Partial Public Class FormMain
             .Items.Add(ts)
             ts = New System.Windows.Forms.ToolStripButton
             With ts
-                .Image = CType(AltaLinCommandImage.EditPrintPreferences, System.Drawing.Image)
+                .Image = AltaLinCommandImage.EditPrintPreferences
                 .Text = AltaLinCommandText.EditPrintPreferences
                 .Name = AltaLinCommandName.EditPrintPreferences
                 .DisplayStyle = ToolStripItemDisplayStyle.Image
@@ -124,7 +124,7 @@ Partial Public Class FormMain
             .Items.Add(ts)
             ts = New System.Windows.Forms.ToolStripButton
             With ts
-                .Image = CType(AltaLinCommandImage.PrintPreview, System.Drawing.Image)
+                .Image = AltaLinCommandImage.PrintPreview
                 .Text = AltaLinCommandText.PrintPreview
                 .Name = AltaLinCommandName.PrintPreview
                 .DisplayStyle = ToolStripItemDisplayStyle.Image
@@ -136,7 +136,7 @@ Partial Public Class FormMain
             Dim btnReloadIZDataTop As System.Windows.Forms.ToolStripButton
             btnReloadIZDataTop = New System.Windows.Forms.ToolStripButton
             With btnReloadIZDataTop
-                .Image = CType(AltaLinCommandImage.ReloadDataContainer, System.Drawing.Image)
+                .Image = AltaLinCommandImage.ReloadDataContainer
                 .Text = AltaLinCommandText.ReloadDataContainer
                 .Name = AltaLinCommandName.ReloadDataContainer
                 .DisplayStyle = ToolStripItemDisplayStyle.Image
@@ -144,7 +144,7 @@ Partial Public Class FormMain
             .Items.Add(btnReloadIZDataTop)
             ts = New System.Windows.Forms.ToolStripButton
             With ts
-                .Image = CType(AltaLinCommandImage.SelectAttributes, System.Drawing.Image)
+                .Image = AltaLinCommandImage.SelectAttributes
                 .Text = AltaLinCommandText.SelectAttributes
                 .Name = AltaLinCommandName.SelectAttributes
                 .DisplayStyle = ToolStripItemDisplayStyle.Image
@@ -152,7 +152,7 @@ Partial Public Class FormMain
             .Items.Add(ts)
             ts = New System.Windows.Forms.ToolStripButton
             With ts
-                .Image = CType(AltaLinCommandImage.ExportToExcel, System.Drawing.Image)
+                .Image = AltaLinCommandImage.ExportToExcel
                 .Text = AltaLinCommandText.ExportToExcel
                 .Name = AltaLinCommandName.ExportToExcel
                 .DisplayStyle = ToolStripItemDisplayStyle.Image
@@ -160,7 +160,7 @@ Partial Public Class FormMain
             .Items.Add(ts)
             ts = New System.Windows.Forms.ToolStripButton
             With ts
-                .Image = CType(AltaLinCommandImage.CreateDateAttributes, System.Drawing.Image)
+                .Image = AltaLinCommandImage.CreateDateAttributes
                 .Text = AltaLinCommandText.CreateDateAttributes
                 .Name = AltaLinCommandName.CreateDateAttributes
                 .DisplayStyle = ToolStripItemDisplayStyle.Image
@@ -168,7 +168,7 @@ Partial Public Class FormMain
             .Items.Add(ts)
             ts = New System.Windows.Forms.ToolStripButton
             With ts
-                .Image = CType(AltaLinCommandImage.SelectAttributesWith, System.Drawing.Image)
+                .Image = AltaLinCommandImage.SelectAttributesWith
                 .Text = AltaLinCommandText.SelectAttributesWith
                 .Name = AltaLinCommandName.SelectAttributesWith
                 .DisplayStyle = ToolStripItemDisplayStyle.Image
@@ -183,7 +183,7 @@ Partial Public Class FormMain
             Dim ts As System.Windows.Forms.ToolStripButton
             ts = New System.Windows.Forms.ToolStripButton
             With ts
-                .Image = CType(AltaLinCommandImage.PrintTable, System.Drawing.Image)
+                .Image = AltaLinCommandImage.PrintTable
                 .Text = AltaLinCommandText.PrintTable
                 .Name = AltaLinCommandName.PrintTable
                 .DisplayStyle = ToolStripItemDisplayStyle.Image
@@ -191,7 +191,7 @@ Partial Public Class FormMain
             .Items.Add(ts)
             ts = New System.Windows.Forms.ToolStripButton
             With ts
-                .Image = CType(AltaLinCommandImage.EditPrintPreferences, System.Drawing.Image)
+                .Image = AltaLinCommandImage.EditPrintPreferences
                 .Text = AltaLinCommandText.EditPrintPreferences
                 .Name = AltaLinCommandName.EditPrintPreferences
                 .DisplayStyle = ToolStripItemDisplayStyle.Image
@@ -199,7 +199,7 @@ Partial Public Class FormMain
             .Items.Add(ts)
             ts = New System.Windows.Forms.ToolStripButton
             With ts
-                .Image = CType(AltaLinCommandImage.PrintPreview, System.Drawing.Image)
+                .Image = AltaLinCommandImage.PrintPreview
                 .Text = AltaLinCommandText.PrintPreview
                 .Name = AltaLinCommandName.PrintPreview
                 .DisplayStyle = ToolStripItemDisplayStyle.Image
@@ -211,7 +211,7 @@ Partial Public Class FormMain
             Dim btnReloadIZDataBottom As System.Windows.Forms.ToolStripButton
             btnReloadIZDataBottom = New System.Windows.Forms.ToolStripButton
             With btnReloadIZDataBottom
-                .Image = CType(AltaLinCommandImage.ReloadDataContainer, System.Drawing.Image)
+                .Image = AltaLinCommandImage.ReloadDataContainer
                 .Text = AltaLinCommandText.ReloadDataContainer
                 .Name = AltaLinCommandName.ReloadDataContainer
                 .DisplayStyle = ToolStripItemDisplayStyle.Image
@@ -219,7 +219,7 @@ Partial Public Class FormMain
             .Items.Add(btnReloadIZDataBottom)
             ts = New System.Windows.Forms.ToolStripButton
             With ts
-                .Image = CType(AltaLinCommandImage.SelectAttributes, System.Drawing.Image)
+                .Image = AltaLinCommandImage.SelectAttributes
                 .Text = AltaLinCommandText.SelectAttributes
                 .Name = AltaLinCommandName.SelectAttributes
                 .DisplayStyle = ToolStripItemDisplayStyle.Image
@@ -227,7 +227,7 @@ Partial Public Class FormMain
             .Items.Add(ts)
             ts = New System.Windows.Forms.ToolStripButton
             With ts
-                .Image = CType(AltaLinCommandImage.ExportToExcel, System.Drawing.Image)
+                .Image = AltaLinCommandImage.ExportToExcel
                 .Text = AltaLinCommandText.ExportToExcel
                 .Name = AltaLinCommandName.ExportToExcel
                 .DisplayStyle = ToolStripItemDisplayStyle.Image
@@ -235,7 +235,7 @@ Partial Public Class FormMain
             .Items.Add(ts)
             ts = New System.Windows.Forms.ToolStripButton
             With ts
-                .Image = CType(AltaLinCommandImage.CreateDateAttributes, System.Drawing.Image)
+                .Image = AltaLinCommandImage.CreateDateAttributes
                 .Text = AltaLinCommandText.CreateDateAttributes
                 .Name = AltaLinCommandName.CreateDateAttributes
                 .DisplayStyle = ToolStripItemDisplayStyle.Image
@@ -243,7 +243,7 @@ Partial Public Class FormMain
             .Items.Add(ts)
             ts = New System.Windows.Forms.ToolStripButton
             With ts
-                .Image = CType(AltaLinCommandImage.SelectAttributesWith, System.Drawing.Image)
+                .Image = AltaLinCommandImage.SelectAttributesWith
                 .Text = AltaLinCommandText.SelectAttributesWith
                 .Name = AltaLinCommandName.SelectAttributesWith
                 .DisplayStyle = ToolStripItemDisplayStyle.Image
@@ -530,20 +530,20 @@ Partial Public Class FormMain
     ''' Clears the IZ-Toolbar
     ''' </summary>
     Private Sub ClearToolbar(ByVal CurrentToolbar As System.Windows.Forms.ToolStrip)
-        Dim found As Boolean
+        Dim bNothingRemoved As Boolean
         Dim i As Integer
         Do
-            found = True
+            bNothingRemoved = True
             ' Only items with a Tag are removed. The scan restarts after each RemoveAt because the
             ' later indices shift down by one.
             For i = 0 To CurrentToolbar.Items.Count - 1
                 If Not CurrentToolbar.Items(i).Tag Is Nothing Then
                     CurrentToolbar.Items.RemoveAt(i)
-                    found = False
+                    bNothingRemoved = False
                     Exit For
                 End If
             Next i
-        Loop Until found = True
+        Loop Until bNothingRemoved = True
     End Sub
 
 #Region "File Handling"

@@ -98,7 +98,7 @@ Public Class CSVManager
         Dim StartTime As DateTime, lCounter As Integer, lRecordsAffected As Integer
         Dim oConnection As OleDb.OleDbConnection = Nothing
         Dim oCommand As OleDb.OleDbCommand = Nothing
-        Dim sbKeyNames As Text.StringBuilder, sbKeyNamesAndTypes As Text.StringBuilder
+        Dim sbKeyNamesAndTypes As Text.StringBuilder, sbKeyNames As Text.StringBuilder
         Dim sbValueParams As Text.StringBuilder
         Dim sSQL As String
 
@@ -129,17 +129,17 @@ Public Class CSVManager
             GoTo CleanUp
         End If
 
-        sbKeyNames = New Text.StringBuilder
         sbKeyNamesAndTypes = New Text.StringBuilder
+        sbKeyNames = New Text.StringBuilder
         sbValueParams = New Text.StringBuilder
 
         'extract the column names and loop through each column for 
         'reading the data and storeing it to the output file
         For Index = 0 To oDataArray.GetLength(0) - 1
 
-            If sbKeyNames.Length > 0 Then
-                sbKeyNames.Append(", ")
+            If sbKeyNamesAndTypes.Length > 0 Then
                 sbKeyNamesAndTypes.Append(", ")
+                sbKeyNames.Append(", ")
                 sbValueParams.Append(", ")
             End If
 
@@ -148,10 +148,10 @@ Public Class CSVManager
             DataType = GetJetDataTypeFromType(GetTypeFromColumn(oDataArray, Index), GetMaxLengthFromColumn(oDataArray, Index))
 
             'build key part
-            sbKeyNames.Append(String.Format("[{0}] {1}", ColumnName, DataType))
+            sbKeyNamesAndTypes.Append(String.Format("[{0}] {1}", ColumnName, DataType))
 
             'build key part
-            sbKeyNamesAndTypes.Append(String.Format("[{0}]", ColumnName))
+            sbKeyNames.Append(String.Format("[{0}]", ColumnName))
 
             'build value part
             sbValueParams.Append("?")
@@ -167,13 +167,13 @@ Public Class CSVManager
         End If
 
         'create the output table with column names
-        If Not TryCreateOutputTable(oConnection, TableName, sbKeyNames.ToString) Then
+        If Not TryCreateOutputTable(oConnection, TableName, sbKeyNamesAndTypes.ToString) Then
             GoTo CleanUp
         End If
 
-        ' The "?" placeholders follow the same column order as sbKeyNamesAndTypes, which must
+        ' The "?" placeholders follow the same column order as sbKeyNames, which must
         ' match the order in which the parameters are added.
-        sSQL = String.Format("Insert Into [{0}.csv] ({1}) Values ({2})", TableName, sbKeyNamesAndTypes.ToString(), sbValueParams.ToString)
+        sSQL = String.Format("Insert Into [{0}.csv] ({1}) Values ({2})", TableName, sbKeyNames.ToString(), sbValueParams.ToString)
 
         oCommand = New OleDb.OleDbCommand
         oCommand.CommandText = sSQL
@@ -268,7 +268,7 @@ CleanUp:
         Dim oColumn As DataColumn, sFieldName As String, sFieldType As String
         Dim oConnection As OleDb.OleDbConnection = Nothing
         Dim oCommand As OleDb.OleDbCommand = Nothing
-        Dim sbKeyNames As Text.StringBuilder, sbKeyNamesAndTypes As Text.StringBuilder, sbValueParams As Text.StringBuilder
+        Dim sbKeyNamesAndTypes As Text.StringBuilder, sbKeyNames As Text.StringBuilder, sbValueParams As Text.StringBuilder
         Dim StartTime As DateTime, lCounter As Integer, lRecordsAffected As Integer
         Dim sSQL As String
 
@@ -297,8 +297,8 @@ CleanUp:
             GoTo CleanUp
         End If
 
-        sbKeyNames = New Text.StringBuilder
         sbKeyNamesAndTypes = New Text.StringBuilder
+        sbKeyNames = New Text.StringBuilder
         sbValueParams = New Text.StringBuilder
 
         'extract the column names and loop through each column for 
@@ -306,9 +306,9 @@ CleanUp:
         For lIndex = 0 To oDataTable.Columns.Count - 1
             oColumn = oDataTable.Columns.Item(lIndex)
 
-            If sbKeyNames.Length > 0 Then
-                sbKeyNames.Append(", ")
+            If sbKeyNamesAndTypes.Length > 0 Then
                 sbKeyNamesAndTypes.Append(", ")
+                sbKeyNames.Append(", ")
                 sbValueParams.Append(", ")
             End If
 
@@ -316,10 +316,10 @@ CleanUp:
             sFieldType = GetJetDataTypeFromType(oColumn.DataType, oColumn.MaxLength)
 
             'build key part
-            sbKeyNames.Append(String.Format("[{0}] {1}", sFieldName, sFieldType))
+            sbKeyNamesAndTypes.Append(String.Format("[{0}] {1}", sFieldName, sFieldType))
 
             'build key part
-            sbKeyNamesAndTypes.Append(String.Format("[{0}]", sFieldName))
+            sbKeyNames.Append(String.Format("[{0}]", sFieldName))
 
             'build value part
             sbValueParams.Append("?")
@@ -334,11 +334,11 @@ CleanUp:
         End If
 
         'create the output table with column names
-        If Not TryCreateOutputTable(oConnection, oDataTable.TableName, sbKeyNames.ToString) Then
+        If Not TryCreateOutputTable(oConnection, oDataTable.TableName, sbKeyNamesAndTypes.ToString) Then
             GoTo CleanUp
         End If
 
-        sSQL = String.Format("Insert Into [{0}.csv] ({1}) Values ({2})", oDataTable.TableName, sbKeyNamesAndTypes.ToString(), _
+        sSQL = String.Format("Insert Into [{0}.csv] ({1}) Values ({2})", oDataTable.TableName, sbKeyNames.ToString(), _
                                                                          sbValueParams.ToString)
 
         oCommand = New OleDb.OleDbCommand
@@ -982,8 +982,6 @@ CleanUp:
     ''' <param name="sColumnName">Column name</param>
     ''' <returns>CSV formated version of the column name or empty string if it is an invalide name</returns>
     Private Function GetCSVFormatedColumnName(ByVal sColumnName As String) As String
-        Dim sFormatedColumnName As String
-
         ' An empty name returns an empty string and sets the error. The caller checks HasAnError
         ' after processing all columns.
         If String.IsNullOrEmpty(sColumnName) Then
@@ -992,9 +990,7 @@ CleanUp:
         End If
 
         ' Header names are always quoted, whereas values are quoted only when needed.
-        sFormatedColumnName = """" & sColumnName & """"
-
-        Return sFormatedColumnName
+        Return """" & sColumnName & """"
     End Function
 
     ''' <summary>

@@ -370,7 +370,7 @@ EXIT_CLEANUP:
             '           PS:     This procedure was improved (about 40 %) by using DataInsertion instead of ClipBoard
 
             '20070926: Fix for transfering data to excel > this was currently broken due to 20070524 fixes (V3.4ex-V4.0.69.812)
-            '   also did this fix the broking of blanks and the columns change issue as detailed in Bug #88061807
+            '   also did this fix the broking of blanks and the columns change issue
             Dim lLastCol As Int32
             Dim lLastRow As Int32
             Const lLastPossibleRow As Int32 = 65536
@@ -754,12 +754,10 @@ EXIT_GET_CELL:
         End Sub
         Private Sub PrintStatus(ByVal sText As String)
             '9/11/2004: Please use the general status message
-            'patch 8664197
             If m_Table Is Nothing Then Exit Sub
             ' Status output is skipped when no table was given. DoEvents lets the form repaint the
             ' message before the next long Excel call.
             m_Table.ShowStatusMessage(sText)
-            'end patch 8664197
             System.Windows.Forms.Application.DoEvents()
             System.Windows.Forms.Application.DoEvents()
         End Sub
@@ -796,7 +794,7 @@ EXIT_GET_CELL:
                     bRes = False
                 End Try
 
-                If bRes = False Then 'Task 20100918 Patch 8681140
+                If bRes = False Then
                     'kein excel gestartet
                     PrintStatus(ResExcelExport.ProcedureOpenExcelApplication)
                     Try

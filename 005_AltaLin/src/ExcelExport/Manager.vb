@@ -346,7 +346,7 @@ Namespace ExcelExport
             End If
 
             'Tabelle einrichten
-            If Not RecordData Is Nothing Then iCountDataRow = CType(RecordData.GetLength(0) - 1, Integer)
+            If Not RecordData Is Nothing Then iCountDataRow = RecordData.GetLength(0) - 1
             ' iCountDataRow excludes the header row of RecordData, hence the +1 offset when
             ' reading records.
             For intRow = 0 To iCountDataRow - 1
