@@ -337,10 +337,10 @@ Namespace Datacontainer.ACT7
             ' Dann wandeln wir den String in einen byte-Array um.
             Dim strData() As Byte
             ' Das geht mit UnicodeEncoding
-            Dim strAscii As New System.Text.UnicodeEncoding()
+            Dim oUnicode As New System.Text.UnicodeEncoding()
             ' UnicodeEncoding is UTF-16 little-endian with two bytes per character, so "ab" hashes
             ' the four bytes 61 00 62 00.
-            strData = strAscii.GetBytes(sText)
+            strData = oUnicode.GetBytes(sText)
 
             ' Der eigentliche Hash-Vorgang:
             Dim SHA1 As New System.Security.Cryptography.SHA1CryptoServiceProvider()
@@ -365,8 +365,8 @@ Namespace Datacontainer.ACT7
             Dim puffer As String = ""
             Dim strDataSHA512() As Byte
 
-            Dim strAscii As New System.Text.UnicodeEncoding()
-            strDataSHA512 = strAscii.GetBytes(sText)
+            Dim oUnicode As New System.Text.UnicodeEncoding()
+            strDataSHA512 = oUnicode.GetBytes(sText)
 
             Dim SHA512 As New System.Security.Cryptography.SHA512Managed
             Dim hashSHA512() As Byte

@@ -2253,7 +2253,7 @@ endproc:
         ''' </summary>
         Public Sub RemoveHistory(ByVal HistoryGuid As System.Guid, ByVal Domain As ACTFrameworker.DataDomain, ByVal DomainGuid As System.Guid)
 
-            Dim oHistoryIDs(0) As System.Guid
+            Dim oDomainIDs(0) As System.Guid
 
             ClearError()
 
@@ -2266,13 +2266,13 @@ endproc:
             Dim oGroupList As Act.Framework.Groups.GroupList
             Dim oHistoryList As Act.Framework.Histories.HistoryList = Nothing
 
-            oHistoryIDs(0) = DomainGuid
+            oDomainIDs(0) = DomainGuid
 
             Select Case Domain
 
                 Case DataDomain.Contact
 
-                    oContactList = m_ACTFramework.Contacts.GetContactsByID(Nothing, oHistoryIDs)
+                    oContactList = m_ACTFramework.Contacts.GetContactsByID(Nothing, oDomainIDs)
 
                     If oContactList Is Nothing Then
 
@@ -2296,7 +2296,7 @@ endproc:
 
                 Case DataDomain.Company
 
-                    oCopanyList = m_ACTFramework.Companies.GetCompaniesByID(Nothing, oHistoryIDs)
+                    oCopanyList = m_ACTFramework.Companies.GetCompaniesByID(Nothing, oDomainIDs)
 
                     If oCopanyList Is Nothing Then
 
@@ -2322,7 +2322,7 @@ endproc:
 
                 Case DataDomain.Group
 
-                    oGroupList = m_ACTFramework.Groups.GetGroupsByID(Nothing, oHistoryIDs)
+                    oGroupList = m_ACTFramework.Groups.GetGroupsByID(Nothing, oDomainIDs)
 
                     If oGroupList Is Nothing Then
 
@@ -2346,7 +2346,7 @@ endproc:
 
                 Case DataDomain.Opportunity
 
-                    Dim oOpportunityList As Act.Framework.Opportunities.OpportunityList = m_ACTFramework.Opportunities.GetOpportunitiesByID(Nothing, oHistoryIDs)
+                    Dim oOpportunityList As Act.Framework.Opportunities.OpportunityList = m_ACTFramework.Opportunities.GetOpportunitiesByID(Nothing, oDomainIDs)
 
                     If oOpportunityList Is Nothing Then
 
@@ -2586,7 +2586,7 @@ endproc:
                         Else
                             ' Recursing here also refreshes every child's cached count. That is
                             ' why a single call on the root is enough before building.
-                            count += CType(m_UnitArray(i), LookupCriteriaUnit).refreshItemCount
+                            count += m_UnitArray(i).refreshItemCount
                         End If
                     Next
                 End If
@@ -2881,7 +2881,7 @@ endproc:
                             End Select
                             ' Moves the write position past all leaves of the child just written.
                             ' This keeps sibling groups contiguous in the flat array.
-                            NextCriteriaIndex += CType(CriteriaUnit.UnitArray(i), LookupCriteriaUnit).LastItemCount
+                            NextCriteriaIndex += CriteriaUnit.UnitArray(i).LastItemCount
 
                         Else
 
@@ -4898,7 +4898,7 @@ endproc:
             Dim sKey As String
             Dim sRegKey As String
             Dim sValueName As String
-            Dim bIs64Bit As Boolean
+            Dim bKeyInDefaultView As Boolean
             Dim oReg As RegistryKey
 
             GetCurrentCountryCode = 0
@@ -4908,8 +4908,8 @@ endproc:
 
             sRegKey = "SOFTWARE\Microsoft\Windows\CurrentVersion\Telephony\Locations"
             sValueName = "CurrentID"
-            bIs64Bit = RegKeyExist(RegistryHive.LocalMachine, sRegKey)
-            If bIs64Bit Then
+            bKeyInDefaultView = RegKeyExist(RegistryHive.LocalMachine, sRegKey)
+            If bKeyInDefaultView Then
                 oReg = Registry.LocalMachine.OpenSubKey(sRegKey, False)
             Else
                 Try
@@ -4933,7 +4933,7 @@ endproc:
             sKey = sRegKey & "\Location" & lKey.ToString.Trim
             ' The location subkey name is "Location" followed by CurrentID. For example, CurrentID
             ' 2 reads "Locations\Location2".
-            If bIs64Bit Then
+            If bKeyInDefaultView Then
                 oReg = Registry.LocalMachine.OpenSubKey(sKey, False)
             Else
                 Try

@@ -298,10 +298,10 @@ Namespace Datacontainer.ACT7
                                 tmpAttr.Selected = True
                                 ' Only codes 0, 1, 2 and 9 get a label. Any other STATUSNUM value
                                 ' has no entry in the lookup.
-                                tmpAttr.ValueLookupTable.Add(0, ResACTContainer.ACTActivityStatusAccepted)
-                                tmpAttr.ValueLookupTable.Add(1, ResACTContainer.ACTActivityStatusTentative)
-                                tmpAttr.ValueLookupTable.Add(2, ResACTContainer.ACTActivityStatusDeclined)
-                                tmpAttr.ValueLookupTable.Add(9, ResACTContainer.ACTActivityStatusDeleted)
+                                tmpAttr.ValueLookupTable.Add(CInt(ACTActivityInvitationStatus.Accepted), ResACTContainer.ACTActivityStatusAccepted)
+                                tmpAttr.ValueLookupTable.Add(CInt(ACTActivityInvitationStatus.Tentative), ResACTContainer.ACTActivityStatusTentative)
+                                tmpAttr.ValueLookupTable.Add(CInt(ACTActivityInvitationStatus.Declined), ResACTContainer.ACTActivityStatusDeclined)
+                                tmpAttr.ValueLookupTable.Add(CInt(ACTActivityInvitationStatus.Deleted), ResACTContainer.ACTActivityStatusDeleted)
 
                         End Select
 
@@ -401,17 +401,17 @@ Namespace Datacontainer.ACT7
             ' not listed here the fields keep their earlier values.
             Select Case Me.m_ACTDomain
                 Case ACTDomainTypes.ContactActivity
-                    Me.m_TreeViewIconLevel1 = 4
-                    Me.m_TreeViewIconLevel2 = 8
+                    Me.m_TreeViewIconLevel1 = IconTreeView.ACT7_Contact
+                    Me.m_TreeViewIconLevel2 = IconTreeView.ACT7_Contact_Activity
                 Case ACTDomainTypes.GroupActivity
-                    Me.m_TreeViewIconLevel1 = 18
-                    Me.m_TreeViewIconLevel2 = 22
+                    Me.m_TreeViewIconLevel1 = IconTreeView.ACT7_Group
+                    Me.m_TreeViewIconLevel2 = IconTreeView.ACT7_Group_Activity
                 Case ACTDomainTypes.CompanyActivity
-                    Me.m_TreeViewIconLevel1 = 11
-                    Me.m_TreeViewIconLevel2 = 15
+                    Me.m_TreeViewIconLevel1 = IconTreeView.ACT7_Company
+                    Me.m_TreeViewIconLevel2 = IconTreeView.ACT7_Company_Activity
                 Case ACTDomainTypes.OpportunityAllActivity
-                    Me.m_TreeViewIconLevel1 = 25
-                    Me.m_TreeViewIconLevel2 = 29
+                    Me.m_TreeViewIconLevel1 = IconTreeView.ACT7_OpportunityAll
+                    Me.m_TreeViewIconLevel2 = IconTreeView.ACT7_OpportunityAll_Activity
             End Select
 
             Me.AddACTContainerInTreeView(Tree, Me.PUN)

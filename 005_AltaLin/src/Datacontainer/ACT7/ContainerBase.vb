@@ -36,7 +36,7 @@ Namespace Datacontainer.ACT7
         Protected m_SelectedAttributes As AttributeList
 
         Protected m_CreationDate As Date = CDate(ModMain.g_sZeroDate)
-        Protected m_TreeViewIconLevel0 As Integer = 3
+        Protected m_TreeViewIconLevel0 As Integer = IconTreeView.ACT7
         Protected m_TreeViewIconLevel1 As Integer = 0
         Protected m_TreeViewIconLevel2 As Integer = 0
 
@@ -593,7 +593,7 @@ CloseStatus:
             Dim FieldType As ACTFieldDataType
             Dim IZAttribute As AxTable.IAttribute
 
-            Const GuidDescriptionstring As String = "c9b9326d-6bc3-43f7-8191-e2981b2481d3"
+            Const BackOfficeIDFieldGuid As String = "c9b9326d-6bc3-43f7-8191-e2981b2481d3"
 
             ' The counter of values that were too long is reset for each read.
             m_lCountValueToLong = 0
@@ -787,7 +787,7 @@ ReadRecordValues:
                         ' Attributes whose ID equals this constant hold base-64 data. They are
                         ' decoded to text and do not pass through the type and lookup handling
                         ' below.
-                        Case GuidDescriptionstring
+                        Case BackOfficeIDFieldGuid
                             Try
                                 Record.Value(IZAttribute) = DecodeBase64(Source.Item(Attribute.Name).ToString)
 

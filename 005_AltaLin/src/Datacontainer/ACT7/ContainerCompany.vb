@@ -351,8 +351,8 @@ Namespace Datacontainer.ACT7
     Public Sub ShowInTreeView(ByRef Tree As System.Windows.Forms.TreeView) Implements IDataContainer.ShowInTreeView
 
         ' Set the treeview level icons
-        Me.m_TreeViewIconLevel1 = 11
-        Me.m_TreeViewIconLevel2 = 12
+        Me.m_TreeViewIconLevel1 = IconTreeView.ACT7_Company
+        Me.m_TreeViewIconLevel2 = IconTreeView.ACT7_Company_Data
 
         ' Add the main nodes + companies
         Me.AddACTContainerInTreeView(Tree, Me.PUN)

@@ -338,8 +338,8 @@ Namespace Datacontainer.ACT7
     Public Sub ShowInTreeView(ByRef Tree As System.Windows.Forms.TreeView) Implements IDataContainer.ShowInTreeView
 
         ' Set the treeview level icons
-        Me.m_TreeViewIconLevel1 = 4
-        Me.m_TreeViewIconLevel2 = 5
+        Me.m_TreeViewIconLevel1 = IconTreeView.ACT7_Contact
+        Me.m_TreeViewIconLevel2 = IconTreeView.ACT7_Contact_Data
 
         ' Add the main nodes + contacts
         Me.AddACTContainerInTreeView(Tree, Me.PUN)

@@ -364,8 +364,8 @@ Public Class ContainerGroup
     Public Sub ShowInTreeView(ByRef Tree As System.Windows.Forms.TreeView) Implements IDataContainer.ShowInTreeView
 
         ' Set the treeview level icons
-        Me.m_TreeViewIconLevel1 = 18
-        Me.m_TreeViewIconLevel2 = 19
+        Me.m_TreeViewIconLevel1 = IconTreeView.ACT7_Group
+        Me.m_TreeViewIconLevel2 = IconTreeView.ACT7_Group_Data
 
         ' Add the main nodes + groups
         Me.AddACTContainerInTreeView(Tree, Me.PUN)

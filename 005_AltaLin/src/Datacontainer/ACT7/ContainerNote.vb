@@ -299,17 +299,17 @@ Namespace Datacontainer.ACT7
 		' held.
 		Select Case m_ACTDomain
 			Case ACTDomainTypes.ContactNote
-				m_TreeViewIconLevel1 = 4
-				m_TreeViewIconLevel2 = 7
+				m_TreeViewIconLevel1 = IconTreeView.ACT7_Contact
+				m_TreeViewIconLevel2 = IconTreeView.ACT7_Contact_Note
 			Case ACTDomainTypes.GroupNote
-				m_TreeViewIconLevel1 = 18
-				m_TreeViewIconLevel2 = 21
+				m_TreeViewIconLevel1 = IconTreeView.ACT7_Group
+				m_TreeViewIconLevel2 = IconTreeView.ACT7_Group_Note
 			Case ACTDomainTypes.CompanyNote
-				m_TreeViewIconLevel1 = 11
-				m_TreeViewIconLevel2 = 14
+				m_TreeViewIconLevel1 = IconTreeView.ACT7_Company
+				m_TreeViewIconLevel2 = IconTreeView.ACT7_Company_Note
 			Case ACTDomainTypes.OpportunityAllNote
-				m_TreeViewIconLevel1 = 25
-				m_TreeViewIconLevel2 = 28
+				m_TreeViewIconLevel1 = IconTreeView.ACT7_OpportunityAll
+				m_TreeViewIconLevel2 = IconTreeView.ACT7_OpportunityAll_Note
 		End Select
 		AddACTContainerInTreeView(Tree, PUN)
 	End Sub

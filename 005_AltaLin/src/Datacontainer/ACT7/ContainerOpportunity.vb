@@ -311,14 +311,14 @@ Namespace Datacontainer.ACT7
 		' A domain not listed keeps the icon values already held.
 		Select Case m_ACTDomain
 			Case ACTDomainTypes.ContactOpportunity
-				m_TreeViewIconLevel1 = 4
-				m_TreeViewIconLevel2 = 9
+				m_TreeViewIconLevel1 = IconTreeView.ACT7_Contact
+				m_TreeViewIconLevel2 = IconTreeView.ACT7_Contact_Opportunity
 			Case ACTDomainTypes.GroupOpportunity
-				m_TreeViewIconLevel1 = 18
-				m_TreeViewIconLevel2 = 23
+				m_TreeViewIconLevel1 = IconTreeView.ACT7_Group
+				m_TreeViewIconLevel2 = IconTreeView.ACT7_Group_Opportunity
 			Case ACTDomainTypes.CompanyOpportunity
-				m_TreeViewIconLevel1 = 11
-				m_TreeViewIconLevel2 = 16
+				m_TreeViewIconLevel1 = IconTreeView.ACT7_Company
+				m_TreeViewIconLevel2 = IconTreeView.ACT7_Company_Opportunity
 		End Select
 		AddACTContainerInTreeView(Tree, PUN)
 	End Sub

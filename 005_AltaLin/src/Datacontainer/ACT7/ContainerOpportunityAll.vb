@@ -319,8 +319,8 @@ Namespace Datacontainer.ACT7
 
 	Public Sub ShowInTreeView(ByRef Tree As System.Windows.Forms.TreeView) Implements Datacontainer.IDataContainer.ShowInTreeView
 		' Fixed icons, whatever the domain.
-		m_TreeViewIconLevel1 = 25
-		m_TreeViewIconLevel2 = 26
+		m_TreeViewIconLevel1 = IconTreeView.ACT7_OpportunityAll
+		m_TreeViewIconLevel2 = IconTreeView.ACT7_OpportunityAll_Data
 		AddACTContainerInTreeView(Tree, PUN)
 	End Sub
 

@@ -43,7 +43,7 @@ Public Class FormACTFrameworkerAccessSettings
         If ListViewAccessor.Columns.Count > 0 Then ListViewAccessor.Columns(0).Width = ListViewAccessor.ClientSize.Width
     End Sub
 
-    Private Sub FormACTFrameworkerLogin_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
+    Private Sub FormACTFrameworkerAccessSettings_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
         If Me.DialogResult = Windows.Forms.DialogResult.Cancel Then Exit Sub
         ' Custom access with an empty list keeps the dialog open. A cancelled dialog skips this
         ' check.
@@ -58,18 +58,18 @@ Public Class FormACTFrameworkerAccessSettings
         ' The tab's ImageIndex decides the source list: 0 means users and 1 means teams. This
         ' matches the ImageListAccessor order and the image index given to each access-list item.
         Select Case TabControlSource.SelectedTab.ImageIndex
-            Case 0
+            Case ACTFrameworker.AccessorType.User
                 ' This assumes an item is selected. ValidateButtons selects the first item and
                 ' disables the button when the list is empty.
-                ListViewAccessor.Items.Add(ListBoxUser.SelectedItem.ToString, 0).Tag = ListBoxUser.SelectedItem
+                ListViewAccessor.Items.Add(ListBoxUser.SelectedItem.ToString, CInt(ACTFrameworker.AccessorType.User)).Tag = ListBoxUser.SelectedItem
                 iIndex = ListBoxUser.SelectedIndex
                 ' Selection moves to a neighbour before the removal so that an item stays
                 ' selected. At index 0 it moves to index 1, which becomes index 0 once the item is
                 ' removed.
                 If iIndex > 0 Then ListBoxUser.SelectedIndex = iIndex - 1 Else If ListBoxUser.Items.Count > 1 Then ListBoxUser.SelectedIndex = 1
                 ListBoxUser.Items.RemoveAt(iIndex)
-            Case 1
-                ListViewAccessor.Items.Add(ListBoxTeam.SelectedItem.ToString, 1).Tag = ListBoxTeam.SelectedItem
+            Case ACTFrameworker.AccessorType.Team
+                ListViewAccessor.Items.Add(ListBoxTeam.SelectedItem.ToString, CInt(ACTFrameworker.AccessorType.Team)).Tag = ListBoxTeam.SelectedItem
                 iIndex = ListBoxTeam.SelectedIndex
                 If iIndex > 0 Then ListBoxTeam.SelectedIndex = iIndex - 1 Else If ListBoxTeam.Items.Count > 1 Then ListBoxTeam.SelectedIndex = 1
                 ListBoxTeam.Items.RemoveAt(iIndex)
@@ -84,9 +84,9 @@ Public Class FormACTFrameworkerAccessSettings
         ' The item's image index decides which source list the accessor goes back to, so it has to
         ' stay 0 for users and 1 for teams.
         Select Case ListViewAccessor.SelectedItems(0).ImageIndex
-            Case 0
+            Case ACTFrameworker.AccessorType.User
                 ListBoxUser.Items.Add(ListViewAccessor.SelectedItems(0).Tag)
-            Case 1
+            Case ACTFrameworker.AccessorType.Team
                 ListBoxTeam.Items.Add(ListViewAccessor.SelectedItems(0).Tag)
         End Select
         iIndex = ListViewAccessor.SelectedItems(0).Index
@@ -124,11 +124,11 @@ Public Class FormACTFrameworkerAccessSettings
     Private Sub ValidateButtons()
         Dim iItemsCount As Integer
         Select Case TabControlSource.SelectedTab.ImageIndex
-            Case 0 : iItemsCount = ListBoxUser.Items.Count
+            Case ACTFrameworker.AccessorType.User : iItemsCount = ListBoxUser.Items.Count
                 If (ListBoxUser.SelectedIndex < 0) And (iItemsCount > 0) Then
                     ListBoxUser.SelectedIndex = 0
                 End If
-            Case 1 : iItemsCount = ListBoxTeam.Items.Count
+            Case ACTFrameworker.AccessorType.Team : iItemsCount = ListBoxTeam.Items.Count
                 If (ListBoxTeam.SelectedIndex < 0) And (iItemsCount > 0) Then
                     ListBoxTeam.SelectedIndex = 0
                 End If

@@ -609,7 +609,7 @@ CloseStatus:
             IZAttributeID = m_Import.DestinationID
             ' Without a key column or an ID column the returned table is empty.
             If IZAttributeKey Is Nothing Then Return hshLinksList
-            If IZAttributeID Is Nothing Then GoTo qft
+            If IZAttributeID Is Nothing Then GoTo ReturnList
 
             Dim iCompared As Integer
             Dim IZDestinations As AxTable.IRecordIterator
@@ -651,7 +651,7 @@ CloseStatus:
                     Application.DoEvents()
                 End If
             Next
-qft:
+ReturnList:
             Return hshLinksList
 
         End Function
