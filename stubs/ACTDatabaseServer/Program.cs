@@ -1,4 +1,4 @@
-// Stands in for ACT!'s Microsoft SQL Server instance "ACT7" (HOST\ACT7) that 005 reads through System.Data.SqlClient:
+// Stands in for ACT!'s Microsoft SQL Server instance "ACT7" (HOST\ACT7) that AltaLin reads through System.Data.SqlClient:
 // it answers SQL Browser requests (UDP 1434) with its TCP port, speaks TDS on that port (TdsSession.cs) and runs
 // the SQL on SQLite, with the database file attached as "dbo". At start it runs the database script (default
 // Demo/ACTDemo.sql) into a fresh SQLite file, unless --data names a file that exists.

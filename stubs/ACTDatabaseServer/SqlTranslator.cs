@@ -1,4 +1,4 @@
-// Stands in for the T-SQL dialect of ACT!'s SQL Server instance ACT7: rewrites the few constructs of 005's SQL that
+// Stands in for the T-SQL dialect of ACT!'s SQL Server instance ACT7: rewrites the few constructs of AltaLin's SQL that
 // SQLite does not take. Everything else (dbo.TABLE.COLUMN through the database attached as "dbo", [alias],
 // SUBSTRING, ROW_NUMBER() OVER, UNION, joins) runs as written.
 //  - LIKE 'CUST[_]%'                                    -> LIKE 'CUST\_%' ESCAPE '\'

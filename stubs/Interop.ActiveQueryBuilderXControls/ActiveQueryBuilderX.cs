@@ -1,4 +1,4 @@
-// Stand-in for the ActiveX query-builder control (the COM class that 002's AxActiveQueryBuilderX hosts): a plain
+// Stand-in for the ActiveX query-builder control (the COM class that the wrapper AxActiveQueryBuilderX hosts): a plain
 // control with an SQL text box. It keeps the values it is given, gives its SQL back as formatted, active-part and
 // subquery SQL, and calls OnSQLChanged on the advised sinks whenever the SQL changes (typed or set).
 using System;

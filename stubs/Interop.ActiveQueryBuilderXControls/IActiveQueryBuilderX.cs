@@ -1,5 +1,5 @@
 // Stand-in for the interop types of the ActiveX query-builder control (Interop.ActiveQueryBuilderXControls):
-// its interface, its events interface and the option types and enums that 002's wrapper names. Written from
+// its interface, its events interface and the option types and enums that the wrapper names. Written from
 // the wrapper's calls; the option objects and most enums carry no members because nothing reads them.
 namespace Interop.ActiveQueryBuilderXControls
 {
@@ -53,7 +53,7 @@ namespace Interop.ActiveQueryBuilderXControls
         void OnActiveQueryPartSQLChanged(); void OnMetadataLoaded();
     }
 
-    /// <summary>SQL dialects; values run 0, 1, 2 without gaps (005 uses the menu index as the value).</summary>
+    /// <summary>SQL dialects; values run 0, 1, 2 without gaps (AltaLin uses the menu index as the value).</summary>
     public enum TaqbxSyntax { xsANSISQL, xsMicrosoftAccess, xsMicrosoftAccessNew, xsMicrosoftSQLServer, xsMySQL, xsFirebird, xsSQLite }
     public enum TaqbxQueryPart { qpAll, qpActiveStatement, qpActiveSubquery }
     public enum TaqbxBorderStyle { } public enum TaqbxBkImageDarkness { } public enum TaqbListStyle { } public enum TaqbxLinkStyle { }

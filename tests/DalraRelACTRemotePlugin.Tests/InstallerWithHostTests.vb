@@ -2,7 +2,7 @@ Imports DalraRel.ACTRemote.Remote
 Imports Microsoft.Win32
 
 ''' <summary>
-''' The installer (001) with the ACT! host stand-in as a process of its own, in an install folder that
+''' The installer with the ACT! host stand-in as a process of its own, in an install folder that
 ''' stubs/ACT/ActSage/prepare-install makes. The plug-in finds its remote assembly in AltaLin's ACT folder.
 ''' </summary>
 Public Class InstallerWithHostTests

@@ -1,7 +1,7 @@
 // Stands in for the ACT! SDK (Act.Framework / Act.Shared / Act.UI): a plain stand-in with only the members the project calls.
-// ActFramework is one session on a database: LogOn/LogOff and the managers that 005's ACTFrameworker and 004's plug-in use.
+// ActFramework is one session on a database: LogOn/LogOff and the managers that AltaLin's ACTFrameworker and the plug-in use.
 // Every manager reaches the records through ActData: the ACT! database on the database server (host\ACT7), read and
-// written with SQL, so that what the SDK writes is what 005's own SQL reads show.
+// written with SQL, so that what the SDK writes is what AltaLin's own SQL reads show.
 using System;
 using System.Collections.Generic;
 using System.Data.SqlClient;
@@ -102,7 +102,7 @@ namespace Act.Framework
         internal ActData Data => Framework.Data;
     }
 
-    /// <summary>005 reaches IsAllowed and AccessorIsOnActivity only by reflection (ACTFrameworker.vb:1999-2110).</summary>
+    /// <summary>AltaLin reaches IsAllowed and AccessorIsOnActivity only by reflection (ACTFrameworker.vb:1999-2110).</summary>
     public class SessionManager : FrameworkManager
     {
         internal SessionManager(ActFramework framework) : base(framework) { }
@@ -110,7 +110,7 @@ namespace Act.Framework
         /// <summary>Every logged-on user of this stand-in may use every feature.</summary>
         public bool IsAllowed(Feature feature) => true;
 
-        // Exactly one overload: 005 looks it up by name only.
+        // Exactly one overload: AltaLin looks it up by name only.
         bool AccessorIsOnActivity(Activity activity, ActivityAccessor accessor, CalendarAccessLevel level)
             => activity.AccessorId == accessor.Key || activity.Organizer?.Key == accessor.Key;
     }

@@ -1,5 +1,5 @@
 // Stands in for the ACT! SDK (Act.Framework / Act.Shared / Act.UI): a plain stand-in with only the members the project calls.
-// Activities and histories with what 005 reads and writes on them: Act.Framework.Activities, .ActivityAccessors,
+// Activities and histories with what AltaLin reads and writes on them: Act.Framework.Activities, .ActivityAccessors,
 // .CalendarDelegates, .Calendar, .Features, .Histories and .ComponentModel.
 using System;
 using System.Collections.Generic;

@@ -1,6 +1,6 @@
 // Stands in for the ACT! SDK (Act.Framework / Act.Shared / Act.UI): a plain stand-in with only the members the project calls.
 // The main records and their managers: Act.Framework.Contacts, .Companies, .Groups, .Opportunities and .Products.
-// 005 checks the full type names of the field descriptors (ACTFrameworker.vb getColumn), so they live in exactly these namespaces.
+// AltaLin checks the full type names of the field descriptors (ACTFrameworker.vb getColumn), so they live in exactly these namespaces.
 using System;
 using System.Collections.Generic;
 using System.Linq;

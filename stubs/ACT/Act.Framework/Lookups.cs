@@ -1,5 +1,5 @@
 // Stands in for the ACT! SDK (Act.Framework / Act.Shared / Act.UI): a plain stand-in with only the members the project calls.
-// Act.Framework.Lookups: criteria and the lookups of contacts, groups and companies. 005 checks the full type names of the
+// Act.Framework.Lookups: criteria and the lookups of contacts, groups and companies. AltaLin checks the full type names of the
 // lookups ("Act.Framework.Lookups.ContactLookup" …, ACTFrameworker.vb getListFromLookup).
 using Act.Framework.Companies;
 using Act.Framework.Contacts;

@@ -134,7 +134,7 @@ namespace Act.Framework.MutableEntities
         internal static List<MutableEntityFieldDescriptor> Of(ActData data, MutableEntity entity) => Of<MutableEntityFieldDescriptor>(data, entity);
     }
 
-    /// <summary>A user or team that may be given access to records. 005 reads the ID from the field named guid by reflection.</summary>
+    /// <summary>A user or team that may be given access to records. AltaLin reads the ID from the field named guid by reflection.</summary>
     public class Accessor
     {
         readonly Guid guid;

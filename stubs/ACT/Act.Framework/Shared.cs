@@ -1,6 +1,6 @@
 // Stands in for the ACT! SDK (Act.Framework / Act.Shared / Act.UI): a plain stand-in with only the members the project calls.
 // The smaller namespaces: Act.Framework.Database, .Phones, .SupplementalFiles, .Users, and Act.Shared.Collections(.Collections),
-// Act.Shared.Diagnostics. Last, the namespaces that 005 and 004 import without naming a type from them: each holds one
+// Act.Shared.Diagnostics. Last, the namespaces that AltaLin and the plug-in import without naming a type from them: each holds one
 // empty type so that the import resolves.
 using System;
 using System.Collections.Generic;
@@ -24,7 +24,7 @@ namespace Act.Framework.Database
 
     public class DatabaseManager
     {
-#pragma warning disable CS0067 // 004 handles it; nothing here locks a database.
+#pragma warning disable CS0067 // the plug-in handles it; nothing here locks a database.
         public event EventHandler<DatabaseLockInformation> BeforeDatabaseLock;
 #pragma warning restore CS0067
     }

@@ -1,5 +1,5 @@
 // Stands in for the ACT! SDK (Act.Framework / Act.Shared / Act.UI): a plain stand-in with only the members the project calls.
-// Act.UI.Core: the host's command bars (menus). Each control has a URN; 004 finds, adds and removes menu entries by it.
+// Act.UI.Core: the host's command bars (menus). Each control has a URN; the plug-in finds, adds and removes menu entries by it.
 // The host's window shows the bars as its menus and builds them anew when they change.
 using System;
 using System.Collections.Generic;

@@ -1,5 +1,5 @@
 -- Stand-in for a small ACT! demo database (SQL Server instance ACT7, database ACTDemo), as SQLite SQL.
--- ACTDatabaseServer runs it into a fresh SQLite file that it attaches as "dbo". It holds what 005 reads:
+-- ACTDatabaseServer runs it into a fresh SQLite file that it attaches as "dbo". It holds what AltaLin reads:
 -- the schema version, the users, the field catalogue (TBL_SYSTABLEDOMAIN/TBL_SYSTABLE/TBL_SYSCOLUMN) and a
 -- few rows in each data, link and type table that ACTDomain's queries join. Column types are SQL Server
 -- names, which the server turns into TDS types. GUIDs are upper-case text; dates are UTC.
