@@ -4,7 +4,7 @@ Imports AltaLin.Datacontainer
 Imports AltaLin.Datacontainer.ACT7
 
 ''' <summary>
-''' ACT! containers against the database server stand-in (stubs/ACTDatabaseServer, started by .ci/run)
+''' ACT! containers against the database server stand-in (stubs/ACTDatabaseServer, started by tests/run)
 ''' with its demo database Demo/ACTDemo.pad, login Demo / demo.
 ''' </summary>
 Public Class ACTContainerTests

@@ -4,7 +4,7 @@ Imports AltaLin.Datacontainer.ACT7
 
 ''' <summary>
 ''' Jobs that write to ACT! through the SDK stand-in (stubs/ACT/Act.Framework), against the database server stand-in
-''' (stubs/ACTDatabaseServer, started by .ci/run) with its demo database Demo/ACTDemo.pad; logins Demo / demo
+''' (stubs/ACTDatabaseServer, started by tests/run) with its demo database Demo/ACTDemo.pad; logins Demo / demo
 ''' (administrator) and Chris / chris. Each test puts back the tables it writes.
 ''' </summary>
 Public Class ACTWriteTests

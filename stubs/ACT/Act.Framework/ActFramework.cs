@@ -161,7 +161,7 @@ namespace Act.Framework
 
         /// <summary>ACT! keeps times in UTC and phone numbers as their formatted text.</summary>
         static object ToDb(object value)
-            => value == null ? DBNull.Value : value is DateTime t ? t.ToUniversalTime() : value is PhoneNumber p ? (object)p.FormattedNumber : value;
+            => value == null ? DBNull.Value : value is DateTime t ? t.ToUniversalTime() : value is PhoneNumber p ? p.FormattedNumber : value;
 
         internal static DateTime Local(object value) => DateTime.SpecifyKind(Convert.ToDateTime(value), DateTimeKind.Utc).ToLocalTime();
 
@@ -206,9 +206,9 @@ namespace Act.Framework
             for (int i = 0; i < criteria.Length; i++)
             {
                 var c = criteria[i];
-                tokens.AddRange(Enumerable.Repeat((object)"(", c.LeftParentheses));
+                tokens.AddRange(Enumerable.Repeat("(", c.LeftParentheses));
                 tokens.Add(Test(c, entity));
-                tokens.AddRange(Enumerable.Repeat((object)")", c.RightParentheses));
+                tokens.AddRange(Enumerable.Repeat(")", c.RightParentheses));
                 if (i < criteria.Length - 1) tokens.Add(c.LogicalOperator == LogicalOperator.Or ? LogicalOperator.Or : LogicalOperator.And);
             }
             int pos = 0;
