@@ -45,17 +45,22 @@ Namespace Datacontainer.ACT7
             If InstallationKey Is Nothing OrElse String.IsNullOrEmpty(InstallationKey.GetValue(InstallationPath, String.Empty)) Then
 
                 ''' Prüfen ob der 64Bit Pfad existiert
+                If InstallationKey IsNot Nothing Then InstallationKey.Close()
                 InstallationKey = Access64BitRegistry._openSubKey(Microsoft.Win32.Registry.LocalMachine, InstallationKeyName, False, Access64BitRegistry.RegWow64Options.KEY_WOW64_64KEY)
                 ' A missing key in both views yields an empty string, and callers treat that as
                 ' "not installed".
                 If InstallationKey Is Nothing Then
                     Return String.Empty
                 Else
-                    Return InstallationKey.GetValue(InstallationPath, String.Empty)
+                    Using InstallationKey
+                        Return InstallationKey.GetValue(InstallationPath, String.Empty)
+                    End Using
                 End If
             Else
                 'Der Key ist vorhanden und kann direkt gelesen werden
-                Return InstallationKey.GetValue(InstallationPath, String.Empty)
+                Using InstallationKey
+                    Return InstallationKey.GetValue(InstallationPath, String.Empty)
+                End Using
             End If
 
         End Function
@@ -450,7 +455,9 @@ Namespace Datacontainer.ACT7
             ApplicationKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(ApplicationKeyName)
             If Not ApplicationKey Is Nothing Then
 
-                Return ApplicationKey.GetValue(ApplicationKeyValue, "")
+                Using ApplicationKey
+                    Return ApplicationKey.GetValue(ApplicationKeyValue, "")
+                End Using
 
             End If
 
