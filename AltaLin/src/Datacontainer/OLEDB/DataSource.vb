@@ -157,10 +157,10 @@ Namespace Datacontainer.OLEDB
                 Case DotNETProvider.SQLClient, DotNETProvider.OLEDB
                     ' Relies on m_cnOLE from Connect. Errors from the schema call are not caught
                     ' here and reach the caller.
-                                        ' Restrictions are catalog, schema, table name and table type. "TABLE"
+                    ' Restrictions are catalog, schema, table name and table type. "TABLE"
                     ' excludes views and system tables.
                     Return m_cnOLE.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, _
-                                                          New Object() {Nothing, Nothing, Nothing, "TABLE"})
+                                                      New Object() {Nothing, Nothing, Nothing, "TABLE"})
                 Case DotNETProvider.Unkown
                     Return Nothing
                 Case Else
@@ -172,8 +172,8 @@ Namespace Datacontainer.OLEDB
                 Case DotNETProvider.ODBC
                     Return Nothing
                 Case DotNETProvider.SQLClient, DotNETProvider.OLEDB
-                                        Return m_cnOLE.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, _
-                                                          New Object() {Nothing, Nothing, TableName, Nothing})
+                    Return m_cnOLE.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, _
+                                                      New Object() {Nothing, Nothing, TableName, Nothing})
                 Case DotNETProvider.Unkown
                     Return Nothing
                 Case Else
