@@ -370,7 +370,7 @@ Partial Public Class FormInfo
                         MsgBox(HTTPBrowser.ErrorMessage, MsgBoxStyle.Exclamation)
                     Else
                         Dim verPage As System.Version = Nothing
-                        If strVersionBrimeTia = Reflection.Assembly.GetExecutingAssembly.GetName.Version.ToString OrElse (System.Version.TryParse(strVersionBrimeTia, verPage) AndAlso verPage <= Reflection.Assembly.GetExecutingAssembly.GetName.Version) Then
+                        If System.Version.TryParse(strVersionBrimeTia, verPage) AndAlso verPage <= Reflection.Assembly.GetExecutingAssembly.GetName.Version Then
                             MsgBox(ResAltaLin.VersionInfoIsUpToDate, MsgBoxStyle.Information)
                         Else
                             If MsgBox(String.Format(ResAltaLin.VersionInfoThereIsANewerVersion, strVersionBrimeTia) & Environment.NewLine & ResAltaLin.VersionInfoShowHompageOfNewVersion, MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
