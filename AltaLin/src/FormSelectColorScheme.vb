@@ -1,6 +1,6 @@
 Public Class FormSelectColorScheme
 
-    Private mbUncheckingOthers As Boolean
+    Private m_bUncheckingOthers As Boolean
 
     Public Sub New()
         MyBase.New()
@@ -19,17 +19,17 @@ Public Class FormSelectColorScheme
         If e.NewValue = CheckState.Checked Then
             ' Es wird ein Eintrag selektiert
             Dim oLvItem As ListViewItem
-            mbUncheckingOthers = True
+            m_bUncheckingOthers = True
             For Each oLvItem In lvColorSchemes.Items
                 If oLvItem.Checked And oLvItem.Index <> e.Index Then
                     ' This raises ItemCheck again with Unchecked for that item.
                     oLvItem.Checked = False
                 End If
             Next
-            mbUncheckingOthers = False
+            m_bUncheckingOthers = False
         Else
             ' Es wird versucht, einen Eintrag zu deselektieren
-            If Not mbUncheckingOthers AndAlso e.CurrentValue = CheckState.Checked AndAlso lvColorSchemes.CheckedItems.Count = 1 Then e.NewValue = CheckState.Checked
+            If Not m_bUncheckingOthers AndAlso e.CurrentValue = CheckState.Checked AndAlso lvColorSchemes.CheckedItems.Count = 1 Then e.NewValue = CheckState.Checked
         End If
     End Sub
 
