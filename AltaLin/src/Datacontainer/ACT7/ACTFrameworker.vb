@@ -1473,7 +1473,7 @@ endproc:
                 If oActivity.IsCleared = bIsCleared And _
                    oActivity.IsFirstOccurrence = bIsFirstOccurrence And _
                    oActivity.IsRecurEndless = bIsRecurEndless And _
-                   (oActivity.RecurFreq = 0 And Not bHasRecurFreq) And _
+                   (oActivity.RecurFreq > 0) = bHasRecurFreq And _
                    Not (oActivity.EndTime = oActivity.RecurEndDate Xor bEndDateEqualRecurEndDate) Then
 
                     lFound += 1
