@@ -44,7 +44,7 @@ Public Class ACTWriteTests
             Execute(Tables.Select(Function(t) String.Format("CREATE TABLE dbo.SAVED_{0} AS SELECT * FROM dbo.{0};", t)))
         End Sub
 
-        Private Shared Sub Execute(Statements As IEnumerable(Of String))
+        Public Shared Sub Execute(Statements As IEnumerable(Of String))
             Using Connection As New SqlConnection("Data Source=localhost\ACT7;Initial Catalog=ACTDemo;User ID=" & ResACTSQLConnection.ConstSQLUserName)
                 Connection.Open()
                 Call New SqlCommand(String.Concat(Statements), Connection).ExecuteNonQuery()
@@ -259,21 +259,25 @@ Public Class ACTWriteTests
             AddACTDataSource(Main)
             ShowInTopTable(Main, Category)
             SelectAttributes(Main, ID, Name, Other)
-            SourceAtBottom(Main, {Changed, Created}, String.Format("^(?<{0}>[^|]*)\|(?<{1}>.*)$", Name, Other), Name)
+            ' The database refuses to store the third record (as a rule on its server would).
+            SourceAtBottom(Main, {Changed, Created, "Refused|"}, String.Format("^(?<{0}>[^|]*)\|(?<{1}>.*)$", Name, Other), Name)
+            DemoTables.Execute({String.Format("CREATE TRIGGER dbo.REFUSE BEFORE INSERT ON {0} WHEN NEW.NAME = 'Refused' BEGIN SELECT RAISE(ABORT, 'Refused'); END;", Table)})
             Dim Protocol As String = ImportInto(Main, If(Table = "TBL_COMPANY", ResACTCmdName.ImportCompany, ResACTCmdName.ImportGroup),
                                                 Sub(f)
                                                     Click(f.ToolStripMapping, Import.ResImportCmdName.AutoMapping)
                                                     f.CheckBoxDataOverwrites.Checked = True
                                                     f.CheckBoxCreateNewRecords.Checked = True
                                                 End Sub)
+            DemoTables.Execute({"DROP TRIGGER dbo.REFUSE;"})
             Assert.Contains(String.Format(Import.ResImport.ProtocolCountOfCreatedRecords, 1), Protocol)
-            Assert.Contains(String.Format(Import.ResImport.ProtocolCountOfNotChangedBecauseOfAnError, 0), Protocol)
+            Assert.Contains(String.Format(Import.ResImport.ProtocolCountOfNotChangedBecauseOfAnError, 1), Protocol)
             ' The reload shows the linked record changed and the new one.
             Dim Rows As List(Of String) = TableRows(Main.Form.IZTop)
             Assert.Equal(5, Rows.Count)
             Assert.Single(Rows, Function(r) r.EndsWith("|" & Changed))
             Assert.Single(Rows, Function(r) r.EndsWith("|" & Created))
             Assert.EndsWith("|" & String.Format(ResACTFrameworker.MaskRecordImportInfo, 1, 1, 0) & "|", TableRows(Main.Form.IZBottom)(1))
+            Assert.StartsWith("Refused||" & Import.ResImport.LogNotCreated & "|", TableRows(Main.Form.IZBottom)(3))
         End Using
     End Sub
     <Theory>

@@ -4023,6 +4023,8 @@ endproc:
 
                         SetImportError(String.Format(ResACTFrameworker.MaskRecordError, oEntity.ID.ToString, ResACTFrameworker.ErrorCantSaveChanges & " " & ex.Message))
 
+                        m_lImportErrors += 1
+
                     End Try
 
                 End If
